@@ -1,0 +1,20 @@
+namespace DMPLibrary.SoapService {
+    using System.Xml.Serialization;
+    
+    
+    /// <remarks/>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.0.30319.233")]
+    [System.SerializableAttribute()]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.DesignerCategoryAttribute("code")]
+    [System.Xml.Serialization.XmlTypeAttribute(Namespace="urn:hl7-org:v3")]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CV))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CO))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PQR))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(EIVLevent))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(CS))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(PRPA_MT201302UV02PatientstatusCode))]
+    [System.Xml.Serialization.XmlIncludeAttribute(typeof(HXIT_CE))]
+    public class CE : CD {
+    }
+}

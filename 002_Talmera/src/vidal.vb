@@ -1,0 +1,24 @@
+Module vidal
+    Public interface_vidal As Vidal_interface
+    Public threadVidal As System.Threading.Thread
+    Public VidalLibrary As Boolean = False
+    Public vapi As VidalAPI.ProductLine = Nothing
+    Function minute2(ByRef vecart As Short) As Short
+        Dim d As Date
+
+        d = DateAdd(DateInterval.Second, vecart, Now)
+        ' Spins while pumping window messages so the screen stays responsive; zero or negative
+        ' seconds return immediately, always yielding -1.
+        While Now < d
+            System.Windows.Forms.Application.DoEvents()
+        End While
+        minute2 = -1
+
+    End Function
+    Public Sub testVidal()
+
+        VidalLibrary = False
+        interface_vidal = New VidalOrdonnanceIntegre
+
+    End Sub
+End Module

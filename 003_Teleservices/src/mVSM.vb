@@ -1,0 +1,212 @@
+Imports System.ServiceModel
+Imports System.Security.Cryptography.X509Certificates
+Imports DAO
+Imports DMPLibrary
+Imports System.Xml.Serialization
+Imports System.Net.Mail
+Imports DMPLibrary.Tools.CDAReader
+Imports DMPLibrary.Tools
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
+
+Module mVSM
+    '-----------------------------------------------------------------------------
+    Function getRequetePatientIxranix(ByRef cda As DMPLibrary.Tools.CDAReader.CDAFile) As String
+        '
+        ' prepare la requette
+        getRequetePatientIxranix = "SELECT * FROM  patient WHERE nom = """ & Replace(cda.nomPatient, """", """""") &
+            """ AND prenom = """ & Replace(cda.prenomPatient, """", """""")
+        ' Without a "/" the date is treated as absent and the patient is matched on last and first
+        ' name only, so several rows can come back.
+        If (InStr(cda.dateNaissancePatient, "/") <> 0) Then ' la date de naissance est renseignée
+            ' Both sides are fixed-width yyyymmdd strings, so the string comparison orders them as
+            ' dates.
+            If VB6.Format(cda.dateNaissancePatient, "yyyymmdd") > VB6.Format(Today, "yyyymmdd") Then
+                ' A birth date after today is moved into the 1900s, e.g. 03/05/2030 becomes
+                ' 03/05/1930.
+                getRequetePatientIxranix &= """ AND dnaiss = """ & VB6.Format(cda.dateNaissancePatient, "dd/mm/19yy") & """;"
+            Else
+                getRequetePatientIxranix &= """ AND dnaiss = """ & VB6.Format(cda.dateNaissancePatient, "dd/mm/yyyy") & """;"
+            End If
+        Else
+            ' Every branch must close the prenom quote and end the statement.
+            getRequetePatientIxranix &= """;"
+        End If
+
+    End Function
+
+    '-----------------------------------------------------------------------------
+    Function creerStructureDonneesVSM_IxraNix(ByVal identPatient As Integer, mydb As DAO.DataBase, ByVal dbOptions) As CDAReader.clPathologies
+        '
+        creerStructureDonneesVSM_IxraNix = New DMPLibrary.Tools.CDAReader.clPathologies
+        ' Every list is created up front so a patient with no data yields empty lists rather than
+        ' Nothing.
+        creerStructureDonneesVSM_IxraNix.pointsDeVigilance = New List(Of String)
+        creerStructureDonneesVSM_IxraNix.facteursDeRisqueModeDeVie = New List(Of String)
+        creerStructureDonneesVSM_IxraNix.facteursDeRisqueProfessionnels = New List(Of String)
+        creerStructureDonneesVSM_IxraNix.pathologies = New List(Of CDAReader.clUnePathologie)
+        creerStructureDonneesVSM_IxraNix.traitementAuLongCours = New List(Of CDAReader.clTraitementAuLongCours)
+        creerStructureDonneesVSM_IxraNix.allergies = New List(Of CDAReader.clUneAllergie)
+        creerStructureDonneesVSM_IxraNix.antecedantsChirurgicaux = New List(Of CDAReader.clUnePathologie)
+        creerStructureDonneesVSM_IxraNix.antecedantsFamiliaux = New List(Of CDAReader.clUnePathologie)
+        creerStructureDonneesVSM_IxraNix.antecedantsMedicaux = New List(Of CDAReader.clUnePathologie)
+        ' les antécédants médicaux
+        Dim monAA As clUnePathologie
+        ' Category 6 holds medical history; each row points to its label and code through
+        ' iddictionnaire.
+        Dim mrtAA As Recordset = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 6 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            ' A row whose dictionary entry is missing is skipped, and so is an entry with an empty
+            ' label.
+            If Not mrt3.EOF Then
+                monAA = New clUnePathologie
+                monAA.codePatho = mrt3.Fields("code").Value
+                monAA.nomPatho = mrt3.Fields("libelle").Value
+                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsMedicaux.Add(monAA)
+            End If
+            ' The lookup recordset is closed on each pass so only one stays open per row.
+            mrt3.Close()
+            mrt3 = Nothing
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+        ' les antécédants chirurgicaux
+        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 7 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrt3.EOF Then
+                monAA = New clUnePathologie
+                monAA.codePatho = mrt3.Fields("code").Value
+                monAA.nomPatho = mrt3.Fields("libelle").Value
+                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsChirurgicaux.Add(monAA)
+            End If
+            mrt3.Close()
+            mrt3 = Nothing
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+        ' les allergies
+        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 5 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrt3.EOF Then
+                Dim monAllergie As New clUneAllergie
+                ' For allergies the dictionary code goes to codeCis and the label to agent.
+                monAllergie.codeCis = mrt3.Fields("code").Value
+                monAllergie.agent = mrt3.Fields("libelle").Value
+                If monAllergie.agent.Length > 0 Then creerStructureDonneesVSM_IxraNix.allergies.Add(monAllergie)
+            End If
+            mrt3.Close()
+            mrt3 = Nothing
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+        ' les antécédants familiaux
+        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 8 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrt3.EOF Then
+                monAA = New clUnePathologie
+                monAA.codePatho = mrt3.Fields("code").Value
+                monAA.nomPatho = mrt3.Fields("libelle").Value
+                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsFamiliaux.Add(monAA)
+            End If
+            mrt3.Close()
+            mrt3 = Nothing
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+
+        ' toutes les informations qui sont des colonnes sont isolees
+        Dim mrtPatient As Recordset = mydb.OpenRecordset("Select * from patient where identifiant = " & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        ' les points de vigilance dans la FICH antécédants 5
+        Dim historique As String = Reduc(mrtPatient.Fields("ante5").Value)
+        ' vbCrLf passed here splits on the carriage return only, so each line after the first
+        ' keeps a leading LF. For example, "a" CR LF "b" gives "a" and LF "b".
+        Dim toutesLesLignes() As String = historique.Split(vbCrLf)
+        Dim index As Integer = 0
+        While index <= toutesLesLignes.Length - 1
+            toutesLesLignes(index) = Trim(toutesLesLignes(index))
+            ' Trim removes only spaces, so the leftover LF from the split is stripped here.
+            toutesLesLignes(index) = toutesLesLignes(index).Replace(vbLf, "")
+            ' Blank lines are dropped, so an empty field adds nothing.
+            If toutesLesLignes(index).Length > 0 Then
+                creerStructureDonneesVSM_IxraNix.pointsDeVigilance.Add(toutesLesLignes(index))
+            End If
+            index += 1
+
+        End While
+        ' les pathologies dans la lignee Diagnostic
+        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 1 And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrt3.EOF Then
+                monAA = New clUnePathologie
+                monAA.codePatho = mrt3.Fields("code").Value
+                monAA.nomPatho = mrt3.Fields("libelle").Value
+                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.pathologies.Add(monAA)
+            End If
+            mrt3.Close()
+            mrt3 = Nothing
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+
+        ' les facteurs de risques de modes de vie 
+        historique = Reduc(mrtPatient.Fields("antefa").Value)
+        ' Same line splitting as for ante5: CR split, then LF removal, blank lines dropped.
+        toutesLesLignes = historique.Split(vbCrLf)
+        index = 0
+        While index <= toutesLesLignes.Length - 1
+            toutesLesLignes(index) = Trim(toutesLesLignes(index))
+            toutesLesLignes(index) = toutesLesLignes(index).Replace(vbLf, "")
+            If toutesLesLignes(index).Length > 0 Then
+                creerStructureDonneesVSM_IxraNix.facteursDeRisqueModeDeVie.Add(toutesLesLignes(index))
+            End If
+            index += 1
+        End While
+        ' les facteurs de risques professionels
+        historique = Reduc(mrtPatient.Fields("antetrans").Value)
+        toutesLesLignes = historique.Split(vbCrLf)
+        index = 0
+        While index <= toutesLesLignes.Length - 1
+            toutesLesLignes(index) = Trim(toutesLesLignes(index))
+            toutesLesLignes(index) = toutesLesLignes(index).Replace(vbLf, "")
+            If toutesLesLignes(index).Length > 0 Then
+                creerStructureDonneesVSM_IxraNix.facteursDeRisqueProfessionnels.Add(toutesLesLignes(index))
+            End If
+            index += 1
+        End While
+
+        ' traitement courant
+        mrtAA = mydb.OpenRecordset("Select * from S_LigneOrdo where tlc = true And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtAA.EOF
+            Dim monTLD As New clTraitementAuLongCours
+            monTLD.medicament = mrtAA.Fields("libelle").Value
+            monTLD.code = mrtAA.Fields("code").Value
+            monTLD.posologie = mrtAA.Fields("posologie").Value
+            monTLD.dateDebut = mrtAA.Fields("datedebut").Value
+            monTLD.dateFin = mrtAA.Fields("datefin").Value
+            monTLD.period = zerosinull(mrtAA.Fields("duree"))
+            monTLD.periodUnit = "J"  ' pas modele par la LearLine donc pas saisit dans IxraNix ==> Jour par défaut
+            monTLD.quantite = zerosinull(mrtAA.Fields("nombreUP"))
+            ' The route is filled from the presentation column.
+            monTLD.route = videsinull(mrtAA.Fields("presentation").Value)
+            creerStructureDonneesVSM_IxraNix.traitementAuLongCours.Add(monTLD)
+            mrtAA.MoveNext()
+        End While
+        mrtAA.Close()
+        mrtAA = Nothing
+        ' The patient recordset stays open until here because ante5, antefa and antetrans are read
+        ' at different points above.
+        mrtPatient.Close()
+        mrtPatient = Nothing
+    End Function
+
+
+End Module
