@@ -1,0 +1,4 @@
+namespace DMPLibrary.PatientCertifService
+{
+    public delegate void identityCertificationCompletedEventHandler(object sender, identityCertificationCompletedEventArgs e);
+}
