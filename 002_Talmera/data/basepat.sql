@@ -1,0 +1,31 @@
+-- Schema of basepat.mdb, an SQLite file opened through the DAO stand-in (stubs/DAO); see hprim.sql for the
+-- conventions (DAO types, AutoNumber, index "table|name", "table|name|primary").
+-- Patient files: identity and history, biology results and their lines, received HPRIM data.
+
+CREATE TABLE patient_data (num LONG NOT NULL, nom VARCHAR(50), prenom VARCHAR(50), nom_naissance VARCHAR(50), date_nais DATETIME,
+  sexe SHORT, nir VARCHAR(20), annule BIT NOT NULL DEFAULT 0, ant_med LONGTEXT, ant_chir LONGTEXT, ant_famil LONGTEXT, post_it LONGTEXT,
+  fact_famil LONGTEXT, fact_pro LONGTEXT, num_medecin LONG);
+CREATE UNIQUE INDEX "patient_data|num|primary" ON patient_data (num);
+CREATE INDEX "patient_data|nom" ON patient_data (nom);
+CREATE INDEX "patient_data|annule-nom" ON patient_data (annule, nom);
+
+CREATE TABLE bio_data (num LONG NOT NULL, num_patient LONG, num_medecin LONG, num_consult LONG, num_document LONG, date DATETIME,
+  date_preleve DATETIME, nom VARCHAR(255), entete LONGTEXT, composition LONGTEXT, saisie BIT, annule BIT NOT NULL DEFAULT 0);
+CREATE UNIQUE INDEX "bio_data|num|primary" ON bio_data (num);
+CREATE INDEX "bio_data|num_patient" ON bio_data (num_patient);
+CREATE INDEX "bio_data|num_patient-date_preleve" ON bio_data (num_patient, date_preleve);
+CREATE INDEX "bio_data|num_consult" ON bio_data (num_consult);
+
+CREATE TABLE BioLigneExamen (num INTEGER PRIMARY KEY AUTOINCREMENT, id_exam LONG, num_var LONG, valeur VARCHAR(255), unite VARCHAR(50));
+CREATE UNIQUE INDEX "BioLigneExamen|num|primary" ON BioLigneExamen (num);
+CREATE INDEX "BioLigneExamen|id_exam" ON BioLigneExamen (id_exam);
+
+CREATE TABLE hprim_data (num LONG NOT NULL, num_patient LONG, num_medecin LONG, date_emis DATETIME, nom VARCHAR(255), fichier VARCHAR(255),
+  contenu LONGTEXT);
+CREATE UNIQUE INDEX "hprim_data|num|primary" ON hprim_data (num);
+-- Custom table properties the record layer reads (basbase*.vb, bascombo.vb, frmdefvar1.vb): no demo zone
+-- (sep_demo = 0), writable and deletable; nom = the table's label, base = the database it lives in.
+CREATE TABLE MSysDaoProperties (nom_table VARCHAR(64) NOT NULL, nom VARCHAR(64) NOT NULL, type SHORT, valeur, PRIMARY KEY (nom_table, nom));
+INSERT INTO MSysDaoProperties VALUES ('patient_data','sep_demo',4,0),('patient_data','max_demo',4,0),('patient_data','rw_demo',1,-1),('patient_data','delete_demo',1,-1),('patient_data','rw',1,-1),('patient_data','delete',1,-1),('patient_data','nom',10,'le patient'),('patient_data','base',10,'basepat');
+INSERT INTO MSysDaoProperties VALUES ('bio_data','sep_demo',4,0),('bio_data','max_demo',4,0),('bio_data','rw_demo',1,-1),('bio_data','delete_demo',1,-1),('bio_data','rw',1,-1),('bio_data','delete',1,-1),('bio_data','nom',10,'la biologie'),('bio_data','base',10,'basepat');
+INSERT INTO MSysDaoProperties VALUES ('hprim_data','sep_demo',4,0),('hprim_data','max_demo',4,0),('hprim_data','rw_demo',1,-1),('hprim_data','delete_demo',1,-1),('hprim_data','rw',1,-1),('hprim_data','delete',1,-1),('hprim_data','nom',10,'le message HPRIM'),('hprim_data','base',10,'basepat');
