@@ -653,11 +653,5 @@ Public Module structures_publiques_cartevitale
 
 #End Region
 
-    ''' <summary>
-    ''' Ansi marshals the reader name as a narrow-character string. The ByRef String lets the DLL
-    ''' hand back a new string. The three ByRef Integers receive the counter, presence state and
-    ''' voltage state. NumCoupleur goes by value as a 16-bit Short.
-    ''' </summary>
-    Public Declare Ansi Function LireCompteurCarte Lib "lcc.DLL" (ByRef NomRessourceLecteur As String, ByVal NumCoupleur As Short, ByRef pValueCompteur As Integer, ByRef pEtatPresence As Integer, ByRef pEtatTension As Integer) As Integer
 
 End Module

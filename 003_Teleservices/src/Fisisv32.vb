@@ -44,20 +44,10 @@ Public Module Fisisv32
     Declare Function FISISV_DATABLOC_ChargerBufferSSV Lib "FISISV32.DLL" (ByVal pbuf As String) As Integer
 
 '------------------ FONCTIONS : Fichier Outils -------------
-    '       FISISV_ZLIB_Get_Taille_Decompressee_buffer_GZIP
-    Declare Function FISISV_ZLIB_Get_Taille_Decompressee_buffer_GZIP Lib "FISISV32.DLL" (ByVal source() As Byte, ByVal sourceLen As Integer) As Integer
 
-    '       FISISV_ZLIB_Decompresser_buffer_GZIP
-    Declare Function FISISV_ZLIB_Decompresser_buffer_GZIP Lib "FISISV32.DLL" (ByVal dest() As Byte, ByRef destLen As Integer, ByVal source() As Byte, ByVal sourceLen As Integer) As Integer
 
-    '       FISISV_ZLIB_Compresser_buffer_GZIP
-    Declare Function FISISV_ZLIB_Compresser_buffer_GZIP Lib "FISISV32.DLL" (ByVal dest() As Byte, ByRef destLen As Integer, ByVal source() As Byte, ByVal sourceLen As Integer) As Integer
 
-    '       FISISV_ZLIB_Compresser_buffer_GZIP_Name
-    Declare Function FISISV_ZLIB_Compresser_buffer_GZIP_Name Lib "FISISV32.DLL" (ByVal dest() As Byte, ByRef destLen As Integer, ByVal source() As Byte, ByVal sourceLen As Integer, ByVal pName As String) As Integer
 
-    '       FISISV_ZLIB_Compresser_GZIP
-    Declare Sub FISISV_ZLIB_Compresser_GZIP Lib "FISISV32.DLL" (ByVal pFile As String, ByVal outFile As String)
 
     '       FISISV_ZLIB_Decompresser_GZIP
     Declare Function FISISV_ZLIB_Decompresser_GZIP Lib "FISISV32.DLL" (ByVal pZipFile As String) As Long
@@ -220,8 +210,6 @@ Public Module Fisisv32
     '       FISISV_RecupStruct
     Declare Function FISISV_RecupStruct Lib "FISISV32.DLL" (ByVal iIndex As Integer, ByVal pbuf As String, ByVal lbuf As Integer) As Integer
 '------------------ FONCTIONS : Fichier PorteMonnaieElectronique -------------
-    '       FISISV_LireCartePS
-    Declare Function FISISV_LireCartePS Lib "FISISV32.DLL" (ByVal pLecteurCPS As String, ByVal pLecteurVIT As String, ByVal pCodePorteur As String) As Integer
     '       FISISV_CommencerFSE
     Declare Function FISISV_CommencerFSE Lib "FISISV32.DLL" () As Integer
     '       FISISV_CompleterFSE

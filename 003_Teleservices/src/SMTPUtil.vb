@@ -73,7 +73,7 @@ Module SMTPUtil
 
     Public Function CompressZLIB_FisiSV32_fichier(ByVal data() As Byte) As Byte()
         StreamUtil.exporterDataDansFichier(data, "fichier.tmp")
-        Fisisv32.FISISV_ZLIB_Compresser_GZIP("fichier.tmp", "fichierF32Fic.zip")
+        FISISV_ZLIB_Compresser_GZIP("fichier.tmp", "fichierF32Fic.zip")
         Dim f As New FileStream("fichierF32Fic.zip", FileMode.Open)
         Dim res() As Byte = StreamUtil.getBytesFromStream(f)
         f.Close()
@@ -87,9 +87,9 @@ Module SMTPUtil
     Public Function DecompressZLIB_FisiSV32_data(ByVal data() As Byte) As Byte()
 
         Dim retour As Integer
-        Dim taille As Integer = Fisisv32.FISISV_ZLIB_Get_Taille_Decompressee_buffer_GZIP(data, data.Length) + 1
+        Dim taille As Integer = FISISV_ZLIB_Get_Taille_Decompressee_buffer_GZIP(data, data.Length) + 1
         Dim b(taille) As Byte
-        retour = Fisisv32.FISISV_ZLIB_Decompresser_buffer_GZIP(b, taille, data, data.Length)
+        retour = FISISV_ZLIB_Decompresser_buffer_GZIP(b, taille, data, data.Length)
         Return b
 
     End Function
@@ -97,7 +97,7 @@ Module SMTPUtil
     Public Function CompressZLIB_FisiSV32_data_nom(ByVal data() As Byte, ByVal nom As String) As Byte()
         Dim taille As Integer = data.Length * 1.1 + 50
         Dim b(taille) As Byte
-        Fisisv32.FISISV_ZLIB_Compresser_buffer_GZIP_Name(b, taille, data, data.Length, nom)
+        FISISV_ZLIB_Compresser_buffer_GZIP_Name(b, taille, data, data.Length, nom)
         ReDim Preserve b(0 To taille - 1)
         Return b
     End Function

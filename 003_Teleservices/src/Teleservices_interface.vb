@@ -16,4 +16,39 @@ Public Interface Teleservices_interface
 
     Function getSesam32() As DAO.Database
 
+    Sub fermerApplication()
+    Sub ajouteLogApplication(message As String)
+    Sub afficherPopUp(message As String, Optional type As popupErreurType = popupErreurType.information)
+    Function getIdentifiantPatientCourant() As Integer
+    Function getInfosPatientCourant() As structures_publiques_cartevitale.donnpatass
+    Function getRecordsetPatientCourant() As DAO.Recordset
+    Function getMessageRecu(numMess As Integer) As messageRecuCommun
+    Function trtNIRChange(nir As String) As String
+    Function appliquerLigneNGAP(ligne As String) As Boolean
+    Function getSerialNumber() As String
+    Function GetLibelleSpecialite(codespecia As Integer) As String
+    Function getListePraticiens() As List(Of infoPraticien)
+    Function getInfosPraticienCourant() As infoPraticien
+    Function getInfosPatientBaseIdent(identPatient As Integer) As structures_publiques_cartevitale.donnpatass
+    Function getInfosPraticien(idPraticien As String) As infoPraticien
+
 End Interface
+
+''' <summary>
+''' Severity of a message shown through afficherPopUp.
+''' </summary>
+Public Enum popupErreurType
+    information
+End Enum
+
+''' <summary>
+''' A message received by the host, handed to the library by getMessageRecu.
+''' </summary>
+Public Class messageRecuCommun
+End Class
+
+''' <summary>
+''' A practitioner of the host, handed to the library by getListePraticiens and getInfosPraticien*.
+''' </summary>
+Public Class infoPraticien
+End Class

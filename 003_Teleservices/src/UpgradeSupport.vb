@@ -1,6 +1,6 @@
-Friend Module UpgradeSupport
+Public Module UpgradeSupport
 	''' <summary>
 	''' One shared DAO engine, created when the module is first used.
 	''' </summary>
-	Friend DAODBEngine_definst As New DAO.DBEngine
+	Public DAODBEngine_definst As New DAO.DBEngine
 End Module

@@ -29,7 +29,7 @@ Public Module fonctionsCommunes
     ''' Maps codes 192 to 255 onto plain letters and leaves codes up to 191 unchanged. Example:
     ''' "Éléa" gives "Elea".
     ''' </summary>
-    Public Function EffaceAccent(ByVal s As String) As String
+    Friend Function EffaceAccent(ByVal s As String) As String
         Dim i As Short
         Dim CodeCar As Short
         Dim Res As String
@@ -171,7 +171,7 @@ Public Module fonctionsCommunes
             Return CInt(champbdd.value)
         End If
     End Function
-    Public Function videsinull(ByVal entree As Object) As String
+    Friend Function videsinull(ByVal entree As Object) As String
         If TypeOf (entree) Is String _
 Or TypeOf (entree) Is Short _
 Or TypeOf (entree) Is Date _
@@ -192,6 +192,12 @@ Or TypeOf (entree) Is Byte Then
         Else
             Return CStr(entree.value)
         End If
+    End Function
+    ''' <summary>
+    ''' True for the ini value 1 of an on/off setting.
+    ''' </summary>
+    Friend Function truesiun(ByVal valeur As Integer) As Boolean
+        Return valeur = 1
     End Function
     Public Function videsinothing(ByVal entree As String) As String
         If IsNothing(entree) Then

@@ -8,7 +8,7 @@ Imports DMPLibrary.Tools.CDAReader
 Imports DMPLibrary.Tools
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
-Module mVSM
+Public Module mVSM
     '-----------------------------------------------------------------------------
     Function getRequetePatientIxranix(ByRef cda As DMPLibrary.Tools.CDAReader.CDAFile) As String
         '
@@ -35,7 +35,7 @@ Module mVSM
     End Function
 
     '-----------------------------------------------------------------------------
-    Function creerStructureDonneesVSM_IxraNix(ByVal identPatient As Integer, mydb As DAO.DataBase, ByVal dbOptions) As CDAReader.clPathologies
+    Function creerStructureDonneesVSM_IxraNix(ByVal identPatient As Integer, mydb As DAO.DataBase, ByVal dbOptions As Object) As CDAReader.clPathologies
         '
         creerStructureDonneesVSM_IxraNix = New DMPLibrary.Tools.CDAReader.clPathologies
         ' Every list is created up front so a patient with no data yields empty lists rather than
@@ -208,5 +208,33 @@ Module mVSM
         mrtPatient = Nothing
     End Function
 
+    '-----------------------------------------------------------------------------
+    ''' <summary>
+    ''' Keeps the description of the CDA document (creerContenuDeCDA) for the patient table_pat
+    ''' stands on, in table BASE_IP_BLOB (num_patient, uuid, contenu, date_integration) of the
+    ''' first base open in BaseUtil.zzzWork that holds it; a document already kept is left alone.
+    ''' Nothing is written when no open base holds the table.
+    ''' </summary>
+    Sub integrerMetaDonneesCDAPatient_Teltarex(ByVal cda As DMPLibrary.Tools.CDAReader.CDAFile, ByVal table_pat As Recordset)
+        Dim uuid As String = cda.idCDARoot & "." & cda.idCDAExtension
+        For i As Integer = 0 To BaseUtil.zzzWork.Databases.Count - 1
+            Dim db As Database = BaseUtil.zzzWork.Databases(i)
+            If BaseUtil.TestPresenceTable(db, "BASE_IP_BLOB") Then
+                Dim requete As QueryDef = db.CreateQueryDef("", "PARAMETERS pUuid Text ( 255 ); select * from BASE_IP_BLOB where uuid = pUuid")
+                requete.Parameters("pUuid").Value = uuid
+                Dim rs As Recordset = requete.OpenRecordset(RecordsetTypeEnum.dbOpenDynaset)
+                If rs.EOF Then
+                    rs.AddNew()
+                    rs.Fields("num_patient").Value = table_pat.Fields("num").Value
+                    rs.Fields("uuid").Value = uuid
+                    rs.Fields("contenu").Value = accesMSSante.creerContenuDeCDA(cda)
+                    rs.Fields("date_integration").Value = Now
+                    rs.Update()
+                End If
+                rs.Close()
+                Exit Sub
+            End If
+        Next
+    End Sub
 
 End Module

@@ -60,7 +60,7 @@ Namespace ePrescriptionService
         ''' Builds the request from its four parts and returns only ARCREEREPRESCR. To read any
         ''' other member of the response, use the overload that takes the request object.
         ''' </summary>
-        Public Function creerEPrescription(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_CREEREPRESCR As Teleservices.ePrescriptionService.SE_CREEREPRESCR_SE_CREEREPRESCR) As Teleservices.ePrescriptionService.ARCREEREPRESCR_SE_ARCREEREPRESCR()
+        Public Function creerEPrescription(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_CREEREPRESCR As Teleservices.ePrescriptionService.SE_CREEREPRESCR_SE_CREEREPRESCR) As Teleservices.ePrescriptionService.ARCREEREPRESCR_SE_ARCREEREPRESCR()
             Dim inValue As Teleservices.ePrescriptionService.creerEPrescriptionRequest = New Teleservices.ePrescriptionService.creerEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
@@ -81,7 +81,7 @@ Namespace ePrescriptionService
         ''' Unlike the synchronous form, this returns the whole response, and the caller reads
         ''' ARCREEREPRESCR from the task result.
         ''' </summary>
-        Public Function creerEPrescriptionAsync(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_CREEREPRESCR As Teleservices.ePrescriptionService.SE_CREEREPRESCR_SE_CREEREPRESCR) As System.Threading.Tasks.Task(Of Teleservices.ePrescriptionService.creerEPrescriptionResponse)
+        Public Function creerEPrescriptionAsync(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_CREEREPRESCR As Teleservices.ePrescriptionService.SE_CREEREPRESCR_SE_CREEREPRESCR) As System.Threading.Tasks.Task(Of Teleservices.ePrescriptionService.creerEPrescriptionResponse)
             Dim inValue As Teleservices.ePrescriptionService.creerEPrescriptionRequest = New Teleservices.ePrescriptionService.creerEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
@@ -99,7 +99,7 @@ Namespace ePrescriptionService
         ''' Returns only AREXECEPRESCR from the response. The request-object overload gives access
         ''' to the rest.
         ''' </summary>
-        Public Function executerEPrescription(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_EXECEPRESCR As Teleservices.ePrescriptionService.SE_EXECEPRESCR_SE_EXECEPRESCR) As Teleservices.ePrescriptionService.AREXECEPRESCR()
+        Public Function executerEPrescription(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_EXECEPRESCR As Teleservices.ePrescriptionService.SE_EXECEPRESCR_SE_EXECEPRESCR) As Teleservices.ePrescriptionService.AREXECEPRESCR()
             Dim inValue As Teleservices.ePrescriptionService.executerEPrescriptionRequest = New Teleservices.ePrescriptionService.executerEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
@@ -117,7 +117,7 @@ Namespace ePrescriptionService
         ''' <summary>
         ''' Returns the whole response, not only AREXECEPRESCR as the synchronous form does.
         ''' </summary>
-        Public Function executerEPrescriptionAsync(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_EXECEPRESCR As Teleservices.ePrescriptionService.SE_EXECEPRESCR_SE_EXECEPRESCR) As System.Threading.Tasks.Task(Of Teleservices.ePrescriptionService.executerEPrescriptionResponse)
+        Public Function executerEPrescriptionAsync(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_EXECEPRESCR As Teleservices.ePrescriptionService.SE_EXECEPRESCR_SE_EXECEPRESCR) As System.Threading.Tasks.Task(Of Teleservices.ePrescriptionService.executerEPrescriptionResponse)
             Dim inValue As Teleservices.ePrescriptionService.executerEPrescriptionRequest = New Teleservices.ePrescriptionService.executerEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
@@ -136,7 +136,7 @@ Namespace ePrescriptionService
         ''' through the ByRef parameters, which are assigned only after the call returns. If the
         ''' call throws, the caller's variables keep whatever they held before.
         ''' </summary>
-        Public Function consulterEPrescription(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_CONSEPRESCR As Teleservices.ePrescriptionService.SE_CONSEPRESCR_SE_CONSEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOPRESCRIPTION As Teleservices.ePrescriptionService.INFOPRESCRIPTION_SE_ARCONSEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOMODIFICATION() As Teleservices.ePrescriptionService.INFOMODIFICATION_SE_ARCONSEPRESCR_INF_MODIF, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOEXECUTION() As Teleservices.ePrescriptionService.INFOEXECUTION_SE_ARCONSEPRESCR_INF_EXEC, <System.Runtime.InteropServices.OutAttribute()> ByRef ERREUR() As Teleservices.ePrescriptionService.ERREUR_SE_ARCONSEPRESCR) As Date
+        Public Function consulterEPrescription(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_CONSEPRESCR As Teleservices.ePrescriptionService.SE_CONSEPRESCR_SE_CONSEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOPRESCRIPTION As Teleservices.ePrescriptionService.INFOPRESCRIPTION_SE_ARCONSEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOMODIFICATION() As Teleservices.ePrescriptionService.INFOMODIFICATION_SE_ARCONSEPRESCR_INF_MODIF, <System.Runtime.InteropServices.OutAttribute()> ByRef INFOEXECUTION() As Teleservices.ePrescriptionService.INFOEXECUTION_SE_ARCONSEPRESCR_INF_EXEC, <System.Runtime.InteropServices.OutAttribute()> ByRef ERREUR() As Teleservices.ePrescriptionService.ERREUR_SE_ARCONSEPRESCR) As Date
             Dim inValue As Teleservices.ePrescriptionService.consulterEPrescriptionRequest = New Teleservices.ePrescriptionService.consulterEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
@@ -171,7 +171,7 @@ Namespace ePrescriptionService
         ''' come back through ByRef. If the call throws, neither is assigned, and the caller's
         ''' previous values remain.
         ''' </summary>
-        Public Function rechercherEPrescription(ByVal Security As Teleservices.ePrescriptionService.SecurityHeaderType, ByVal ContexteLPS As Teleservices.ePrescriptionService.ContexteLPS, ByVal MessageID As Teleservices.ePrescriptionService.AttributedURIType, ByVal SE_RECHEPRESCR As Teleservices.ePrescriptionService.SE_RECHEPRESCR_SE_RECHEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef ERREUR() As Teleservices.ePrescriptionService.ERREUR_SE_ARRECHEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef ARRECHEPRESCR() As Teleservices.ePrescriptionService.ARRECHEPRESCR) As Date
+        Public Function rechercherEPrescription(ByVal Security As Global.Teleservices.SecurityHeaderType, ByVal ContexteLPS As Global.Teleservices.ContexteLPS, ByVal MessageID As Global.Teleservices.AttributedURIType, ByVal SE_RECHEPRESCR As Teleservices.ePrescriptionService.SE_RECHEPRESCR_SE_RECHEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef ERREUR() As Teleservices.ePrescriptionService.ERREUR_SE_ARRECHEPRESCR, <System.Runtime.InteropServices.OutAttribute()> ByRef ARRECHEPRESCR() As Teleservices.ePrescriptionService.ARRECHEPRESCR) As Date
             Dim inValue As Teleservices.ePrescriptionService.rechercherEPrescriptionRequest = New Teleservices.ePrescriptionService.rechercherEPrescriptionRequest()
             inValue.Security = Security
             inValue.ContexteLPS = ContexteLPS
