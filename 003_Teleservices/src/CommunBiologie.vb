@@ -146,8 +146,9 @@ Public Module CommunBiologie
     End Sub
 
     ''' <summary>
-    ''' Writes the fields of exam n_data (up to nbMax of them) as lines of BioLigneExamen in db,
-    ''' in place of the exam's former lines. Nothing is written when db has no such table.
+    ''' Writes the filled fields of exam n_data (up to nbMax of them) as lines of BioLigneExamen in
+    ''' db (the bio_base variable, its value and unit), in place of the exam's former lines.
+    ''' Nothing is written when db has no such table.
     ''' </summary>
     Public Sub sauvegardeBiologie(ByRef db As Database, ByRef ts As List(Of type_biologie), ByVal nbMax As Integer, ByVal n_data As Integer)
         If Not BaseUtil.TestPresenceTable(db, "BioLigneExamen") Then Exit Sub
@@ -167,11 +168,7 @@ Public Module CommunBiologie
                 Dim unite As uneUniteVariable = ts(i).variable.uniteVariable.Item(ts(i).indexParcoursLie)
                 lignes.AddNew()
                 lignes.Fields("id_exam").Value = n_data
-                lignes.Fields("num_ligne").Value = i
-                lignes.Fields("id_ex_type").Value = ts(i).IdExType
-                lignes.Fields("couleur").Value = ts(i).couleur
-                lignes.Fields("i_index").Value = ts(i).iIndex
-                lignes.Fields("code").Value = videsinothing(ts(i).variable.codeVariable)
+                lignes.Fields("num_var").Value = ts(i).IdExType
                 lignes.Fields("valeur").Value = videsinothing(unite.valeurVariable)
                 lignes.Fields("unite").Value = videsinothing(unite.uniteVariable)
                 lignes.Update()
