@@ -96,8 +96,8 @@ namespace DMPLibrary.ServicesDMP
                     serializer.Serialize(writer, response);
                 }
 
-                // Only two statuses are handled explicitly. Any other status, including a success
-                // status, returns false and shows no message.
+                // Two statuses are shown in a message. A success status returns true, any other
+                // status false, with no message.
                 if (response.status == "DMPPatientNotFound")
                 {
                     MessageBox.Show(response.context);
@@ -112,7 +112,7 @@ namespace DMPLibrary.ServicesDMP
                 }
                 else
                 {
-                    return false;
+                    return response.status == "DMPOk";
                 }
             }
             catch(Exception e)
