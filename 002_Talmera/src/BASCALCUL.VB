@@ -34,7 +34,7 @@ Module BasCalcul
 		On Error GoTo NumeroSemaine_err
 		
         NumeroSemaine = 0
-        debut = DateSerial(Year(CDate(Datecomplete)), Month(CDate(Datecomplete)), Day(CDate(Datecomplete))).ToOADate - _
+        debut = DateSerial(Year(CDate(Datecomplete)), Month(CDate(Datecomplete)), DateAndTime.Day(CDate(Datecomplete))).ToOADate - _
         DateSerial(Year(CDate(Datecomplete)), 1, 1).ToOADate
         NumeroSemaine = ((debut + Weekday(DateSerial(Year(CDate(Datecomplete)), 1, 1))) - 2) \ 7 + 1
         debut = (DateSerial(Year(DateTime.FromOADate(CDate(Datecomplete).ToOADate - (Weekday(DateTime.FromOADate(CDate(Datecomplete).ToOADate - 1)) - 4))), 1, 3).ToOADate)

@@ -71,8 +71,8 @@ Partial Module BBasFrmOrdonnance
         ' existing factor must agree with k, or with 1 / k in the mirrored cell, before it is
         ' overwritten.
         If FlgDev Then
-            IU1 = LectureUniteParNum(Medicament.k(i1, 0))
-            IU2 = LectureUniteParNum(Medicament.k(i2, 0))
+            IU1 = vidal.interface_vidal.LectureUniteParNum(Medicament.k(i1, 0))
+            IU2 = vidal.interface_vidal.LectureUniteParNum(Medicament.k(i2, 0))
             If Medicament.k(i1, i1) <> 1 And Medicament.k(i1, i1) <> 0 Then StopDev("Medicament = " & Medicament.LibelleMed & "  Controle K (.k(i1, i1) <> 1)" & " i1=" & i1 & "  i2=" & i2 & "  k=" & k)
             If Medicament.k(i2, i2) <> 1 And Medicament.k(i2, i2) <> 0 Then StopDev("Medicament = " & Medicament.LibelleMed & "  Controle K (.k(i2, i2) <> 1)" & " i1=" & i1 & "  i2=" & i2 & "  k=" & k)
             If Medicament.k(i1, i2) <> 0 And zzzControleEgal(Medicament.k(i1, i2), k) = False Then StopDev("Medicament = " & Medicament.LibelleMed & "  Controle K (.k(i1, i2) <> k)" & " i1=" & i1 & "  i2=" & i2 & "  k=" & k)
@@ -155,7 +155,7 @@ Partial Module BBasFrmOrdonnance
         zzzInitUnitePoso(Medicament.LibelleDosage, Medicament)
         zzzInitUnitePoso(Medicament.LibellePublicMed, Medicament)
         zzzInitUnitePoso(Medicament.LibelleMed, Medicament)
-        If TestK(Medicament) = False Then zzzCalculUniteContenu(Medicament)
+        If TestK(Medicament) = False Then vidal.interface_vidal.zzzCalculUniteContenu(Medicament)
     End Sub
 
     ''' <summary>
@@ -205,7 +205,7 @@ Partial Module BBasFrmOrdonnance
         DecompUnite(sUniteSemp, uniteSemp)
         ' Only a valid parse is replaced by the stored unit with the same number, so the caller
         ' gets the stored fields.
-        If uniteSemp.FlgValide Then uniteSemp = LectureUniteParNum(uniteSemp.NumUnite)
+        If uniteSemp.FlgValide Then uniteSemp = vidal.interface_vidal.LectureUniteParNum(uniteSemp.NumUnite)
     End Sub
 
     Public Sub ModificationBaseVariablesPhysio()
@@ -314,7 +314,7 @@ Partial Module BBasFrmOrdonnance
                     For i = 0 To Medicament.NbClasseAllergieMed - 1
                         If Medicament.ClasseAllergieMed(i).NiveauClasse = NiveauPat And
                            patient.ClasseAllergiePatient(k).NiveauClasse = NiveauMed Then
-                            If CompareClasseAllergie(patient.ClasseAllergiePatient(k) _
+                            If vidal.interface_vidal.CompareClasseAllergie(patient.ClasseAllergiePatient(k) _
                                             .NumClasse, Medicament.ClasseAllergieMed(i).NumClasse) Then
                                 CalculInteractionAllergie = CalculInteractionAllergie + 1
                                 libelle = libelle & Medicament.LibelleTraitement & "   <=>   " & patient.ClasseAllergiePatient(k) _
@@ -341,7 +341,7 @@ Partial Module BBasFrmOrdonnance
                     For i = 0 To Medicament.NbSubstanceAllergieMed - 1
                         If Medicament.SubstanceAllergieMed(i).NiveauClasse = NiveauPat And
                            patient.SubstanceAllergiePatient(k).NiveauClasse = NiveauMed Then
-                            If CompareSubstance(patient.SubstanceAllergiePatient(k) _
+                            If vidal.interface_vidal.CompareSubstance(patient.SubstanceAllergiePatient(k) _
                                         .CodeClasse, Medicament.SubstanceAllergieMed(i).CodeClasse) Then
                                 CalculInteractionAllergie = CalculInteractionAllergie + 1
                                 libelle = libelle & Medicament.LibelleTraitement & "   <=>   " & patient.SubstanceAllergiePatient(k) _
@@ -406,7 +406,7 @@ Partial Module BBasFrmOrdonnance
             ReDim Preserve SubstanceAllergie(NbSubstanceAllergie)
             With SubstanceAllergie(NbSubstanceAllergie)
                 .CodeClasse = CodeSubstance
-                .LibelleClasse = getLibelleSubstance(CodeSubstance, False)
+                .LibelleClasse = vidal.interface_vidal.getLibelleSubstance(CodeSubstance, False)
                 .DefinitionClasse = DefinitionClasse
                 .NiveauClasse = NiveauClasse
             End With

@@ -44,31 +44,11 @@ Module BasFichier
         a = LocalFileTimeToFileTime(FileTime1, CVDateFileTime)
 
     End Function
-    Public Declare Function SystemTimeToFileTime Lib "kernel32" (ByRef lpSystemTime As SYSTEMTIME,
-                            ByRef lpFileTime As FileTime) As Integer
-    Public Declare Function LocalFileTimeToFileTime Lib "kernel32" (ByRef lpLocalFileTime As FileTime,
-                            ByRef lpFileTime As FileTime) As Integer
-    Public Declare Function SetFileTime Lib "kernel32" (
-                            ByVal hFile As Integer,
-                            ByRef lpcreation As FileTime,
-                            ByRef lpLecture As FileTime,
-                            ByRef lpLastWriteTime As FileTime) As Integer
 
     Private Const FILE_SHARE_READ As Integer = 1
     Private Const FILE_SHARE_WRITE As Integer = 2
     Private Const OPEN_EXISTING As Short = 3
     Private Const GENERIC_WRITE As Integer = &H40000000
-
-    Public Declare Function CreateFile Lib "kernel32" Alias "CreateFileA" (ByVal lpFileName As String,
-                ByVal dwDesiredAccess As Integer,
-                ByVal dwShareMode As Integer,
-                ByVal lpSecurityAttributes As Integer,
-                ByVal dwCreationDisposition As Integer,
-                ByVal dwFlagsAndAttributes As Integer,
-                ByVal hTemplateFile As Integer) As Integer
-
-    Public Declare Function CloseHandle Lib "kernel32" (
-                ByVal hObject As Integer) As Integer
 
     ''' <summary>
     ''' One FileSystemObject is shared by every routine of the module.

@@ -92,7 +92,7 @@ Error_Renamed:
         Select Case Microsoft.VisualBasic.VarType(s)
             ' Each Short gives two bytes, PoidsFortInteger first; each byte is padded to two hex
             ' digits and followed by a space.
-            Case vbArray + vbShort
+            Case vbArray + VariantType.Short
                 NbCar = UBound(s)
                 I = 0
                 Do While I <= NbCar
@@ -121,7 +121,7 @@ Error_Renamed:
         End Select
         Select Case VarType(s)
             ' Scalars are cut to 16 bits before display; other types show a message and return "".
-            Case vbShort
+            Case VariantType.Short
                 I = s
             Case vbInteger
                 I = PoidsFaibleLong(s)

@@ -3,8 +3,6 @@ Option Strict Off
 Option Explicit On
 
 Partial Module BasSysteme
-    Public Const Vert As Integer = &HFF00 'Valeur de la couleur VERT                                        '#FF00
-    Public Const OrangeFonce As Integer = &H40C0 'Valeur de la couleur Orange F                                  '#40C0
 
     '----------------------------------------------------------------------------------
     ' Ajout d'une nouvelle valeur a un tableau de type variant

@@ -4,8 +4,6 @@ Option Explicit On
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Partial Module BasSysteme
 
-    Public Const Vert As Integer = &HFF00
-    Public Const OrangeFonce As Integer = &H40C0
 
     Public Sub TriSelection(ByRef t As Object, ByRef n As Integer)
 
@@ -678,7 +676,7 @@ Partial Module BasSysteme
 
             ' Timer counts seconds since midnight, and Timer * 1000 Mod 1000 gives the
             ' milliseconds appended after Now.
-            Print(n, Now & ":" & VB6.Format(Timer * 1000 Mod 1000, "000") & "   -   " & s)
+            Print(n, Now & ":" & VB6.Format(DateAndTime.Timer * 1000 Mod 1000, "000") & "   -   " & s)
 
             FileClose(n)
 

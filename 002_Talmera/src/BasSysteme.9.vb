@@ -17,7 +17,6 @@ Partial Module BasSysteme
 
     'Variables de travail concernant le temps
 
-    Public Const WM_ENABLE As Integer = 10
 
     Private ac As Decimal
 
@@ -122,8 +121,6 @@ erreur:
 
     'Frequence de la clock de travail
     '********************************
-    Public Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef lpPerformanceCount As Long) As Integer
-    Public Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef lpFrequency As Long) As Integer
 
     Public Sub MajTMessage(Optional ByVal TMessage As Object = Nothing, Optional ByVal message As String = "")
         ' The journal entry is written even when no control is given.

@@ -414,7 +414,6 @@ Partial Module BasSysteme
     ''' lpString must be allocated with cch characters, where cch includes the null. The return
     ''' value is the text length copied.
     ''' </summary>
-    Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
     ''' <summary>
     ''' Windows keeps a display counter, and the cursor shows while it is 0 or more. Every call with
     ''' 0 must be matched by one with a non-zero value.
@@ -425,8 +424,6 @@ Partial Module BasSysteme
     ''' Counts are 64-bit. Seconds = (end - start) / frequency; for example, 30,000,000 ticks at
     ''' 10,000,000 per second is 3 s.
     ''' </summary>
-    Public Declare Function QueryPerformanceCounter Lib "kernel32" (ByRef lpPerformanceCount As Long) As Integer
-    Public Declare Function QueryPerformanceFrequency Lib "kernel32" (ByRef lpFrequency As Long) As Integer
     ''' <summary>
     ''' A result above 32 means success. A value of 32 or less is an error code, such as SE_ERR_FNF
     ''' or SE_ERR_NOASSOC.
@@ -464,7 +461,6 @@ Partial Module BasSysteme
     Public Declare Function SetCapture Lib "user32.dll" (ByVal hwnd As Integer) As Integer
     Public Declare Function GetCapture Lib "user32.dll" () As Integer
     Public Declare Function ReleaseCapture Lib "user32.dll" () As Integer
-    Public Declare Function SetWindowPos Lib "user32.dll" (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal x As Integer, ByVal y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Function GetCursorPos Lib "user32.dll" (ByRef lpPoint As POINTAPI) As Integer
     Public Declare Function WindowFromPoint Lib "user32.dll" (ByVal xPoint As Integer, ByVal yPoint As Integer) As Integer
     ''' <summary>
@@ -490,7 +486,6 @@ Partial Module BasSysteme
     ''' for Caps Lock.
     ''' </summary>
     Public Declare Function GetKeyState Lib "user32.dll" (ByVal nVirtKey As Integer) As Short
-    Public Declare Function ShowWindow Lib "user32.dll" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
     Public Declare Function RemoveMenu Lib "user32.dll" (ByVal hMenu As Integer, ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Function GetKeyboardState Lib "user32.dll" (ByRef pbKeyState As String) As Integer
     ''' <summary>
@@ -514,7 +509,6 @@ Partial Module BasSysteme
 
 
     Private Declare Sub keybd_event Lib "user32.dll" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
-    Private Declare Function GetDesktopWindow Lib "user32" () As Integer
     ''' <summary>
     ''' Every DC obtained here must be released with ReleaseDC.
     ''' </summary>
@@ -902,7 +896,6 @@ Partial Module BasSysteme
     ''' Reads from win.ini. The Private variants take an explicit file; a name without a path is
     ''' looked up in the Windows directory.
     ''' </summary>
-    Public Declare Function GetProfileString Lib "kernel32.dll" Alias "GetProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
     Public Declare Function WriteProfileString Lib "kernel32.dll" Alias "WriteProfileStringA" (ByVal lpszSection As String, ByVal lpszKeyName As String, ByVal lpszString As String) As Integer
     Public Declare Function GetProfileSection Lib "kernel32.dll" Alias "GetProfileSectionA" (ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer) As Integer
     Public Declare Function WriteProfileSection Lib "kernel32.dll" Alias "WriteProfileSectionA" (ByVal lpAppName As String, ByVal lpString As String) As Integer
@@ -911,16 +904,13 @@ Partial Module BasSysteme
     ''' return value is the number of characters copied, without the null. When the value is
     ''' truncated, it returns nSize - 1.
     ''' </summary>
-    Public Declare Function GetPrivateProfileString Lib "kernel32.dll" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' Creates the file and the section if they are missing. Passing Nothing as lpString deletes
     ''' the key, and Nothing as lpKeyName deletes the whole section.
     ''' </summary>
-    Public Declare Function WritePrivateProfileString Lib "kernel32.dll" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' Returns nDefault when the key is missing.
     ''' </summary>
-    Public Declare Function GetPrivateProfileInt Lib "kernel32.dll" Alias "GetPrivateProfileIntA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' The result holds key=value entries separated by null characters and ends with two nulls.
     ''' </summary>
@@ -986,7 +976,6 @@ Partial Module BasSysteme
     ''' <summary>
     ''' Returns the length copied. The path has no trailing backslash unless it is a drive root.
     ''' </summary>
-    Public Declare Function GetWindowsDirectory Lib "kernel32.dll" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Public Declare Function GetVolumeInformation Lib "kernel32.dll" Alias "GetVolumeInformationA" (ByVal lpRootPathName As String, ByVal lpVolumeNameBuffer As String, ByVal nVolumeNameSize As Integer, ByRef lpVolumeSerialNumber As Integer, ByRef lpMaximumComponentLength As Integer, ByRef lpFileSystemFlags As Integer, ByVal lpFileSystemNameBuffer As String, ByVal nFileSystemNameSize As Integer) As Integer
     Public Declare Function OpenFile Lib "kernel32.dll" (ByVal lpFileName As String, ByRef lpReOpenBuff As OFSTRUCT, ByVal wStyle As Integer) As Integer
     Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
@@ -994,18 +983,14 @@ Partial Module BasSysteme
     Public Declare Function ShellExecuteEx Lib "shell32.dll" Alias "ShellExecuteExA" (ByRef lpExecInfo As SHELLEXECUTEINFO) As Integer
     Public Declare Function WaitForSingleObject Lib "kernel32.dll" (ByVal hHandle As Integer, ByVal dwMilliseconds As Integer) As Integer
     Private Declare Function GetProcessId Lib "kernel32" (ByVal hProcessId As Integer) As Integer
-    Public Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
-    Private Declare Function GetWindow Lib "user32" (ByVal hwnd As Integer, ByVal wCmd As Integer) As Integer
     ''' <summary>
     ''' The return value is the thread id; the process id comes back through lpdwProcessId.
     ''' </summary>
-    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Integer, ByRef lpdwProcessId As Integer) As Integer
     ''' <summary>
     ''' The cbSize field must be set before the call.
     ''' </summary>
     Private Declare Function GetGUIThreadInfo Lib "user32" (ByVal dwthreadid As Integer, ByRef lpguithreadinfo As GUITHREADINFO) As Integer
-    Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
     ''' <summary>
     ''' Returns 0 on failure. A valid handle must be closed with CloseHandle.
     ''' </summary>
@@ -1014,7 +999,6 @@ Partial Module BasSysteme
     ''' <summary>
     ''' nSize is in/out: on entry the buffer size, on return the characters copied without the null.
     ''' </summary>
-    Private Declare Function GetComputerName Lib "kernel32" Alias "GetComputerNameA" (ByVal lpBuffer As String, ByRef nSize As Integer) As Integer
     ''' <summary>
     ''' dwOSVersionInfoSize must be set to the structure size before the call, or it fails.
     ''' </summary>

@@ -40,24 +40,6 @@ Partial Friend Class frmHPRIM2
     ''' </summary>
     Private liste_des_medecins() As String 'Liste des médecins destinataires des résultats issus de HPRIM
     ''' <summary>
-    ''' Value type. Copying an element of liste_des_patients into a local and changing the local
-    ''' leaves the array unchanged. Write through the indexed element to update it.
-    ''' </summary>
-    Structure struct_pat
-        Dim nom As String 'nom patient
-        Dim prenom As String 'prenom patient
-        Dim nom_naissance As String 'Nom de naissance du patient (pas utilisé pour BRILALIN)
-        Dim date_naissance As String 'Date de naissance du patient
-        Dim civilite As String 'Civilité du patient
-        Dim NumSS As String 'Numéro SS du patient
-        Dim NumLabo As String 'Numéro patient chez le laboratoire
-        Dim NumAxeC As String 'numéro de sec soc du patient
-        Dim adresse As String 'Adresse du patient
-        Dim CP As String 'CP du patient
-        Dim ville As String 'Ville du patient
-        Dim pays As String 'Pays du patient
-    End Structure
-    ''' <summary>
     ''' Declared without bounds, so the array is Nothing until a ReDim. Code that reads it before
     ''' any ReDim must test for Nothing first.
     ''' </summary>

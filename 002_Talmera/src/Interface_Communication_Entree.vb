@@ -12,7 +12,7 @@ Public Class Interface_Communication_Entree
     End Sub
 
     Public Sub showParam() Implements Communication_Interface.showParam
-        Throw New NotImplementedException
+        frmParametres.Show()
     End Sub
 
     Public Sub addLog(chaine As String) Implements Communication_Interface.addLog

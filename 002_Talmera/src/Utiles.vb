@@ -4,7 +4,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Module modSortListView
 
-Private Declare Function LockWindowUpdate Lib "user32" (ByVal hwndLock As Integer) As Integer
 Enum ListDataType
     ldtString
     ldtNumber

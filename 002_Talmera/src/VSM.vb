@@ -1,5 +1,6 @@
 Imports DMPLibrary.Tools.CDAReader
 Imports DAO
+Imports Teleservices.BaseUtil
 Imports System.Windows.Forms
 Imports Microsoft.VisualBasic.Compatibility
 ''' <summary>
@@ -18,6 +19,16 @@ Public Class VSM
     ''' where the shared summary's rows begin in lALD.
     ''' </summary>
     Public oldPatho As clPathologies
+
+    Public Delegate Function creerStructureDonneesVSM_MethodeType() As clPathologies
+    Public Delegate Sub IntegrerMethodeType(ByRef cda As CDAFile)
+    ''' <summary>
+    ''' The host's routines that read the local record and write a summary into it, handed in by
+    ''' Interface_Communication_Entree. Load and btIntegrer_Click do that same work themselves on
+    ''' the Talmera bases, keeping only the checked rows.
+    ''' </summary>
+    Public creerStructureDonneesVSM_Methode As creerStructureDonneesVSM_MethodeType
+    Public IntegrerMethode As IntegrerMethodeType
 
     ''' <summary>
     ''' Adds each pathology as a checked row in colour bColor, skipping any whose non-empty code is
@@ -840,8 +851,8 @@ Erreur:
                             o.Medicament(0).Posologie.poso(0).Prise(0).NumUniteFrequence = 8
                     End Select
 
-                    o.Medicament(0).Posologie.poso(0).UniteDuree = New TypeUnite
-                    o.Medicament(0).Posologie.poso(0).UniteDuree.libelle = t.periodUnit
+                    o.Medicament(0).Posologie.poso(0).Duree.UniteDuree = New TypeUnite
+                    o.Medicament(0).Posologie.poso(0).Duree.UniteDuree.libelle = t.periodUnit
                     ' The ordonnance is serialised with Chr(2) as separator and compressed, as
                     ' DeCompresseChaine and DecompOrdo expect when reading.
                     rs_1.Fields("texte").Value = CompresseChaine(CompOrdo(o, Chr(2)), FlgCompresseTexteDeDocuData)

@@ -13,7 +13,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     ''' sex) that match the patient for each product of the drug, and builds the warning text
     ''' for them.
     ''' </summary>
-    Public Function CalculInteractionPhysio(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short
+    Public Function CalculInteractionPhysio(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short Implements Vidal_interface.CalculInteractionPhysio
         Dim ProdSuivant, sChamp, sWhere, sOrder As String
         Dim i, j As Short
         Dim FlgEnceinte, FlgAllaitement, Trouve As Boolean
@@ -369,7 +369,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     ''' Checks every prise, poso and the whole posology against each valid recommended posology
     ''' row, and returns the combined bit flags.
     ''' </summary>
-    Public Function CalculInteractionPosologie(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short
+    Public Function CalculInteractionPosologie(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short Implements Vidal_interface.CalculInteractionPosologie
         Dim i, j, ligne As Short
         Dim Chaine_libelle As String = ""
         CalculInteractionPosologie = 0

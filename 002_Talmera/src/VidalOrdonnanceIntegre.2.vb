@@ -402,7 +402,7 @@ End_Renamed:
         rs = Nothing
     End Sub
 
-    Public Function getCim10ParId(ByVal id As Integer) As String
+    Public Function getCim10ParId(ByVal id As Integer) As String Implements Vidal_interface.getCim10ParId
 
         Dim where As String
         Dim Orderby As String = ""
@@ -427,7 +427,7 @@ End_Renamed:
         End If
     End Function
 
-    Public Function getIdParCim10(ByVal cim10 As String) As Integer
+    Public Function getIdParCim10(ByVal cim10 As String) As Integer Implements Vidal_interface.getIdParCim10
 
         Dim where As String
         Dim Orderby As String = ""
@@ -453,7 +453,7 @@ End_Renamed:
     End Function
 
 
-    Public Sub RecherchePathologieParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Int32 = Nothing, Optional ByRef listCountMax As Integer = Nothing)
+    Public Sub RecherchePathologieParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Int32 = Nothing, Optional ByRef listCountMax As Integer = Nothing) Implements Vidal_interface.RecherchePathologieParLibelle
 
         Dim i As Integer
         Dim libelle As String

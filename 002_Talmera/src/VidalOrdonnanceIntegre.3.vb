@@ -4,7 +4,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Friend Class VidalOrdonnanceIntegre
 	Implements Vidal_interface
-	Sub RechercheSubstanceParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0)
+	Sub RechercheSubstanceParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0) Implements Vidal_interface.RechercheSubstanceParLibelle
 		Dim i As Integer
 		Dim k As Integer
 		Dim rs As DAO.Recordset
@@ -44,7 +44,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 		rs = Nothing
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
-	Sub RechercheClasseAtcParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0)
+	Sub RechercheClasseAtcParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0) Implements Vidal_interface.RechercheClasseAtcParLibelle
 		Dim i As Integer
 		Dim k As Integer
 		Dim rs As DAO.Recordset
@@ -78,7 +78,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 	'pour les motifs
-	Sub RechercheMotifParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0)
+	Sub RechercheMotifParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef listCountMax As Integer = 0) Implements Vidal_interface.RechercheMotifParLibelle
 		Dim i As Integer
 		Dim k As Integer
 		Dim rs As DAO.Recordset

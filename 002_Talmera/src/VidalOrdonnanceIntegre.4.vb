@@ -6,7 +6,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Imports Teleservices
 
 Partial Friend Class VidalOrdonnanceIntegre
-    Inherits Vidal_interface
+    Implements Vidal_interface
 
     '---------------------------------------------------------------------------------------
     ' Procedure : MajUvDansMedicament
@@ -19,7 +19,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     'Lecture Données: Medicament: NumMed / TypeBase
     '---------------------------------------------------------------------------------------
     ' ce sub exite en ordo integre
-    Public Function MajUvDansMedicament(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, Optional ByRef IdType As Short = 0) As Boolean
+    Public Function MajUvDansMedicament(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, Optional ByRef IdType As Short = 0) As Boolean Implements Vidal_interface.MajUvDansMedicament
 
         'UPGRADE_WARNING: Array Medicament.k ne se remet pas à l'état 0 si elle est de longueur variable. Cliquez ici pour plus d'informations : ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="3C1E4426-0B80-443E-B943-0627CD55D48B"'
         Dim MedCie As DAO.Recordset, Med As DAO.Recordset, Table As DAO.Recordset

@@ -1,7 +1,7 @@
 Option Compare Text
 
 Partial Friend Class VidalOrdonnanceIntegre
-	Inherits Talmera.Vidal_interface
+	Implements Talmera.Vidal_interface
 
 
     ''' <summary>
@@ -10,7 +10,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     ''' class and UCD price to be recomputed, and &amp;H2 adds generic group, SMR, qualifiers and
     ''' product sections. Returns True on the handled paths and False otherwise.
     ''' </summary>
-    Public Function MajSpecialiteDansMedicament(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, Optional ByRef IdType As Short = 0) As Boolean
+    Public Function MajSpecialiteDansMedicament(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, Optional ByRef IdType As Short = 0) As Boolean Implements Vidal_interface.MajSpecialiteDansMedicament
         Dim i_iBoucleProduit As Short
         ' _i_BoucleClasseInteraction is reused as the outer loop index for posologies, routes,
         ' products, substances, allergy classes, links and SMR rows. Nested loops use

@@ -7,13 +7,13 @@ Imports System.Windows.Forms
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Friend Class VidalOrdonnanceIntegre
-	Inherits Vidal_interface
+	Implements Vidal_interface
 
 	''' <summary>
 	''' Resolves a unit from its symbol in t24.f4. Quotes become spaces and "UI anti-Xa" is searched
 	''' as "UI".
 	''' </summary>
-	Function LectureUniteParSymbole(ByRef LibelleSymbole As String) As BBasFrmOrdonnance.TypeUnite
+	Function LectureUniteParSymbole(ByRef LibelleSymbole As String) As BBasFrmOrdonnance.TypeUnite Implements Vidal_interface.LectureUniteParSymbole
         Dim Unite As BBasFrmOrdonnance.TypeUnite
         Dim rs As Recordset
         Dim Libelle As String
@@ -47,7 +47,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     ''' Resolves a free-text unit label to a full unit through t24, trying names, plurals and
     ''' symbols in turn.
     ''' </summary>
-    Function LectureUniteParLibelle(ByRef LibelleUnite As String) As BBasFrmOrdonnance.TypeUnite
+    Function LectureUniteParLibelle(ByRef LibelleUnite As String) As BBasFrmOrdonnance.TypeUnite Implements Vidal_interface.LectureUniteParLibelle
         Dim Unite As BBasFrmOrdonnance.TypeUnite
         Dim rs As Recordset
         Dim Libelle As String
@@ -126,7 +126,7 @@ Partial Friend Class VidalOrdonnanceIntegre
     ''' Builds a unit from its number, with its reference unit and a capacity label for derived
     ''' units.
     ''' </summary>
-    Function LectureUniteParNum(ByVal NumUnite As Object) As BBasFrmOrdonnance.TypeUnite
+    Function LectureUniteParNum(ByVal NumUnite As Object) As BBasFrmOrdonnance.TypeUnite Implements Vidal_interface.LectureUniteParNum
         Dim Unite As BBasFrmOrdonnance.TypeUnite
         Dim rs As Recordset
         Dim rs2 As Recordset

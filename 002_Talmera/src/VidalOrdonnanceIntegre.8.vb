@@ -283,7 +283,7 @@ Partial Class VidalOrdonnanceIntegre
     ''' renvoi les code de substances identiques précisés
     ''' </summary>
     ''' <returns>TRUE si elles sont identiques</returns>
-    Function CompareSubstance(ByRef CodeSubstance1 As String, ByRef CodeSubstance2 As String) As Boolean
+    Function CompareSubstance(ByRef CodeSubstance1 As String, ByRef CodeSubstance2 As String) As Boolean Implements Vidal_interface.CompareSubstance
 
         Dim rDonnees As Recordset
         Dim Retour As Boolean = True
@@ -311,7 +311,7 @@ Partial Class VidalOrdonnanceIntegre
     ''' renvoi les code de substances identique(" ou explicite")
     ''' </summary>
     ''' <returns>TRUE si elles sont identiques</returns>
-    Function CompareClasseAllergie(ByRef NumClasse1 As Integer, ByRef NumClasse2 As Integer) As Boolean
+    Function CompareClasseAllergie(ByRef NumClasse1 As Integer, ByRef NumClasse2 As Integer) As Boolean Implements Vidal_interface.CompareClasseAllergie
 
         Dim rDonnees As Recordset
         Dim Retour As Boolean

@@ -4,14 +4,14 @@ Imports VB = Microsoft.VisualBasic
 Imports VidalApi
 
 Partial Friend Class VidalOrdonnanceIntegre
-	Inherits Vidal_interface
+	Implements Vidal_interface
 
 	''' <summary>
 	''' Both patient counts are reset, so the lists are rebuilt from the screen entries on every
 	''' call. UV classes, medicine allergies and entered substances are expanded first, and plain
 	''' classes are added last.
 	''' </summary>
-	Public Sub CalculClasseAllergiePatient(ByRef patient As bascommun.TypePatient)
+	Public Sub CalculClasseAllergiePatient(ByRef patient As bascommun.TypePatient) Implements Vidal_interface.CalculClasseAllergiePatient
 		'Rapatrie les allergies indiquée par Vidal
 		Dim i As Short
 		Dim j As Short
@@ -190,7 +190,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 	''' This runs one query per pair of product and patient patho class: 2 products and 3 classes
 	''' make 6 queries. Every matching row adds 1 to the count and a block of text.
 	''' </summary>
-	Public Function CalculInteractionPatho(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short
+	Public Function CalculInteractionPatho(ByRef Medicament As BBasFrmOrdonnance.TypeMedicament, ByRef patient As bascommun.TypePatient, Optional ByRef libelle As String = "") As Short Implements Vidal_interface.CalculInteractionPatho
 		Dim iresult As Short
 		Dim condition As String
 		Dim rq_sql As String

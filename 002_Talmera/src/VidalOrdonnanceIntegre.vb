@@ -23,7 +23,7 @@ Partial Class VidalOrdonnanceIntegre
 		table = "t4b"
 		fields = "num,f2,f8,fp,fRetire,fClasseSemp,fHopital," & f_cache
 		where = BBasFrmOrdonnance.CalculWhereLibelle(libelle, "f2", idproduit <> 1)
-		rRechercheProduitParLibelle = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", 0, False)
+		rRechercheProduitParLibelle = SQL.SqlSelect(db_med, table, where, order, fields, "", "", 0, False)
 	End Function
 	
 	Private Function rRechercheDcParLibelle(ByRef libelle As String, ByRef idproduit As Short, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Boolean = False) As DAO.Recordset
@@ -35,10 +35,10 @@ Partial Class VidalOrdonnanceIntegre
 		' The bare flag field keeps only rows where fFlgDci is true.
 		where = where & " and t4b.fFlgDci "
 		order = "t4b.fLibelleDci"
-		rRechercheDcParLibelle = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", 0, False)
+		rRechercheDcParLibelle = SQL.SqlSelect(db_med, table, where, order, fields, "", "", 0, False)
 	End Function
 	
-	Public Sub RechercheProduitParLibelle(ByRef SRecherche As String, ByRef liste As Object, ByRef idproduit As Short, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True)
+	Public Sub RechercheProduitParLibelle(ByRef SRecherche As String, ByRef liste As Object, ByRef idproduit As Short, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True) Implements Vidal_interface.RechercheProduitParLibelle
 		
 		Dim pcod As Integer
 		Dim i, j As Integer
@@ -164,7 +164,7 @@ FinRecherche:
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 	
-	Public Sub RechercheDcParLibelle(ByRef SRecherche As String, ByRef liste As Object, ByRef idproduit As Short, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True)
+	Public Sub RechercheDcParLibelle(ByRef SRecherche As String, ByRef liste As Object, ByRef idproduit As Short, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True) Implements Vidal_interface.RechercheDcParLibelle
 		Dim i As Integer
 		Dim result_dc As DAO.Recordset
 		Dim Id As Integer
@@ -196,10 +196,10 @@ FinRecherche:
 		' Prefix match using the Jet * wildcard. Single quotes are doubled so a label like "L'A"
 		' stays inside the literal.
 		where = "t4E.f1 LIKE '" & Replace(trtaccentforlike(libelle), "'", "''") & "*" & "'"
-		rRechercheLPPParLibelle = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+		rRechercheLPPParLibelle = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 	End Function
 	
-	Public Sub RechercheLPPParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True)
+	Public Sub RechercheLPPParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True) Implements Vidal_interface.RechercheLPPParLibelle
 		Dim result_t4E As DAO.Recordset
 		result_t4E = rRechercheLPPParLibelle(SRecherche, FlgTriPrix)
 		RechercheUVLPPParLibelle(True, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, result_t4E)
@@ -223,13 +223,13 @@ FinRecherche:
 		fields = "f0,f1,f3,f5"
 		' The number is compared as quoted text against f4.
 		where = "t4E.f4 = '" & lpp & "'"
-		result_t4E = Teleservices.SQL.SqlSelect(db_med, table, where, "", fields, "", "", 0, False)
+		result_t4E = SQL.SqlSelect(db_med, table, where, "", fields, "", "", 0, False)
 		
 		table = "t4k"
 		fields = "f0"
 		where = "t4k.f1 = " & result_t4E.Fields("f0").Value
 		code_produit = result_t4E.Fields("f0").Value
-		result_t4k = Teleservices.SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
+		result_t4k = SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
 		
 		If result_t4k.EOF Then
 			result_t4E.MoveNext()
@@ -244,7 +244,7 @@ FinRecherche:
 		where = "t00.f1 = '" & result_t4k.Fields("f0").Value & "'"
 		result_t4k.Close()
 		result_t4k = Nothing
-		result_t4k = Teleservices.SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
+		result_t4k = SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
 		If result_t4k.EOF Then result_t4E.MoveNext()
 		' The prefix is joined as text and the result converted to Integer, so the digit 4 leads
 		' the number: num 123 gives 4123.
@@ -257,7 +257,7 @@ FinRecherche:
 		getNumProduitParLPP = num_produit
 	End Function
 	
-	Public Function getNumProduitParCIP(ByVal cip As String) As Integer
+	Public Function getNumProduitParCIP(ByVal cip As String) As Integer Implements Vidal_interface.getNumProduitParCIP
 		Dim fields As String
 		Dim table As String
 		Dim where As String
@@ -270,7 +270,7 @@ FinRecherche:
 		table = "t4b"
 		fields = "num , f0,f2,fs,fg,fLibelleDci," & f_cache
 		where = "t4b.f3 = '" & Replace(cip, "'", "''") & "'"
-		result_t4b = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSQL, False)
+		result_t4b = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSQL, False)
 		
 		' An empty result is closed and set to Nothing here, so the test below only has to check
 		' for Nothing.
@@ -305,7 +305,7 @@ FinRecherche:
 		End If
 		' A code matches either the fd column or the f2 column.
 		where = "t00.fd = '" & Replace(cip, "'", "''") & "' or t00.f2 = '" & Replace(cip, "'", "''") & "'"
-		rRechercheUVParCIP = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+		rRechercheUVParCIP = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 	End Function
 	
 	Private Function rRechercheT0GHIParCIP(ByRef cip As String, Optional ByRef TempsExecuteSql As Integer = 0) As DAO.Recordset
@@ -318,17 +318,17 @@ FinRecherche:
 			fields = "num , f3,fg," & f_cache
 		End If
 		where = "t0G.fd = '" & Replace(cip, "'", "''") & "'"
-		rRechercheT0GHIParCIP = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+		rRechercheT0GHIParCIP = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 		' Moves to t0H, then to t0I, only when the call before returned Nothing. The same field
 		' list is used for all three tables.
 		If rRechercheT0GHIParCIP Is Nothing Then
 			table = "t0H"
 			where = "t0H.fd = '" & Replace(cip, "'", "''") & "'"
-			rRechercheT0GHIParCIP = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+			rRechercheT0GHIParCIP = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 			If rRechercheT0GHIParCIP Is Nothing Then
 				table = "t0I"
 				where = "t0I.fd = '" & Replace(cip, "'", "''") & "'"
-				rRechercheT0GHIParCIP = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+				rRechercheT0GHIParCIP = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 			End If
 		End If
 	End Function
@@ -339,6 +339,6 @@ FinRecherche:
 		table = "t4b"
 		fields = "num , f2,fs,fg,fLibelleDci," & f_cache
 		where = "t4b.f0 = '" & Replace(codeSpecialite, "'", "''") & "'"
-		rRechercheT4bParCodeSpecialite = Teleservices.SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
+		rRechercheT4bParCodeSpecialite = SQL.SqlSelect(db_med, table, where, order, fields, "", "", TempsExecuteSql, False)
 	End Function
 End Class

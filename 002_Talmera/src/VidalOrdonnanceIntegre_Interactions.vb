@@ -15,7 +15,7 @@ Partial Class VidalOrdonnanceIntegre
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-    Sub CalculInteractionEntreTousMedicaments(ByRef OrdonnanceTotal As BBasFrmOrdonnance.TypeOrdonnance)
+    Sub CalculInteractionEntreTousMedicaments(ByRef OrdonnanceTotal As BBasFrmOrdonnance.TypeOrdonnance) Implements Vidal_interface.CalculInteractionEntreTousMedicaments
         ' Groups the prescription indices of the drugs by interaction class number, then queries
         ' each pair of classes that are present.
         Dim dictClass As List(Of dictClasses) = New List(Of dictClasses)
@@ -179,7 +179,7 @@ Partial Class VidalOrdonnanceIntegre
     ''' Adds physiological classes by age, then weight, pregnancy weeks, breastfeeding weeks,
     ''' creatinine clearance and sex. Each step only runs when its value is present and positive.
     ''' </summary>
-    Sub initPatientPhysio(ByRef patient As TypePatient)
+    Sub initPatientPhysio(ByRef patient As TypePatient) Implements Vidal_interface.initPatientPhysio
         Dim sGenre As String = ""
         Dim rec_ As DAO.Recordset
         Dim Criter As String
@@ -355,7 +355,7 @@ Partial Class VidalOrdonnanceIntegre
     ''' Only TypeBase 4 is looked up. Otherwise, or when no link with t3f.f2 = 9 exists, the result
     ''' is "".
     ''' </summary>
-    Function getCodeMedicamentVirtuel(ByRef Medicament As TypeMedicament) As String
+    Function getCodeMedicamentVirtuel(ByRef Medicament As TypeMedicament) As String Implements Vidal_interface.getCodeMedicamentVirtuel
         Dim sReponse As String = ""
 
         If Medicament.TypeBase = 4 Then

@@ -8,7 +8,9 @@ Imports OpenPop.Mime
 Imports System.IO.Compression
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports Teleservices
+Imports Talmera
 
+Namespace Global.CommunicationLibrary
 Friend Class ApiCrypt
 
     Private Const sUnlockCodeMail As String = "YOUR_MAIL_UNLOCK_CODE"
@@ -44,9 +46,6 @@ Friend Class ApiCrypt
     Private Const kErrLZOInit As Integer = -15
     Private Const kFormatNonDisponible As Integer = -16
 
-    Private Declare Function GetTickCount Lib "kernel32.dll" () As Integer
-    Private Declare Function InternetGetConnectedStateEx Lib "wininet.dll" (ByRef lpSFlags As Integer, ByVal lpszConnectionName As String, ByVal dwNameLen As Integer, ByVal dwReserved As Integer) As Integer
-    Private Declare Function APICdecrypter2 Lib "dllapi.dll" (ByVal FileName As String, ByVal KeyFolderPath As String, ByVal verbose As Integer) As Integer
 
     Private pr As progressionReception
 
@@ -289,7 +288,7 @@ Friend Class ApiCrypt
                                 body = LectureFile(RepertoireAConsolider & ".txt")
                                 If InStr(1, body, "*LAB*", CompareMethod.Text) > 0 Then
                                     Do
-                                        idCde = hprim.cheminDirHPRIM & "\resutext" & Format(Year(Today()), "00") & Format(Month(Today()), "00") & Format(Microsoft.VisualBasic.DateAndTime.Day(Today()), "00") & "_" & Replace(TimeOfDay, ":", "h") & ".hpr"
+                                        idCde = hprim.cheminDirHPRIM & "/resutext" & Format(Year(Today()), "00") & Format(Month(Today()), "00") & Format(Microsoft.VisualBasic.DateAndTime.Day(Today()), "00") & "_" & Replace(TimeOfDay, ":", "h") & ".hpr"
                                         Application.DoEvents()
                                     Loop While Dir(idCde) <> ""
 
@@ -501,3 +500,4 @@ cmd_Decode_Err:
     End Function
 
 End Class
+End Namespace

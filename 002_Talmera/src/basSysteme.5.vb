@@ -5,7 +5,6 @@ Imports Microsoft.Win32
 Imports VB = Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
 Partial Module BasSysteme
-    Public Const OF_PROMPT As Integer = &H2000
 
     ''' <summary>
     ''' Sorts t.Ele(G) through t.Ele(d) in place, ascending, using the first element of the range as

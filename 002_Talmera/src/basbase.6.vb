@@ -296,7 +296,7 @@ GestError:
         ' Runs on both the success and the mismatch paths, so in multi-user mode the cache is
         ' refreshed either way.
         If flg_multi_utilisateur Then
-            UpgradeSupport.DAODBEngine_definst.Idle(DAO.IdleEnum.dbRefreshCache)
+            DAODBEngine_definst.Idle(DAO.IdleEnum.dbRefreshCache)
         End If
 
     End Function

@@ -152,7 +152,7 @@ Aff_Erreur:
 		t.Fields.Item("num").Value = num_enr
 		If flg_multi_utilisateur Then
 			' Other users' changes are only seen after the cache is refreshed.
-			UpgradeSupport.DAODBEngine_definst.Idle(DAO.IdleEnum.dbRefreshCache)
+			DAODBEngine_definst.Idle(DAO.IdleEnum.dbRefreshCache)
 		End If
 		
 		tb.Close()

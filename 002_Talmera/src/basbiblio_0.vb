@@ -111,12 +111,12 @@ Module basbiblio_0
         ' "~" is the default so that a missing entry can be told apart from an empty one. An entry
         ' whose real value is "~" is therefore treated as missing. The reference file is read even
         ' when the user file has the entry.
-        l = BasSysteme.GetPrivateProfileString(section, entry, "~", lu_etalon, Len(lu_etalon), fichier_etalon_utilise)
+        l = GetPrivateProfileString(section, entry, "~", lu_etalon, Len(lu_etalon), fichier_etalon_utilise)
 
         entry_etalon = Mid(lu_etalon, 1, l)
         lu = Space(100)
 
-        l = BasSysteme.GetPrivateProfileString(section, entry, "~", lu, Len(lu), Fic_util)
+        l = GetPrivateProfileString(section, entry, "~", lu, Len(lu), Fic_util)
 
         fichier_utilise = Mid(lu, 1, l)
 

@@ -67,8 +67,6 @@ Module baschaine
 		End If
 	End Function
 	
-	Public Declare Function compress2 Lib "zlib.dll" (ByVal dest As String, ByRef destLen As Integer, ByVal src As String, ByVal srcLen As Integer, ByVal Level As Short) As Integer
-	Public Declare Function uncompress Lib "zlib.dll" (ByVal dest As String, ByRef destLen As Integer, ByVal src As String, ByVal srcLen As Integer) As Integer
 	
 	Public Function zzzCompresseString(ByRef ChaineNonCompresse As String) As String
 		Dim z As String

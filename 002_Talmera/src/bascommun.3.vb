@@ -2,7 +2,6 @@ Option Compare Text
 Option Explicit On
 
 Imports DMPLibrary.Impression
-Imports dao = DAO
 Imports System.Math
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6

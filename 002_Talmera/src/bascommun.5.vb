@@ -265,28 +265,28 @@ Partial Module bascommun
 			date_dimanche = False
 		End If
 		' Only fixed-date holidays are checked, and each one is treated like a Sunday.
-		If Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 1 Then
+		If DateAndTime.Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 1 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 5 Then
+		If DateAndTime.Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 5 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 8 And Month(CDate(date_jour)) = 5 Then
+		If DateAndTime.Day(CDate(date_jour)) = 8 And Month(CDate(date_jour)) = 5 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 14 And Month(CDate(date_jour)) = 7 Then
+		If DateAndTime.Day(CDate(date_jour)) = 14 And Month(CDate(date_jour)) = 7 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 15 And Month(CDate(date_jour)) = 8 Then
+		If DateAndTime.Day(CDate(date_jour)) = 15 And Month(CDate(date_jour)) = 8 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 11 Then
+		If DateAndTime.Day(CDate(date_jour)) = 1 And Month(CDate(date_jour)) = 11 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 11 And Month(CDate(date_jour)) = 11 Then
+		If DateAndTime.Day(CDate(date_jour)) = 11 And Month(CDate(date_jour)) = 11 Then
 			date_dimanche = True
 		End If
-		If Day(CDate(date_jour)) = 25 And Month(CDate(date_jour)) = 12 Then
+		If DateAndTime.Day(CDate(date_jour)) = 25 And Month(CDate(date_jour)) = 12 Then
 			date_dimanche = True
 		End If
 		
@@ -350,7 +350,7 @@ Partial Module bascommun
 		' The next free num is the highest num plus 1. MoveLast needs at least one row in
 		' glossaire, or it raises an error and jumps to err_.
 		nb_num_glo = enr.Fields("num").Value + 1
-		Call index_enr(rec)
+		Call index_enr(rec, "num")
 		If Not (rec.EOF And rec.BOF) Then
 			rec.MoveFirst()
 		End If

@@ -4,7 +4,6 @@ Option Explicit On
 
 Imports Microsoft.VisualBasic.Compatibility
 Imports Teleservices
-Imports hprim = Teleservices.HPRIM_XML40
 
 Partial Module bascommun
 

@@ -126,7 +126,6 @@ Module basconstmin
     ''' Milliseconds since system start as a 32-bit count; held in Integer it turns negative after
     ''' about 24.8 days and wraps after about 49.7.
     ''' </summary>
-    Public Declare Function GetTickCount Lib "KERNEL32.DLL"  Alias "GetTickCount"() As Integer
     Public Declare Function GetSystemMetrics Lib "USER32.DLL"  Alias "GetSystemMetrics"(ByVal nIndex As Integer) As Integer
     Public Declare Function GetFocus Lib "USER32.DLL"  Alias "GetFocus"() As Integer
     ''' <summary>
@@ -142,7 +141,6 @@ Module basconstmin
     Public Declare Function WriteProfileSection Lib "KERNEL32.DLL"  Alias "WriteProfileSectionA"(ByVal lpAppName As String, ByVal lpString As String) As Integer
     Public Declare Function GetPrivateProfileSection Lib "KERNEL32.DLL"  Alias "GetPrivateProfileSectionA"(ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public Declare Function WritePrivateProfileSection Lib "KERNEL32.DLL"  Alias "WritePrivateProfileSectionA"(ByVal lpAppName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Public Declare Function ShowWindow Lib "USER32.DLL"  Alias "ShowWindow"(ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
     Public Declare Function GetKeyboardState Lib "USER32.DLL"  Alias "GetKeyboardState"(ByRef pbKeyState As String) As Integer
     Public Declare Sub GlobalMemoryStatus Lib "KERNEL32.DLL"  Alias "GlobalMemoryStatus"(ByRef lpbuffer As  BasSysteme.memoryStatus)
 

@@ -300,7 +300,7 @@ L1:
                     End If
                 Case 2
                     If IsDateModifie(s) Then
-                        ecart = DateDiff(DateInterval.Day, s, date_jour)
+                        ecart = DateDiff(DateInterval.Day, CDate(s), CDate(date_jour))
                         If ecart > -100000 And ecart < 100000 Then
                             ct.Text = VB6.Format(s, "dd/mm/yyyy")
                             sl = s
@@ -335,7 +335,7 @@ L1:
             ' it.
             If Not Len(sl) = 0 And ab_ctrl_ante Then
 
-                If Not DateDiff(DateInterval.Day, sl, date_jour) < 0 Then
+                If Not DateDiff(DateInterval.Day, CDate(sl), CDate(date_jour)) < 0 Then
                     Exit Function
                 Else
                     x = MsgBox("date postérieure à la date du jour", MsgBoxStyle.Critical)

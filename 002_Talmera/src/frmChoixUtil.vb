@@ -159,10 +159,10 @@ Friend Class frmChoixUtil
         If moduleThreads.trouve_process(nomprocess) = True Then
             moduleFenetres.recherche_fenetres()
             For i = 0 To moduleFenetres.nb_fen - 1
-                retour = moduleFenetres.IsWindowVisible(moduleFenetres.liste_handles(i).no_hdl) 'Determiner si une fenetre est visible
+                retour = IsWindowVisible(moduleFenetres.liste_handles(i).no_hdl) 'Determiner si une fenetre est visible
                 If retour Then
                     'on verifie si le handle de la fenetre appartient au processus trouve
-                    moduleFenetres.GetWindowThreadProcessId(moduleFenetres.liste_handles(i).no_hdl, num_thread)
+                    GetWindowThreadProcessId(moduleFenetres.liste_handles(i).no_hdl, num_thread)
 
                     ' GetWindowThreadProcessId writes an id into num_thread, which is matched
                     ' against moduleThreads.thread_trouve. Exit For means only the first visible

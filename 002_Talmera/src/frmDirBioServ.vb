@@ -61,7 +61,7 @@ Friend Class frmDirBioServ
         End If
         LabelChemin.Text = cheminDirBioServ
         ' Only the drive letter is given here; the full folder is set on the next line.
-        Lecteur.Drive = Left(cheminDirBioServ, 1)
+        Lecteur.Drive = Strings.Left(cheminDirBioServ, 1)
         Dossier.Path = cheminDirBioServ
     End Sub
 

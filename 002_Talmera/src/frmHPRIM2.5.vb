@@ -151,7 +151,7 @@ Partial Friend Class frmHPRIM2
             Next
             Dim dirs() As String = IO.Directory.GetDirectories(cheminDirHPRIM)
             'récupération des dossiers venant de messageId
-            For Each curdir In dirs
+            For Each curdir As String In dirs
                 Dim curdirDate As DateTime
                 ' Only subfolders whose whole name parses exactly in this format are taken, e.g.
                 ' an 18-digit name. Such a folder is listed only if it holds entete.txt, and its

@@ -441,6 +441,7 @@ Err_Form_Load_handler:
     Private Sub ListMedLabo_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ListMedLabo.SelectedIndexChanged
         Dim rs As DAO.Recordset
         Dim fin As Short
+        Dim i As Short
 
         If ListMedLabo.SelectedIndex > -1 Then
             ' Any pending change is cancelled before the stored link of the newly selected lab

@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Friend Class frmNomCab
     Inherits System.Windows.Forms.Form
     Private Sub boutonOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonOK.Click

@@ -51,6 +51,17 @@ Friend Class frmTConsult
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Shows the report of the current result: frmTConsult_t, which nothing displays, builds it.
+    ''' </summary>
+    Public Sub frmTConsult_Activate(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Using t As New frmTConsult_t
+            t.frmTConsult_t_Activate(eventSender, eventArgs)
+            tConsult.Font = t.tConsult.Font
+            tConsult.Text = t.tConsult.Text
+        End Using
+    End Sub
+
     Private Sub frmTConsult_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error GoTo Load_Error
 

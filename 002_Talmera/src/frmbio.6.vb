@@ -35,7 +35,7 @@ Partial Friend Class frmbio
                         If Len(saisie(Index).Text) > 0 Then
                             s = verif_sep_deci(saisie(Index).Text)
                             If Len(s) > 0 Then
-                                If Left(s, 1) = sep_deci Then
+                                If Strings.Left(s, 1) = sep_deci Then
                                     ' Setting Text raises TextChanged again, so this pass stops
                                     ' here. The nested call checks ".5" as "0.5". SelectionStart
                                     ' 9999 puts the caret at the end of the text.
@@ -77,9 +77,9 @@ Partial Friend Class frmbio
                         ' any other value resets it to "0".
                         If xs_min <> 0 Or xs_max <> 0 Then
                             If xs < xs_min Then
-                                .couleur = Left(.Item(1), 1)
+                                .couleur = Strings.Left(.Item(1), 1)
                             ElseIf xs > xs_max Then
-                                .couleur = Left(.Item(2), 1)
+                                .couleur = Strings.Left(.Item(2), 1)
                             Else
                                 .couleur = "0"
                             End If
@@ -165,14 +165,14 @@ Partial Friend Class frmbio
 				' character.
 				If idxc <= ts(idx).nbitem And ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).numForme = 4 Then
 					ts(idx).iIndex = idxc
-					ts(idx).couleur = Left(ts(idx).Item(idxc), 1)
+					ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
             Case &H26 ' fleche haut
                 idxc = ts(idx).iIndex - 1
                 If idxc >= 1 And ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).numForme = 4 Then
                     ts(idx).iIndex = idxc
-                    ts(idx).couleur = Left(ts(idx).Item(idxc), 1)
+                    ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
             Case 46 ' suppr

@@ -226,6 +226,7 @@ ErreurAllergie:
         table_pat = Nothing
     End Function
 
+#If VIDAL_API Then ' nothing calls it; it needs the commercial drug API and VidalOrdonnanceLibrary.vb, out of the build
     Public Sub initVidalApi()
         Dim tps As Integer
         Dim val_vidal As Short
@@ -254,6 +255,7 @@ ErreurAllergie:
         End If
 
     End Sub
+#End If
 
 
     ''' <summary>

@@ -6,14 +6,8 @@ Module moduleFenetres
 
     Public Declare Function IsChild Lib "user32.dll" (ByVal hWndParent As Integer, ByVal hwnd As Integer) As Integer
     Public Declare Function GetParent Lib "user32.dll" (ByVal hwnd As Integer) As Integer
-    Public Declare Function ShowWindow Lib "user32.dll" (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
 
-    Public Declare Function GetWindow Lib "user32" (ByVal hwnd As Integer, ByVal wCmd As Integer) As Integer
-    Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
-    Public Declare Function IsWindowVisible Lib "user32" (ByVal hwnd As Integer) As Integer
-    Public Declare Function GetDesktopWindow Lib "user32" () As Integer
     Public Declare Function BringWindowToTop Lib "user32.dll" (ByVal hwnd As Integer) As Integer
-    Public Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Integer, ByRef lpdwProcessId As Integer) As Integer
     Public Declare Function SetFocusAPI Lib "user32.dll" Alias "SetFocus" (ByVal hwnd As Integer) As Integer
 
 

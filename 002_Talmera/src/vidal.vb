@@ -2,7 +2,9 @@ Module vidal
     Public interface_vidal As Vidal_interface
     Public threadVidal As System.Threading.Thread
     Public VidalLibrary As Boolean = False
+#If VIDAL_API Then ' the commercial drug API is not to be had: VidalOrdonnanceLibrary.vb is out of the build
     Public vapi As VidalAPI.ProductLine = Nothing
+#End If
     Function minute2(ByRef vecart As Short) As Short
         Dim d As Date
 
