@@ -4,7 +4,7 @@
 
 CREATE TABLE patient_data (num LONG NOT NULL, nom VARCHAR(50), prenom VARCHAR(50), nom_naissance VARCHAR(50), date_nais DATETIME,
   sexe SHORT, nir VARCHAR(20), annule BIT NOT NULL DEFAULT 0, ant_med LONGTEXT, ant_chir LONGTEXT, ant_famil LONGTEXT, post_it LONGTEXT,
-  fact_famil LONGTEXT, fact_pro LONGTEXT, num_medecin LONG);
+  fact_famil LONGTEXT, fact_pro LONGTEXT, num_medecin LONG, adr_rue VARCHAR(255));
 CREATE UNIQUE INDEX "patient_data|num|primary" ON patient_data (num);
 CREATE INDEX "patient_data|nom" ON patient_data (nom);
 CREATE INDEX "patient_data|annule-nom" ON patient_data (annule, nom);
@@ -15,6 +15,10 @@ CREATE UNIQUE INDEX "bio_data|num|primary" ON bio_data (num);
 CREATE INDEX "bio_data|num_patient" ON bio_data (num_patient);
 CREATE INDEX "bio_data|num_patient-date_preleve" ON bio_data (num_patient, date_preleve);
 CREATE INDEX "bio_data|num_consult" ON bio_data (num_consult);
+
+CREATE TABLE dessin_data (num LONG NOT NULL, num_patient LONG, num_medecin LONG, num_consult LONG, date DATETIME,
+  nom VARCHAR(255), extension VARCHAR(10), annule BIT NOT NULL DEFAULT 0);
+CREATE UNIQUE INDEX "dessin_data|num|primary" ON dessin_data (num);
 
 CREATE TABLE BioLigneExamen (num INTEGER PRIMARY KEY AUTOINCREMENT, id_exam LONG, num_var LONG, valeur VARCHAR(255), unite VARCHAR(50));
 CREATE UNIQUE INDEX "BioLigneExamen|num|primary" ON BioLigneExamen (num);
@@ -28,4 +32,5 @@ CREATE UNIQUE INDEX "hprim_data|num|primary" ON hprim_data (num);
 CREATE TABLE MSysDaoProperties (nom_table VARCHAR(64) NOT NULL, nom VARCHAR(64) NOT NULL, type SHORT, valeur, PRIMARY KEY (nom_table, nom));
 INSERT INTO MSysDaoProperties VALUES ('patient_data','sep_demo',4,0),('patient_data','max_demo',4,0),('patient_data','rw_demo',1,-1),('patient_data','delete_demo',1,-1),('patient_data','rw',1,-1),('patient_data','delete',1,-1),('patient_data','nom',10,'le patient'),('patient_data','base',10,'basepat');
 INSERT INTO MSysDaoProperties VALUES ('bio_data','sep_demo',4,0),('bio_data','max_demo',4,0),('bio_data','rw_demo',1,-1),('bio_data','delete_demo',1,-1),('bio_data','rw',1,-1),('bio_data','delete',1,-1),('bio_data','nom',10,'la biologie'),('bio_data','base',10,'basepat');
+INSERT INTO MSysDaoProperties VALUES ('dessin_data','sep_demo',4,0),('dessin_data','max_demo',4,0),('dessin_data','rw_demo',1,-1),('dessin_data','delete_demo',1,-1),('dessin_data','rw',1,-1),('dessin_data','delete',1,-1),('dessin_data','nom',10,'le document joint'),('dessin_data','base',10,'basepat');
 INSERT INTO MSysDaoProperties VALUES ('hprim_data','sep_demo',4,0),('hprim_data','max_demo',4,0),('hprim_data','rw_demo',1,-1),('hprim_data','delete_demo',1,-1),('hprim_data','rw',1,-1),('hprim_data','delete',1,-1),('hprim_data','nom',10,'le message HPRIM'),('hprim_data','base',10,'basepat');

@@ -30,4 +30,4 @@ CREATE UNIQUE INDEX "hprimLabo|num|primary" ON hprimLabo (num);
 CREATE TABLE tableCode (num LONG NOT NULL, nom VARCHAR(50), prenom VARCHAR(50), noTel VARCHAR(20), cabinet VARCHAR(50),
   verrouTalmera BIT NOT NULL DEFAULT -1, verrouHPRIM BIT NOT NULL DEFAULT -1, verrouBioServ BIT NOT NULL DEFAULT -1, VersTeltarex VARCHAR(20));
 CREATE UNIQUE INDEX "tableCode|num|primary" ON tableCode (num);
-INSERT INTO tableCode (num) VALUES (1);
+INSERT INTO tableCode (num, nom, prenom, noTel, cabinet) VALUES (1, '', '', '', '');
