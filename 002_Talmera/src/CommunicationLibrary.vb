@@ -1,6 +1,6 @@
 ' Bibliothèque de communication du programme : l'interface de rappel que le programme lui donne
 ' (Interface_Communication_Entree), le chemin de l'ini principal, la lecture de l'entête d'un
-' message reçu et le document CDA en cours de traitement. ApiCrypt est dans apicrypt.vb.
+' message reçu et du document CDA en cours de traitement. ApiCrypt est dans apicrypt.vb.
 
 Namespace Global.CommunicationLibrary
 
@@ -66,6 +66,23 @@ Namespace Global.CommunicationLibrary
     ''' </summary>
     Public Module traiterMessage
         Public CDAEnCours As DMPLibrary.Tools.CDAReader.CDAFile
+
+        ''' <summary>
+        ''' Lit une pièce jointe reçue dans CDAEnCours quand c'est un document CDA (racine
+        ''' ClinicalDocument) ; Faux pour tout autre contenu (texte HPRIM, PDF…), CDAEnCours restant
+        ''' alors tel quel.
+        ''' </summary>
+        Public Function lireCDA(contenu As Byte()) As Boolean
+            Dim doc As New Xml.XmlDocument
+            Try
+                doc.Load(New IO.MemoryStream(contenu))
+            Catch ex As Xml.XmlException
+                Return False
+            End Try
+            If doc.DocumentElement.LocalName <> "ClinicalDocument" Then Return False
+            CDAEnCours = DMPLibrary.Tools.CDAReader.CDAFile.lireCDA(doc)
+            Return True
+        End Function
     End Module
 
 End Namespace

@@ -77,7 +77,7 @@ Public Class Interface_Communication_Entree
             dessin.Fields("extension").Value = Right(IO.Path.GetExtension(cheminFichier), 3)
             ' File.Copy throws if the target already exists. The copy runs before update_enr, so a
             ' failure leaves update_enr uncalled.
-            IO.File.Copy(cheminFichier, cheminBasesTeltarex & "\basedoc\" & numDoc & IO.Path.GetExtension(cheminFichier))
+            IO.File.Copy(cheminFichier, cheminBasesTeltarex & "/basedoc/" & numDoc & IO.Path.GetExtension(cheminFichier))
             basbase.update_enr(dessin, Nothing)
             Return 30 & "." & numDoc
         Else

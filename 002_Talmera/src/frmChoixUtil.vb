@@ -181,8 +181,23 @@ Friend Class frmChoixUtil
         System.Windows.Forms.Cursor.Current = Cursors.Arrow
         End
     End Sub
+    ''' <summary>
+    ''' Called by accesMSSante for each attachment, once written to the HPRIM folder. A CDA document
+    ''' is also imported into its patient's record: results and summary first, then the document
+    ''' itself, each recorded in the HPRIM history. Nothing is filed when the patient or the doctor
+    ''' stays unknown.
+    ''' </summary>
     Public Sub ajoutMessageBase(ByRef mess As Teleservices.accesMSSante.messageMsSante, ByRef pj2 As Teleservices.accesMSSante.pieceJointe, ByRef contenu() As Byte)
-
+        If Not CommunicationLibrary.traiterMessage.lireCDA(contenu) Then Exit Sub
+        Dim entree As Interface_Communication_Entree = CommunicationLibrary.Outils.Communication_librairie
+        Dim annule As Boolean
+        entree.setMedecin(mess.idPraticien)
+        Dim identifiant As String = entree.chargerFichierCDA(New IO.MemoryStream(contenu), cheminDirHPRIM, mess.expediteur, annule)
+        If annule Then Exit Sub
+        If identifiant.Length > 0 Then entree.majHistoriqueDocument(identifiant)
+        With CommunicationLibrary.traiterMessage.CDAEnCours
+            entree.ajouterPiecesJointesDossierPatient(True, pj2.chemin, CStr(num_medecin), mess.sujet, .patient.nom, .patient.prenom, .dateNaissancePatient)
+        End With
     End Sub
     ''' <summary>
     ''' MSSanté runs first. Its errors are caught inside, so ApiCrypt reception still runs after a
