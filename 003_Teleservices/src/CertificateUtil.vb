@@ -139,7 +139,7 @@ Module CertificateUtil
             stBlob.pbData = stCrlGCH.AddrOfPinnedObject()
 
             stBlobGCH = GCHandle.Alloc(stBlob, GCHandleType.Pinned)
-            If Not CryptoApi.CryptQueryObject(2, stBlobGCH.AddrOfPinnedObject(), 8, 2, 0, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero, pStoreProvHandle, IntPtr.Zero, pCrlContext) Then
+            If Not CryptQueryObject(2, stBlobGCH.AddrOfPinnedObject(), 8, 2, 0, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero, pStoreProvHandle, IntPtr.Zero, pCrlContext) Then
                 Throw New ComponentModel.Win32Exception(Marshal.GetLastWin32Error())
             End If
             Dim crlContext As CryptoApi.CRL_CONTEXT = DirectCast(Marshal.PtrToStructure(pCrlContext, GetType(CryptoApi.CRL_CONTEXT)), CryptoApi.CRL_CONTEXT)
@@ -152,7 +152,7 @@ Module CertificateUtil
         Finally
             If stCrlGCH.IsAllocated Then stCrlGCH.Free()
             If stBlobGCH.IsAllocated Then stBlobGCH.Free()
-            If Not pCrlContext.Equals(IntPtr.Zero) Then CryptoApi.CertFreeCRLContext(pCrlContext)
+            If Not pCrlContext.Equals(IntPtr.Zero) Then CertFreeCRLContext(pCrlContext)
         End Try
         Return False
     End Function

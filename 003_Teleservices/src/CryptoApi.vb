@@ -56,14 +56,6 @@ Public Class CryptoApi
     Public Const CRYPT_VERIFYCONTEXT As Integer = -268435456
     Public Const CERT_KEY_PROV_INFO_PROP_ID As Integer = 2
 
-    <DllImport("Crypt32.dll", EntryPoint:="CryptQueryObject", CharSet:=CharSet.Auto, SetLastError:=True)>
-    Public Shared Function CryptQueryObject(ByVal dwObjectType As Integer, ByVal pvObject As IntPtr, ByVal dwExpectedContentTypeFlags As Integer, ByVal dwExpectedFormatTypeFlags As Integer, ByVal dwFlags As Integer, ByVal pdwMsgAndCertEncodingType As IntPtr, ByVal pdwContentType As IntPtr, ByVal pdwFormatType As IntPtr, ByRef phCertStore As IntPtr, ByVal phMsg As IntPtr, ByRef ppvContext As IntPtr) As Boolean
-    End Function
-
-    <DllImport("Crypt32.dll", EntryPoint:="CertFreeCRLContext", CharSet:=CharSet.Auto, SetLastError:=True)>
-    Public Shared Function CertFreeCRLContext(ByVal pCrlContext As IntPtr) As Boolean
-    End Function
-
     <DllImport("Crypt32.dll", EntryPoint:="CertOpenStore", CharSet:=CharSet.Auto, SetLastError:=True)>
     Public Shared Function CertOpenStore(ByVal lpszStoreProvider As Integer, ByVal dwMsgAndCertEncodingType As Integer, ByVal hCryptProv As IntPtr, ByVal dwFlags As Integer, ByVal pvPara As String) As IntPtr
     End Function

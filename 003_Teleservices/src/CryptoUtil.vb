@@ -18,7 +18,7 @@ Module CryptoUtil
 
     Public Function encryptFileOpenSSL(ByVal fileName As String, ByVal pathCertificat As String) As String
         Dim dir As String = My.Application.Info.DirectoryPath
-        Dim fileNameExe As String = dir + "\OpenSsl\openssl.exe"
+        Dim fileNameExe As String = "openssl"
         Dim outPutFile As String = dir + "\tmpFact.pkcs7"
 
         Try
@@ -32,9 +32,9 @@ Module CryptoUtil
             p.StartInfo.UseShellExecute = False
             p.StartInfo.CreateNoWindow = True
             p.EnableRaisingEvents = False
-            p.StartInfo.WorkingDirectory = dir + "\OpenSsl"
+            p.StartInfo.WorkingDirectory = dir
             p.StartInfo.FileName = fileNameExe
-            p.StartInfo.Arguments = "cms -encrypt -aes128 -binary -in """ + fileName + """ -outform der -out """ + outPutFile + """ """ + pathCertificat + """"
+            p.StartInfo.Arguments = ("cms -encrypt -aes128 -binary -in """ + fileName + """ -outform der -out """ + outPutFile + """ """ + pathCertificat + """").Replace("\"c, Path.DirectorySeparatorChar)
             Dim sOP As String = ""
             Dim sErr As String = ""
             If p.Start Then
@@ -69,7 +69,7 @@ Module CryptoUtil
         'Crypter le Fichier enregistré
         Dim outPutFile As String = encryptFileOpenSSL(fileInName, pathCertificat)
         If outPutFile = "" Then
-            Dim fileNameExe As String = dir + "\OpenSsl\openssl.exe"
+            Dim fileNameExe As String = "openssl"
             MessageBox.Show("Impossible de Crypter les Fichiers à Envoyer avec le Certificat! OpenSSL est-il Correctement Installé?" + vbCrLf + "Chemin = " + fileNameExe)
             Return Nothing
         Else

@@ -2,6 +2,8 @@ Public Class DMTinterface
     Sub New(nom_med As String, prenom_med As String)
 
         InitializeComponent()
+        Me.TxtNomMedecin.Text = nom_med
+        Me.TxtPrenomMedecin.Text = prenom_med
 
     End Sub
 

@@ -233,6 +233,7 @@ Public Class verifierInsAvecTraitsIdentite
     Public ContexteBAM As ContexteBAM
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiLot2/REQueteUnitaire", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiLot2/REQueteUnitaire")>  _
     Public RequeteUnitaire As Requete
 End Class
 
@@ -243,6 +244,7 @@ End Class
 Public Class verifierInsAvecTraitsIdentiteResponse
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiLot2/REPUnitaire", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiLot2/REPUnitaire")>  _
     Public ResultatUnitaire As Resultat
 End Class
 
@@ -265,6 +267,7 @@ Public Class rechercherInsAvecCarteVitale
     Public ContexteBAM As ContexteBAM
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiRecVit", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiRecVit")>  _
     Public RECVITALE As Beneficiaire1
 End Class
 
@@ -275,6 +278,7 @@ End Class
 Public Class rechercherInsAvecCarteVitaleResponse
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiResultat", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiResultat")>  _
     Public RESULTAT As Resultat
 End Class
 
@@ -297,6 +301,7 @@ Public Class rechercherInsAvecTraitsIdentite
     Public ContexteBAM As ContexteBAM
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiRecSans", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiRecSans")>  _
     Public RECSANSVITALE As TraitsDIdentite
 End Class
 
@@ -307,6 +312,7 @@ End Class
 Public Class rechercherInsAvecTraitsIdentiteResponse
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.cnamts.fr/INSiResultat", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.cnamts.fr/INSiResultat")>  _
     Public RESULTAT As Resultat
 End Class
 

@@ -1042,6 +1042,7 @@ Public Class InfoMTRequest
     Public MessageID As AttributedURIType
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:si_reqmt", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:si_reqmt")>  _
     Public SI_REQMT As SI_REQMT_SI_REQMT
 End Class
 
@@ -1053,6 +1054,7 @@ Public Class InfoMTResponse
     
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:si_infomt", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:si_infomt")>  _
     Public SI_INFOMT As SI_INFOMT_SI_INFOMT
 End Class
 
@@ -1075,6 +1077,7 @@ Public Class TeledeclarerMTRequest
     Public MessageID As AttributedURIType
     
     <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="http://www.InterRegimes.fr/DeclarationMedecinTraitant", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.InterRegimes.fr/DeclarationMedecinTraitant")>  _
     Public TeledeclarerMT As type_teledeclarerMT
 End Class
 
@@ -1086,5 +1089,6 @@ Public Class TeledeclarerMTResponse
     
     
     <System.ServiceModel.MessageBodyMemberAttribute(Name:="TeledeclarerMTResponse", [Namespace]:="http://www.InterRegimes.fr/DeclarationMedecinTraitant", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute("TeledeclarerMTResponse", [Namespace]:="http://www.InterRegimes.fr/DeclarationMedecinTraitant")>  _
     Public TeledeclarerMTResponse1 As type_teledeclarerMTResponse
 End Class

@@ -136,6 +136,7 @@ Public Class acquerirLesDroitsRequest
     Public ContexteBAM As ContexteBAM
     
     <System.ServiceModel.MessageBodyMemberAttribute(Name:="SE_REQ_ADR", [Namespace]:="urn:ir:se_req_adr", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute("SE_REQ_ADR", [Namespace]:="urn:ir:se_req_adr")>  _
     Public ASSURE As Assure_SE_REQ_ADR
 End Class
 
@@ -146,5 +147,6 @@ End Class
 Public Class acquerirLesDroitsResponse
     
     <System.ServiceModel.MessageBodyMemberAttribute(Name:="SE_INFO_ADR", [Namespace]:="urn:ir:se_info_adr", Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute("SE_INFO_ADR", [Namespace]:="urn:ir:se_info_adr")>  _
     Public REPONSE As Reponse_SE_INFO_ADR
 End Class

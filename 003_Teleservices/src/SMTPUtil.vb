@@ -459,7 +459,7 @@ Module SMTPUtil
             End If
 
             Dim ms As New MemoryStream(dataCompresse)
-            Dim av As System.Net.Mail.AlternateView = New System.Net.Mail.AlternateView(ms, "Application/EDI-consent; name=" + parametresSmtp.nomFichierJoint)
+            Dim av As System.Net.Mail.AlternateView = New System.Net.Mail.AlternateView(ms, New System.Net.Mime.ContentType("Application/EDI-consent; name=" + parametresSmtp.nomFichierJoint))
 
             message.AlternateViews.Add(av)
 

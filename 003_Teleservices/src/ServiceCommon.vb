@@ -384,6 +384,9 @@ Public Module ServiceCommon
 
                 ss = "https://services-ps.ameli.fr/lps"
             End If
+            ' general/urlTeleservices, when set in the ini, replaces both addresses.
+            Dim urlReglage As String = Space(255), lu As Integer = GetPrivateProfileString("general", "urlTeleservices", "", urlReglage, 255, tcecini)
+            If lu > 0 Then ss = Left(urlReglage, lu)
             endPoint.Address = New EndpointAddress(ss)
 
             If factory Is Nothing Then factory = New TLSi_AssertionLibrary.AssertionFactory

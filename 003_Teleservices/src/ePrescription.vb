@@ -1894,6 +1894,9 @@ fin:
     Public Sub chargerFichierAnnuaire()
         Dim downloadPathFichierAnnuaire = basePath & "\TmpAnnuaire.zip"
         Dim URL_Annuaire_LIBRE_PS = "https://service.annuaire.sante.fr/annuaire-sante-webservices/V300/services/extraction/PS_LibreAcces"
+        ' general/urlAnnuaireSante, when set in the ini, names the extraction to read instead.
+        Dim urlReglage As String = Space(255), lu As Integer = GetPrivateProfileString("general", "urlAnnuaireSante", "", urlReglage, 255, tcecini)
+        If lu > 0 Then URL_Annuaire_LIBRE_PS = Left(urlReglage, lu)
 
         Dim verifWebClient As New WebClient
         verifWebClient.DownloadFile(URL_Annuaire_LIBRE_PS, downloadPathFichierAnnuaire)

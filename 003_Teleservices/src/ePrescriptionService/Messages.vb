@@ -22,6 +22,7 @@ Namespace ePrescriptionService
         Public MessageID As Global.Teleservices.AttributedURIType
         
         <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:creerepresc", Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:creerepresc")>  _
         Public SE_CREEREPRESCR As SE_CREEREPRESCR_SE_CREEREPRESCR
     End Class
     
@@ -51,6 +52,7 @@ Namespace ePrescriptionService
         Public MessageID As Global.Teleservices.AttributedURIType
         
         <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:execeprescr", Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:execeprescr")>  _
         Public SE_EXECEPRESCR As SE_EXECEPRESCR_SE_EXECEPRESCR
     End Class
     
@@ -80,6 +82,7 @@ Namespace ePrescriptionService
         Public MessageID As Global.Teleservices.AttributedURIType
         
         <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:conseprescr", Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:conseprescr")>  _
         Public SE_CONSEPRESCR As SE_CONSEPRESCR_SE_CONSEPRESCR
     End Class
     
@@ -99,6 +102,7 @@ Namespace ePrescriptionService
         Public MessageID As Global.Teleservices.AttributedURIType
         
         <System.ServiceModel.MessageBodyMemberAttribute([Namespace]:="urn:ir:recheprescr", Order:=0)>  _
+        <System.Xml.Serialization.XmlElementAttribute([Namespace]:="urn:ir:recheprescr")>  _
         Public SE_RECHEPRESCR As SE_RECHEPRESCR_SE_RECHEPRESCR
     End Class
 End Namespace
