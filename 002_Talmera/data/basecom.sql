@@ -58,6 +58,9 @@ CREATE UNIQUE INDEX "version|num|primary" ON version (num);
 -- demonstration account.
 INSERT INTO medecin_base (num, nom, prenom, num_compte, code_key, num_radiation, annule) VALUES (100, '', '', 'démo', '', 0, 0);
 INSERT INTO version (num, version, date) VALUES (1, '1.0', '2000-01-01 00:00:00');
+-- Lab variable 1: the blank, masked one that the variable screen shows for a new variable.
+INSERT INTO bio_base (num, nom, libelle_ordo, unite, num_forme, code, couleur, clasthe00, clasthe01, saisie, calcul, suivie, "unique", non_prescriptible,
+  liste_detaillee, titre_cache, rmo, annule, coeff, param1, param2, descriptif, lettre_clef) VALUES (1, '', '0', '', 5, '', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, -1, 0, '', '', '', '');
 -- Custom table properties the record layer reads (basbase*.vb, bascombo.vb, frmdefvar1.vb): no demo zone
 -- (sep_demo = 0), writable and deletable; nom = the table's label, base = the database it lives in.
 CREATE TABLE MSysDaoProperties (nom_table VARCHAR(64) NOT NULL, nom VARCHAR(64) NOT NULL, type SHORT, valeur, PRIMARY KEY (nom_table, nom));

@@ -4,17 +4,22 @@
 
 CREATE TABLE patient_data (num LONG NOT NULL, nom VARCHAR(50), prenom VARCHAR(50), nom_naissance VARCHAR(50), date_nais DATETIME,
   sexe SHORT, nir VARCHAR(20), annule BIT NOT NULL DEFAULT 0, ant_med LONGTEXT, ant_chir LONGTEXT, ant_famil LONGTEXT, post_it LONGTEXT,
-  fact_famil LONGTEXT, fact_pro LONGTEXT, num_medecin LONG, adr_rue VARCHAR(255));
+  fact_famil LONGTEXT, fact_pro LONGTEXT, num_medecin LONG, adr_rue VARCHAR(255), Allergie LONGTEXT, Pathologie LONGTEXT);
 CREATE UNIQUE INDEX "patient_data|num|primary" ON patient_data (num);
 CREATE INDEX "patient_data|nom" ON patient_data (nom);
 CREATE INDEX "patient_data|annule-nom" ON patient_data (annule, nom);
+-- A new install: patient 1, the blank (cancelled) one that the record layer copies for a new patient.
+INSERT INTO patient_data (num, nom, prenom, nom_naissance, sexe, nir, annule, ant_med, ant_chir, ant_famil, post_it, fact_famil, fact_pro, num_medecin, adr_rue, Allergie, Pathologie)
+  VALUES (1, '', '', '', 0, '', -1, '', '', '', '', '', '', 0, '', '', '');
 
 CREATE TABLE bio_data (num LONG NOT NULL, num_patient LONG, num_medecin LONG, num_consult LONG, num_document LONG, date DATETIME,
-  date_preleve DATETIME, nom VARCHAR(255), entete LONGTEXT, composition LONGTEXT, saisie BIT, annule BIT NOT NULL DEFAULT 0);
+  date_preleve VARCHAR(10), nom VARCHAR(255), entete LONGTEXT, composition LONGTEXT, saisie BIT, annule BIT NOT NULL DEFAULT 0, bio_com LONGTEXT);
 CREATE UNIQUE INDEX "bio_data|num|primary" ON bio_data (num);
 CREATE INDEX "bio_data|num_patient" ON bio_data (num_patient);
 CREATE INDEX "bio_data|num_patient-date_preleve" ON bio_data (num_patient, date_preleve);
 CREATE INDEX "bio_data|num_consult" ON bio_data (num_consult);
+-- A new install: exam 1, the blank one that the lab entry screen and the record layer copy for a new exam.
+INSERT INTO bio_data (num, num_patient, num_medecin, num_consult, num_document, date, nom, entete, composition, saisie, annule, bio_com) VALUES (1, 0, 0, 0, 0, '2000-01-01 00:00:00', '', '', '', 0, 0, '');
 
 CREATE TABLE dessin_data (num LONG NOT NULL, num_patient LONG, num_medecin LONG, num_consult LONG, date DATETIME,
   nom VARCHAR(255), extension VARCHAR(10), annule BIT NOT NULL DEFAULT 0);

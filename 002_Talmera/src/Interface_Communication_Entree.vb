@@ -19,20 +19,36 @@ Public Class Interface_Communication_Entree
         AjouteJournal(chaine, True)
     End Sub
 
+    ''' <summary>
+    ''' The progress window of a transmission or of a patient import (Teleservices'
+    ''' progressionReception), shown by the first message and closed by importationPatientFin.
+    ''' </summary>
+    Private progression As progressionReception
+
     Public Sub infoTransmission(chaine As String) Implements CommunicationLibrary.Communication_Interface.infoTransmission
-        Throw New NotImplementedException
+        If progression Is Nothing OrElse progression.IsDisposed Then
+            progression = New progressionReception
+            progression.StartPosition = FormStartPosition.CenterScreen
+            progression.Show()
+        End If
+        progression.LblProgress.Text = chaine
+        Application.DoEvents()
     End Sub
 
     Public Sub importationPatientDebut(nombreDePatients As Integer) Implements CommunicationLibrary.Communication_Interface.importationPatientDebut
-        Throw New NotImplementedException
+        infoTransmission("Importation de " & nombreDePatients & " patient(s)")
+        progression.ProgressBar1.Maximum = nombreDePatients
+        progression.ProgressBar1.Value = 0
     End Sub
 
     Public Sub importationPatientNum(numeroDuPatient As Integer) Implements CommunicationLibrary.Communication_Interface.importationPatientNum
-        Throw New NotImplementedException
+        infoTransmission("Importation du patient " & numeroDuPatient & " / " & progression.ProgressBar1.Maximum)
+        progression.ProgressBar1.Value = Math.Min(numeroDuPatient, progression.ProgressBar1.Maximum)
     End Sub
 
     Public Sub importationPatientFin() Implements CommunicationLibrary.Communication_Interface.importationPatientFin
-        Throw New NotImplementedException
+        If progression IsNot Nothing Then progression.Close()
+        progression = Nothing
     End Sub
 
     ''' <summary>
@@ -177,13 +193,35 @@ Public Class Interface_Communication_Entree
         Return identifiantDocumentDansBase
     End Function
 
+    ''' <summary>
+    ''' The history row also keeps the id of the CDA document in hand (uuid "root.extension"), by
+    ''' which saveVariablesBio finds the results that a new version of that document replaces.
+    ''' </summary>
     Public Sub majHistoriqueDocument(identifiantDocumentDansBase As String) Implements CommunicationLibrary.Communication_Interface.majHistoriqueDocument
         ' An empty title is passed here, unlike in ajouterPiecesJointesDossierPatient.
         hprim.majChampsHPRIM(leNbMessDansEnvoi, identifiantDocumentDansBase, "")
+        If CDAEnCours Is Nothing Then Exit Sub
+        Dim qd As DAO.QueryDef = baseHPRIM.CreateQueryDef("", "PARAMETERS pUuid Text ( 255 ), pId Text ( 255 ); UPDATE [" & nomTableHPRIM & "] SET uuid = pUuid WHERE id = pId;")
+        qd.Parameters("pUuid").Value = CDAEnCours.idCDARoot & "." & CDAEnCours.idCDAExtension
+        qd.Parameters("pId").Value = identifiantDocumentDansBase
+        qd.Execute()
+        qd.Close()
     End Sub
 
+    ''' <summary>
+    ''' Records in the HPRIM history a received CDA message (its folder) whose patient the record
+    ''' doesn't hold: not treated, patient unknown, with the patient named by the message header.
+    ''' </summary>
     Public Sub ajouteHistoriqueCDAPatientInconnu(cheminDossier As String, splEntete As String()) Implements CommunicationLibrary.Communication_Interface.ajouteHistoriqueCDAPatientInconnu
-
+        Dim p As Structures_publiques_services.INDIVIDU_INS = OutilsCDA.getInformationsPatient(splEntete)
+        Dim qd As DAO.QueryDef = baseHPRIM.CreateQueryDef("", "PARAMETERS pContenu LongText, pDate DateTime, pId Text ( 255 ); " &
+            "INSERT INTO [" & nomTableHPRIM & "] ([" & nomContenu & "], [" & nomDate & "], id, [" & nomExtension & "], [" & nomChampMessTraites & "], [" &
+            nomChampProp & "], [" & nomChampConsulte & "], [" & nomChampPatConnu & "], [" & nomChampTraite & "]) VALUES (pContenu, pDate, pId, 'cda', 'N', 'N', 'N', 'N', False);")
+        qd.Parameters("pContenu").Value = "Patient inconnu : " & p.nom_naissance & " " & p.prenom & " né(e) le " & p.DateNaissance
+        qd.Parameters("pDate").Value = Now
+        qd.Parameters("pId").Value = cheminDossier
+        qd.Execute()
+        qd.Close()
     End Sub
 
     ''' <summary>

@@ -182,13 +182,26 @@ Friend Class frmChoixUtil
         End
     End Sub
     ''' <summary>
-    ''' Called by accesMSSante for each attachment, once written to the HPRIM folder. A CDA document
-    ''' is also imported into its patient's record: results and summary first, then the document
-    ''' itself, each recorded in the HPRIM history. Nothing is filed when the patient or the doctor
-    ''' stays unknown.
+    ''' Called by accesMSSante for each attachment, once written to the HPRIM folder. An HPRIM
+    ''' attachment takes a resutext… name there, as ApiCrypt gives it, so the results screen lists it.
+    ''' A CDA document is also imported into its patient's record: results and summary first, then
+    ''' the document itself, each recorded in the HPRIM history. Nothing is filed when the patient or
+    ''' the doctor stays unknown.
     ''' </summary>
     Public Sub ajoutMessageBase(ByRef mess As Teleservices.accesMSSante.messageMsSante, ByRef pj2 As Teleservices.accesMSSante.pieceJointe, ByRef contenu() As Byte)
-        If Not CommunicationLibrary.traiterMessage.lireCDA(contenu) Then Exit Sub
+        If Not CommunicationLibrary.traiterMessage.lireCDA(contenu) Then
+            Dim texte As String = System.Text.Encoding.Default.GetString(contenu)
+            If InStr(texte, MarqueFinMessage) > 0 Or InStr(texte, MarqueFinFichier) > 0 Or InStr(texte, MarqueCodage) > 0 Then
+                Dim idCde As String
+                Do
+                    idCde = cheminDirHPRIM & "/resutext" & Format(Now, "yyyyMMdd_HH\hmm\hss") & ".hpr"
+                    Application.DoEvents()
+                Loop While IO.File.Exists(idCde)
+                IO.File.Move(pj2.chemin, idCde)
+                pj2.chemin = idCde
+            End If
+            Exit Sub
+        End If
         Dim entree As Interface_Communication_Entree = CommunicationLibrary.Outils.Communication_librairie
         Dim annule As Boolean
         entree.setMedecin(mess.idPraticien)

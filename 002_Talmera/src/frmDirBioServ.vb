@@ -20,14 +20,14 @@ Friend Class frmDirBioServ
         Reponse = InputBox("Entrez le nom du nouveau dossier:")
         If Reponse <> "" Then
             ' A length of 3 means a drive root such as "C:\", which already ends with a backslash:
-            ' "C:\" & "Res" gives "C:\Res", while "C:\Lab" needs "\" added to give "C:\Lab\Res".
+            ' "C:\" & "Res" gives "C:\Res", while "C:\Lab" needs "/" added to give "C:\Lab/Res" (a separator that Mono reads too).
             If Len(LabelChemin.Text) = 3 Then
                 MkDir(LabelChemin.Text & Reponse)
                 LabelChemin.Text = LabelChemin.Text & Reponse
                 System.Windows.Forms.Application.DoEvents()
             Else
-                MkDir(LabelChemin.Text & "\" & Reponse)
-                LabelChemin.Text = LabelChemin.Text & "\" & Reponse
+                MkDir(LabelChemin.Text & "/" & Reponse)
+                LabelChemin.Text = LabelChemin.Text & "/" & Reponse
                 System.Windows.Forms.Application.DoEvents()
             End If
             ' Setting the path raises Change, which refreshes the file list and the label.
@@ -36,7 +36,8 @@ Friend Class frmDirBioServ
     End Sub
 
     Private Sub boutonRetour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRetour.Click
-        Me.Hide()
+        ' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.
+        Me.Close()
         If mode_param = True Then
             frmParametres.afficheDossierBioServ()
         Else

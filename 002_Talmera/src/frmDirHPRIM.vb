@@ -24,14 +24,14 @@ Partial Friend Class frmDirHPRIM
         If NomNouvDoss = "" Then
         Else
             ' A length of 3 means a drive root such as "C:\", which already ends in a backslash:
-            ' "C:\" + "Lab" gives "C:\Lab", while "C:\Data" takes "\" first to give "C:\Data\Lab".
+            ' "C:\" + "Lab" gives "C:\Lab", while "C:\Data" takes "/" first to give "C:\Data/Lab" (a separator that Mono reads too).
             If Len(LabelChemin.Text) = 3 Then
                 MkDir(LabelChemin.Text + NomNouvDoss)
                 LabelChemin.Text = LabelChemin.Text + NomNouvDoss
                 System.Windows.Forms.Application.DoEvents()
             Else
-                MkDir(LabelChemin.Text + "\" + NomNouvDoss)
-                LabelChemin.Text = LabelChemin.Text + "\" + NomNouvDoss
+                MkDir(LabelChemin.Text + "/" + NomNouvDoss)
+                LabelChemin.Text = LabelChemin.Text + "/" + NomNouvDoss
                 System.Windows.Forms.Application.DoEvents()
             End If
             ' Setting Path raises Dossier_Change, which points the file list and the label at the
@@ -42,7 +42,8 @@ Partial Friend Class frmDirHPRIM
 
     '===========================================================================================
     Private Sub boutonRetour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRetour.Click
-        Me.Hide()
+        ' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.
+        Me.Close()
 
         If hprim.mode_param = True Then
             frmParametres.afficheDossierHPRIM()

@@ -53,13 +53,15 @@ Friend Class frmInfos
 			' ReDim gives indices 0 to 1; only entry 1 is filled, and it is also written as key
 			' "medecin1".
 			ReDim medecins(nb_medecins)
-			medecins(nb_medecins).nom_med = nom_util_principal.Text & " " & prenom_util_principal.Text
+			medecins(nb_medecins).nom_med = nom_util_principal.Text
+			medecins(nb_medecins).prenom_med = prenom_util_principal.Text
 			medecins(nb_medecins).pos = 1
-			AddToINI("Cabinet", "medecin" & CStr(nb_medecins), CStr(nom_util_principal.Text & " " & prenom_util_principal.Text), chemin & "\Talmera.ini")
+			AddToINI("Cabinet", "medecin" & CStr(nb_medecins), CStr(nom_util_principal.Text & "," & prenom_util_principal.Text), chemin & "\Talmera.ini")
 		End If
 		
 		' Hides rather than closes, so the form stays loaded for the caller.
-		Me.Hide()
+		' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.
+		Me.Close()
 		
 	End Sub
 	

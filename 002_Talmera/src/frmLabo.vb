@@ -63,7 +63,8 @@ LabelErr:
 	End Sub
 	
 	Private Sub boutonRetour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRetour.Click
-		Me.Hide()
+		' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.
+		Me.Close()
 		ajoutLabo = False
 		TextNomLabo.Enabled = True
 		TextNomLabo.Text = ""

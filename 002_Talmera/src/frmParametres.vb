@@ -424,7 +424,7 @@ bug:
         End If
     End Sub
 
-    Private Sub boutonValiderBioServ_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub boutonValiderBioServ_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonValiderBioServ.Click
         Dim table As DAO.Recordset
 
         If code_saisi_bioserv.Text = "" Then
@@ -440,8 +440,8 @@ bug:
 
         RequeteSQL = "SELECT noTel FROM [" & nomTableCode & "] WHERE num = 1;"
         table = baseHPRIM.OpenRecordset(RequeteSQL)
-        If table.Fields("noTel").Value Is System.DBNull.Value Then no_tel_table = table.Fields("noTel").Value
-        codage_no_tel_HPRIM(no_tel_table)
+        If table.Fields("noTel").Value Is System.DBNull.Value = False Then no_tel_table = table.Fields("noTel").Value
+        codage_no_tel_BioServ(no_tel_table)
 
         If no_tel_code_BioServ <> code_saisi_bioserv.Text Then
             MsgBox("Code erronné.", MsgBoxStyle.Exclamation)
@@ -452,7 +452,7 @@ bug:
         End If
     End Sub
 
-    Private Sub boutonValiderHPRIM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub boutonValiderHPRIM_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonValiderHPRIM.Click
         Dim table As DAO.Recordset
 
         If code_saisi_hprim.Text = "" Then

@@ -54,9 +54,29 @@ Partial Friend Class frmbio
 
             Case "composition"
 
-                list_var = bio.Fields("composition").Value
+                list_var = reduc(bio.Fields("composition").Value)
                 num_page = 0
                 nb_page_util = 0
+                ' ts holds the 99 fields of the 3 pages; an entry of composition fills its slot.
+                ts.Clear()
+                For i = 0 To nb_var_total - 1
+                    ts.Add(New Teleservices.CommunBiologie.type_biologie)
+                    ts(i).Initialize()
+                    ts(i).variable.uniteVariable.Add(New DMPLibrary.Tools.CDAReader.uneUniteVariable)
+                Next
+                ' An exam saved as lines of BioLigneExamen has an empty composition.
+                If list_var = "" And n_data > 1 Then
+                    Dim lignes As List(Of Teleservices.CommunBiologie.type_biologie) = Teleservices.CommunBiologie.lectureBiologie(db_pat, n_data, nb_var_total)
+                    For i = 0 To lignes.Count - 1
+                        ts(i) = lignes(i)
+                        maj_var(i)
+                        With ts(i).variable.uniteVariable.Item(ts(i).indexParcoursLie)
+                            If .numForme = 2 Then .valeurVariable = Teleservices.StringUtil.VerifSepDeci(.valeurVariable)
+                        End With
+                        ts(i).num_var_ext = calcul_num_var_ext(4, ts(i).IdExType)
+                        ts(i).couleur = Teleservices.CommunBiologie.couleur_norme(ts(i))
+                    Next
+                End If
                 nbre_categorie = CShort(baschaine.ExtrNum(list_var, 0))
 
                 For i = 1 To nbre_categorie
@@ -91,6 +111,7 @@ Partial Friend Class frmbio
                         uneVariableAAjouter.num_var_ext = calcul_num_var_ext(4, uneVariableAAjouter.IdExType)
                     End If
 
+                    ts(long_variable) = uneVariableAAjouter
                     maj_var(long_variable)
 
                     uneVariableAAjouter.couleur = CType(Mid(r, 7 + taille_mini, 1), Char())
@@ -105,8 +126,6 @@ Partial Friend Class frmbio
                     End If
                     ' Every entry loaded from composition starts with Etat "R".
                     uneVariableAAjouter.Etat = "R"
-
-                    ts.Add(uneVariableAAjouter)
 
                 Next
 

@@ -1378,6 +1378,108 @@ error_segment:
 
     End Sub
 
+    ''' <summary>
+    ''' Writes the screen into the record n_data of var_ext, in the layout maj_ecran reads: a new
+    ''' record (n_data 1) is added, unless a shown record already has its name.
+    ''' </summary>
+    Public Sub maj_enr()
+
+        Dim i As Short
+        Dim valeur_tmp As String
+        Dim nn As Short
+        Dim rs_tmp As DAO.Recordset
+
+        If n_data = 1 Then
+            rs_tmp = var_ext.Clone
+            basbase.index_enr(rs_tmp, "annule-nom")
+            rs_tmp.Seek("=", False, nom.Text)
+            If Not rs_tmp.NoMatch Then
+                MsgBox("Enregistrement impossible" & Chr(13) & Chr(10) & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)
+                rs_tmp.Close()
+                Exit Sub
+            End If
+            rs_tmp.Close()
+            n_data = basbase.addnew_enr(var_ext)
+            ajout_n(n_data, mem_n)
+        Else
+            basbase.selenr(n_data, var_ext)
+            basbase.edit_enr(var_ext, n_data)
+        End If
+
+        var_ext.Fields("nom").Value = nom.Text
+        var_ext.Fields("libelle_ordo").Value = libelle.Tag & libelle.Text
+        var_ext.Fields("descriptif").Value = descriptif.Text
+        If bascommun.num_classe_var = 5 Then
+            var_ext.Fields("num_forme").Value = VB6.GetItemData(cforme, cforme.SelectedIndex)
+            prix_Change()
+        Else
+            var_ext.Fields("couleur").Value = Val(nom.Tag)
+            var_ext.Fields("unite").Value = unite.Text
+            var_ext.Fields("num_forme").Value = bascommun.num_type_var
+            var_ext.Fields("unique").Value = unique.Checked
+            var_ext.Fields("saisie").Value = saisie.Checked
+            var_ext.Fields("suivie").Value = suivie.Checked
+            var_ext.Fields("calcul").Value = calcul.Checked
+            var_ext.Fields("non_prescriptible").Value = non_prescriptible.Checked
+            var_ext.Fields("liste_detaillee").Value = liste_detaillee.Checked
+            var_ext.Fields("titre_cache").Value = titre_cache.Checked
+            var_ext.Fields("rmo").Value = _rmo_0.Checked
+            If cclasse.Visible Then var_ext.Fields("clasthe01").Value = VB6.GetItemData(cclasse, cclasse.SelectedIndex)
+        End If
+        If bascommun.num_classe_var = 4 Or bascommun.num_classe_var = 3 Or bascommun.num_classe_var = 2 Then
+            var_ext.Fields("lettre_clef").Value = lettre_clef.Text
+            var_ext.Fields("coeff").Value = Val(verif_sep_deci(coef.Text).Replace(",", "."))
+        End If
+
+        ' param1: the member variables of a list, the two norms, or the choices, each behind its
+        ' colour digit; param2: the terms of a calculation.
+        valeur_tmp = ""
+        Select Case bascommun.num_type_var
+            Case 1
+                nn = 0
+                For i = 0 To liste.Items.Count - 1
+                    If liste.GetSelected(i) Then
+                        nn = nn + 1
+                        valeur_tmp = valeur_tmp & VB6.GetItemData(liste, i) & sep0
+                    End If
+                Next i
+                valeur_tmp = sep0 & nn & sep0 & valeur_tmp
+            Case 2, 3
+                valeur_tmp = sep0 & min.Tag & min.Text & sep0 & max.Tag & max.Text & sep0
+                If calcul.Checked Then
+                    Dim param2 As String = ""
+                    nn = 0
+                    Do While nn <= 9
+                        If choix(nn).Text = "" Then Exit Do
+                        If nn Mod 2 = 0 And Val(choix(nn).Tag) > 0 Then
+                            param2 = param2 & "[" & choix(nn).Tag & sep0
+                        Else
+                            param2 = param2 & choix(nn).Text & sep0
+                        End If
+                        nn = nn + 1
+                    Loop
+                    var_ext.Fields("param2").Value = sep0 & nn & sep0 & param2
+                End If
+            Case 4
+                nn = 0
+                For i = 0 To 9
+                    If choix(i).Text <> "" Then
+                        nn = nn + 1
+                        valeur_tmp = valeur_tmp & choix(i).Tag & choix(i).Text & sep0
+                    End If
+                Next i
+                valeur_tmp = sep0 & nn & sep0 & valeur_tmp
+        End Select
+        If bascommun.num_classe_var <> 5 Then var_ext.Fields("param1").Value = valeur_tmp
+
+        basbase.update_enr(var_ext)
+        basbase.selenr(n_data, var_ext)
+        If bascommun.num_classe_var = 5 Then
+            basbase.copy_enr(n_data, bascommun.nom_base_com, "med_bis_base", bascommun.nom_base_med, "med_base", True)
+        End If
+
+    End Sub
+
     Public Sub retour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
         If Me.MdiParent Is Nothing Then
             bascommun.tampon(0) = "ok"

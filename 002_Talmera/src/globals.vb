@@ -147,7 +147,7 @@ Partial Module bascommun
     ''' </summary>
     Public Sub Demarrage()
         cheminTeltarex = GetIni("Options", "chemin_teltarex", chemin & "\Talmera.ini")
-        mode_teltarex = cheminTeltarex <> "" AndAlso File.Exists(cheminTeltarex & "\teltarex.ini")
+        mode_teltarex = cheminTeltarex <> "" AndAlso File.Exists(cheminTeltarex & "/teltarex.ini")
         If mode_teltarex Then
             chemin_slash = cheminTeltarex & "\"
             nom_exe = "teltarex"

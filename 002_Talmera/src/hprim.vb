@@ -343,7 +343,7 @@ Module hprim
     End Sub
 
     ''' <summary>
-    ''' Ouvre dans table_pat les patients non annulés de nom nomNaissancePatient et de prénom
+    ''' Ouvre dans table_pat les patients non annulés de nom (d'usage ou de naissance) nomNaissancePatient et de prénom
     ''' prenomPatient, nés le dateNaissPatient quand c'est une date (vide quand aucun ne correspond).
     ''' </summary>
     Public Sub recherchePatient()
@@ -355,7 +355,7 @@ Module hprim
             On Error GoTo 0
         End If
         qd = base_pat.CreateQueryDef("", "PARAMETERS pNom Text ( 255 ), pPrenom Text ( 255 ), pDate DateTime; " &
-                                     "SELECT * FROM patient_data WHERE annule = False AND nom = pNom AND prenom = pPrenom" &
+                                     "SELECT * FROM patient_data WHERE annule = False AND (nom = pNom OR nom_naissance = pNom) AND prenom = pPrenom" &
                                      IIf(avecDate, " AND date_nais = pDate", "") & " ORDER BY num;")
         qd.Parameters("pNom").Value = videsinothing(nomNaissancePatient)
         qd.Parameters("pPrenom").Value = videsinothing(prenomPatient)
@@ -627,8 +627,8 @@ Module hprim
     End Sub
 
     ''' <summary>
-    ''' Ouvre les bases : hprim.mdb (dossier cheminHPRIM), puis la base commune, la base patients
-    ''' et la base documents du logiciel hôte (chemins posés par Demarrage), et les tables que les
+    ''' Ouvre les bases : hprim.mdb (dossier cheminHPRIM), puis la base commune, la base patients,
+    ''' la base des variables et la base documents du logiciel hôte (chemins posés par Demarrage), et les tables que les
     ''' traitements tiennent ouvertes (medecin, dessin, bio).
     ''' </summary>
     Public Sub ouverture_bases()
@@ -636,6 +636,7 @@ Module hprim
         base_com = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_com)
         base_pat = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_pat)
         db_docu = Teleservices.BaseUtil.zzzWork.OpenDatabase(chemin_local & "basedocu.mdb")
+        db_var = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_var)
         db_com = base_com
         db_pat = base_pat
         base_dmp = base_pat

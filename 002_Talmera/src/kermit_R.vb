@@ -338,6 +338,18 @@ Module kermit_R
                     'Ecriture de chaine_recue_R dans le fichier
                     FilePut(numero_fichier, chaine_recue_R)
                     FileClose(numero_fichier)
+                    ' With insert_base_hprim, the file also goes into the hprim table, unread.
+                    If insert_base_hprim Then
+                        Dim rs As DAO.Recordset = baseHPRIM.OpenRecordset(nomTableHPRIM, DAO.RecordsetTypeEnum.dbOpenTable)
+                        rs.AddNew()
+                        rs.Fields(nomContenu).Value = chaine_recue_R
+                        rs.Fields(nomDate).Value = Now
+                        rs.Fields(nomExtension).Value = "hpm"
+                        rs.Fields(nomChampMessTraites).Value = "N"
+                        rs.Fields(nomChampProp).Value = ""
+                        rs.Update()
+                        rs.Close()
+                    End If
                 End If
 
                 fichier_ouvert = False
@@ -464,8 +476,9 @@ err_traitement_donnees_recues:
             noSeq_envoye_R = 0
             type_paquet_envoye_R = "Y"
             ' The CHKT field echoes the negotiated checksum length as a digit, so both sides use
-            ' the same check.
-            data_paquet_envoye_R = ToChar("2") & ToChar(Chr(30)) & ToChar(Chr(0)) & conversionControle("@") & ToChar(Chr(13)) & "#N" & chkt_paquet & "~"
+            ' the same check. REPT is a space: enleve_qctl_paquet decodes no repeat counts, so none
+            ' are agreed.
+            data_paquet_envoye_R = ToChar("2") & ToChar(Chr(30)) & ToChar(Chr(0)) & conversionControle("@") & ToChar(Chr(13)) & "#N" & chkt_paquet & " "
         Else
             mark_paquet_envoye_R = mark_paquet
             lg_paquet_envoye_R = 2 + chkt_paquet

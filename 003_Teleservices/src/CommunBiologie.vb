@@ -177,4 +177,53 @@ Public Module CommunBiologie
         lignes.Close()
     End Sub
 
+    ''' <summary>
+    ''' Reads back the lines sauvegardeBiologie wrote for exam n_data (up to nbMax of them, in the
+    ''' order written): one field per line, its bio_base variable, value and unit, shown as read.
+    ''' </summary>
+    Public Function lectureBiologie(ByRef db As Database, ByVal n_data As Integer, ByVal nbMax As Integer) As List(Of type_biologie)
+        lectureBiologie = New List(Of type_biologie)
+        If Not BaseUtil.TestPresenceTable(db, "BioLigneExamen") Then Exit Function
+
+        Dim requete As QueryDef = db.CreateQueryDef("", "PARAMETERS pExamen Long; select * from BioLigneExamen where id_exam = pExamen order by num")
+        requete.Parameters("pExamen").Value = n_data
+        Dim lignes As Recordset = requete.OpenRecordset(RecordsetTypeEnum.dbOpenSnapshot)
+        Do While Not lignes.EOF And lectureBiologie.Count < nbMax
+            Dim tb As New type_biologie
+            tb.Initialize()
+            Dim unite As New uneUniteVariable
+            unite.valeurVariable = Reduc(lignes.Fields("valeur").Value)
+            unite.uniteVariable = Reduc(lignes.Fields("unite").Value)
+            tb.variable.codeVariable = ""
+            tb.variable.uniteVariable.Add(unite)
+            tb.IdExType = lignes.Fields("num_var").Value
+            tb.Etat = "R"
+            lectureBiologie.Add(tb)
+            lignes.MoveNext()
+        Loop
+        lignes.Close()
+    End Function
+
+    ''' <summary>
+    ''' Colour code of the numeric value of tb against its norms, as the entry screen colours a
+    ''' value typed: the code of the lower norm below it, of the upper norm above it, "0" between;
+    ''' tb's own code when it has no norm or the value is no number.
+    ''' </summary>
+    Public Function couleur_norme(ByVal tb As type_biologie) As String
+        Dim unite As uneUniteVariable = tb.variable.uniteVariable.Item(tb.indexParcoursLie)
+        Dim valeur As String = VerifSepDeci(videsinothing(unite.valeurVariable))
+        couleur_norme = tb.couleur
+        If unite.numForme <> 2 Or Not IsNumeric(valeur) Or tb.nbitem < 2 Then Exit Function
+        Dim mini As Double = Val(Replace(Mid(tb.Item(1), 2), ",", "."))
+        Dim maxi As Double = Val(Replace(Mid(tb.Item(2), 2), ",", "."))
+        If mini = 0 And maxi = 0 Then Exit Function
+        If CDbl(valeur) < mini Then
+            couleur_norme = Left(tb.Item(1), 1)
+        ElseIf CDbl(valeur) > maxi Then
+            couleur_norme = Left(tb.Item(2), 1)
+        Else
+            couleur_norme = "0"
+        End If
+    End Function
+
 End Module

@@ -1,0 +1,155 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports Mono.Data.Sqlite
+Imports Talmera
+
+''' <summary>
+''' La relève MSSanté du menu (frmChoixUtil.receptionMsSante, bouton RecepAPI) sur le serveur de remplacement
+''' stubs/MSSanteServer, dans une installation neuve (Programme) ouverte ici comme frmNomMed l'ouvre : la pièce
+''' jointe HPRIM, le compte rendu de biologie CDA (patient inconnu, frm_pb_patient) et le volet de synthèse (VSM).
+''' </summary>
+Public Class CourrierTests
+    Implements IDisposable
+
+    Private Const Boite As String = "medecin@cabinet.mssante.test"
+    Private ReadOnly installation As New Programme()
+    Private ReadOnly donnees As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly boites As String
+    Private ReadOnly serveur As MSSanteServer.ServeurMSSante
+    ''' <summary>Les fenêtres que la relève a ouvertes, dans l'ordre, par leur type.</summary>
+    Private ReadOnly vues As New List(Of String)
+
+    Public Sub New()
+        Do Until Directory.Exists(Path.Combine(donnees, "tests", "Talmera.Tests", "Data"))
+            donnees = Path.GetDirectoryName(donnees.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        donnees = Path.Combine(donnees, "tests", "Talmera.Tests", "Data")
+        boites = Path.Combine(installation.Dossier, "boites")
+        Directory.CreateDirectory(Path.Combine(boites, Boite))
+        Dim ecoute As New TcpListener(IPAddress.Loopback, 0)
+        ecoute.Start()
+        Dim port As Integer = CType(ecoute.LocalEndpoint, IPEndPoint).Port
+        ecoute.Stop()
+        serveur = New MSSanteServer.ServeurMSSante(boites, port)
+        serveur.Demarrer()
+        File.AppendAllText(Path.Combine(installation.Dossier, "Talmera.ini"), String.Join(vbCrLf, "", "[MsSante]", "active=1",
+                           "url=http://127.0.0.1:" & port, "emails=" & Boite & ":1:100", "certificat=" & Path.Combine(donnees, "mail", "certificat-mssante.p12"), ""))
+        installation.Executer("basecom", "UPDATE medecin_base SET nom = 'CARDIO', prenom = 'Felix' WHERE num = 100")
+        ' Ce que MDIPrincipal et frmNomMed posent avant le menu.
+        CommunicationLibrary.Outils.Communication_librairie = New Interface_Communication_Entree
+        chemin = installation.Dossier
+        nomBaseHPRIM = "hprim.mdb"
+        Demarrage()
+        cheminHPRIM = chemin
+        init_work(cheminHPRIM)
+        nomTableHPRIM = "hprim" : NomTableMedCorresp = "medecinCorresp" : NomTablePatCorresp = "patientCorresp" : nomTableCode = "tableCode"
+        nomChampMessTraites = "messTraites2" : nomChampTraite = "traite" : nomContenu = "contenu" : nomExtension = "extension"
+        nomDate = "dateEnvoi" : nom_num_teltarex = "num_hprim_data" : nomChampConsulte = "consulte2" : nomChampProp = "prop2" : nomChampPatConnu = "pat_connu2"
+        ouverture_bases()
+        cheminDirHPRIM = Path.Combine(chemin, "hprim")
+        CommunicationLibrary.traiterMessage.CDAEnCours = Nothing
+        ' Bases qu'un test précédent a pu ouvrir à la demande, dans son installation.
+        db_loinc = Nothing : db_med = Nothing : interface_vidal = Nothing
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        serveur.Arreter()
+        installation.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Dépose les messages dans la boîte puis relève comme le bouton RecepAPI ; répond aux fenêtres qui s'ouvrent :
+    ''' patient inconnu (créé), volet de synthèse (intégré), message d'erreur (fermé, son texte gardé dans vues).
+    ''' </summary>
+    Private Sub Relever(ByVal ParamArray messages() As String)
+        For Each m As String In messages
+            File.Copy(Path.Combine(donnees, m), Path.Combine(boites, Boite, Guid.NewGuid().ToString("N") & ".eml"))
+        Next
+        Using minuterie As New Timer With {.Interval = 200}
+            AddHandler minuterie.Tick, Sub()
+                                           For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                               If Not f.Visible Then Continue For
+                                               vues.Add(f.GetType().Name & ":" & f.Text)
+                                               If TypeOf f Is frm_pb_patient Then
+                                                   vues.Add(CType(f, frm_pb_patient).label_info.Text)
+                                                   CType(f, frm_pb_patient)._SSChoix_0.PerformClick()
+                                                   CType(f, frm_pb_patient).bouton_continuer.PerformClick()
+                                               ElseIf TypeOf f Is VSM Then
+                                                   CType(f, VSM).btIntegrer.PerformClick()
+                                               Else
+                                                   vues.AddRange(f.Controls.Cast(Of Control)().Select(Function(c) c.Text))
+                                                   f.Close()
+                                               End If
+                                           Next
+                                       End Sub
+            minuterie.Start()
+            Call New frmChoixUtil().receptionMsSante()
+        End Using
+    End Sub
+
+    Private Function Lire(ByVal base As String, ByVal sql As String) As List(Of String)
+        Dim lignes As New List(Of String)
+        Using c As New SqliteConnection("Data Source=" & Path.Combine(installation.Dossier, base & ".mdb"))
+            c.Open()
+            Using cmd As SqliteCommand = c.CreateCommand()
+                cmd.CommandText = sql
+                Using r As SqliteDataReader = cmd.ExecuteReader()
+                    While r.Read()
+                        lignes.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(k) Convert.ToString(r.GetValue(k)))))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return lignes
+    End Function
+
+    <Fact>
+    Public Sub UnePieceJointeHprimPrendUnNomQueLEcranDesResultatsListe()
+        Relever("mail/mssante/" & Boite & "/1-hprim.eml")
+        Dim recu As String = Assert.Single(Directory.GetFiles(cheminDirHPRIM))
+        Assert.Matches("resutext\d{8}_\d\dh\d\dh\d\d\.hpr$", recu)
+        Assert.StartsWith("DUR001", File.ReadAllText(recu))
+        Assert.Empty(vues)
+        Assert.Single(Directory.GetFiles(Path.Combine(boites, Boite), "*.lu"))
+    End Sub
+
+    <Fact>
+    Public Sub UnCompteRenduDeBiologiePourUnPatientInconnuLeCreeEtRangeSesResultats()
+        Relever("mail/mssante/" & Boite & "/2-cda.eml")
+        Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", vues)
+        Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
+        Dim num As String = patient.Split("|"c)(0)
+        Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)
+        Dim examen As String = Assert.Single(Lire("basepat", "SELECT num, num_medecin, date_preleve, nom FROM bio_data WHERE num_patient = " & num))
+        Assert.EndsWith("|100|02/03/2024|Glucose : 5.2  -  Groupe ABO : A positif", examen)
+        Assert.Equal({"5.2", "A positif"}, Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
+        Dim document As String = Assert.Single(Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num))
+        Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(chemin, "basedoc", document & ".xml")))
+        Assert.Equal({"40." & examen.Split("|"c)(0) & "|1.2.250.1.999.1.CRBIO-42", "30." & document & "|"},
+                     Lire("hprim", "SELECT id, uuid FROM hprim ORDER BY numMess"))
+    End Sub
+
+    <Fact>
+    Public Sub UnCompteRenduRecuDeNouveauRemplaceSesResultats()
+        Relever("mail/mssante/" & Boite & "/2-cda.eml")
+        Relever("mail/mssante/" & Boite & "/2-cda.eml")
+        Assert.Single(vues, Function(v) v.StartsWith("frm_pb_patient"))
+        Assert.Single(Lire("basepat", "SELECT num FROM bio_data WHERE num_patient > 0"))
+        Assert.Equal("3|Remplacé", Lire("hprim", "SELECT criticite, commentaires FROM hprim ORDER BY numMess")(0))
+    End Sub
+
+    <Fact>
+    Public Sub UnVoletDeSyntheseSIntegreAuDossierDuPatient()
+        installation.Executer("basepat", "INSERT INTO patient_data (num, nom, prenom, nom_naissance, date_nais, annule, ant_med, ant_chir, ant_famil, post_it, fact_famil, fact_pro, Allergie, Pathologie) " &
+                              "VALUES (2, 'MARTIN', 'Marie', 'DURAND', '1976-04-14 00:00:00', 0, '', '', '', '', '', '', '', '')")
+        installation.Executer("basesemp", "INSERT INTO t4b (num, f2, f3) VALUES (57, 'METFORMINE 500 mg cp', 61266250), (58, 'AMOXICILLINE 1 g cp', 60234100)")
+        Relever("courrier/3-vsm.eml")
+        Assert.Equal({"VSM:VSM"}, vues.Distinct())
+        Assert.Equal("Infarctus" & Chr(1) & "I21" & vbCrLf & "|Anticoagulant : surveiller l'INR" & vbCrLf & "|Exposition à l'amiante" & vbCrLf,
+                     Assert.Single(Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
+        Assert.Contains("$58$", Assert.Single(Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
+        Assert.Equal("2|METFORMINE 500 mg cp|-1", Assert.Single(Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+    End Sub
+
+End Class

@@ -1,0 +1,99 @@
+''' <summary>
+''' Les verrous de licence tels qu'ils sont : code de démarrage, code de mise à jour, code superutilisateur,
+''' mode démonstration. Chacun refuse un code vide et un code faux, et le programme reste verrouillé.
+''' </summary>
+Public Class LicenceTests
+
+    ''' <summary>Avec le logiciel hôte : son dossier (teltarex.ini, les bases du programme) nommé dans [Options].</summary>
+    Private Shared Function InstallationHote(ByVal compte As String, ByVal version As String) As Programme
+        Dim p As New Programme()
+        Dim hote As String = Path.Combine(p.Dossier, "teltarex")
+        Directory.CreateDirectory(hote)
+        File.WriteAllText(Path.Combine(hote, "teltarex.ini"), String.Join(vbCrLf, "[init]", "num_medecin=100", "[base]", "chemin_serveur=" & p.Dossier & "/", "chemin_local=" & p.Dossier & "/", ""))
+        Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
+        File.WriteAllText(ini, File.ReadAllText(ini).Replace("[Options]" & vbCrLf, "[Options]" & vbCrLf & "chemin_teltarex=" & hote & vbCrLf))
+        p.Executer("basecom", "UPDATE medecin_base SET nom = 'DUPONT', prenom = 'Jean', num_compte = '" & compte & "' WHERE num = 100")
+        p.Executer("hprim", "UPDATE tableCode SET nom = 'DUPONT', prenom = 'Jean', cabinet = 'Cabinet test', VersTeltarex = '" & version & "' WHERE num = 1")
+        Return p
+    End Function
+
+    ''' <summary>Un clic sur le bouton (la barre d'espace sans bouton), puis le message de refus fermé par Return.</summary>
+    Friend Shared Sub Refus(Optional ByVal bouton As IntPtr = Nothing)
+        Dim messages As Integer = Ecran.Nombre("Talmera")
+        If bouton = IntPtr.Zero Then Ecran.Touche("space") Else Ecran.Cliquer(bouton)
+        Assert.True(Ecran.AttendreNombre("Talmera", messages + 1))
+        Ecran.Touche("Return")
+    End Sub
+
+    <Fact>
+    Public Sub LeCodeDeDemarrageRefuseUnCodeVideEtUnCodeFaux()
+        Using p As New Programme()
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("CODE D'ENREGISTREMENT"))
+            Refus(Ecran.Trouver("Continuer"))
+            Ecran.Taper("12345")
+            Refus(Ecran.Trouver("Continuer"))
+            Assert.True(Ecran.Attendre("CODE D'ENREGISTREMENT"))
+            Assert.False(Ecran.Attendre("Mode d'utilisation", 3))
+            Assert.Equal(-1L, CLng(ParametresTests.Lire(p, "SELECT verrouTalmera FROM tableCode WHERE num = 1")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeCodeDeMiseAJourRefuseUnCodeVideEtArreteLeProgrammeSurUnCodeFaux()
+        Using p As Programme = InstallationHote("4711", "20000")
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)"))
+            Refus(Ecran.Trouver("Continuer"))
+            Ecran.Taper("12345")
+            ' Un code faux : un second message, puis le programme s'arrête.
+            Refus(Ecran.Trouver("Continuer"))
+            Threading.Thread.Sleep(1500)
+            Ecran.Touche("Return")
+            Assert.True(Ecran.AttendreFin())
+            Assert.Equal("20000", ParametresTests.Lire(p, "SELECT VersTeltarex FROM tableCode WHERE num = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnCompteDeDemonstrationArreteLeProgramme()
+        Using p As Programme = InstallationHote("démo", "10000")
+            p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0 WHERE num = 1")
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("TALMERA"))
+            ' Le message du mode démonstration est fermé par Return ; le programme s'arrête avant le choix du médecin.
+            For i As Integer = 1 To 15
+                Assert.False(Ecran.Attendre("NOM D'UTILISATEUR :", 2))
+                Ecran.Touche("Return")
+                If Ecran.AttendreFin(2) Then Exit For
+            Next
+            Assert.True(Ecran.AttendreFin(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeCodeSuperUtilisateurRefuseUnCodeVideEtUnCodeFaux()
+        Using p As Programme = InstallationHote("4711", "10000")
+            p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0 WHERE num = 1")
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            Ecran.Cliquer(Ecran.Trouver("DUPONT Jean"))
+            Ecran.Touche("ctrl+a")
+            Ecran.Taper("FENMENIA")
+            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
+            Assert.True(Ecran.Attendre("code"))
+            ' Le curseur est dans la case du code ; Tab mène au bouton de validation.
+            Ecran.Touche("Tab")
+            Refus()
+            Ecran.Taper("abcde")
+            Ecran.Touche("Tab")
+            Refus()
+            Ecran.Touche("Tab")
+            Ecran.Touche("Tab")
+            Ecran.Touche("space")
+            Assert.False(Ecran.Attendre("code", 3))
+            Assert.False(Ecran.Attendre("Mode d'utilisation", 3))
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,306 @@
+Imports System.Runtime.InteropServices
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Le choix du médecin et l'écran des paramètres (frmNomMed, frmParametres), du programme lancé jusqu'au
+''' redémarrage qui relit ce qui a été enregistré dans la base et dans Talmera.ini.
+''' </summary>
+Public Class ParametresTests
+
+    ''' <summary>Une installation déverrouillée par le test, avec deux médecins dans [Cabinet].</summary>
+    Friend Shared Function Installation() As Programme
+        Dim p As New Programme()
+        p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, cabinet = 'Cabinet test' WHERE num = 1")
+        Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
+        File.WriteAllText(ini, File.ReadAllText(ini).Replace("[Cabinet]" & vbCrLf, "[Cabinet]" & vbCrLf & "medecin1=DUPONT,Jean" & vbCrLf & "medecin2=MARTIN,Paul" & vbCrLf))
+        Return p
+    End Function
+
+    ''' <summary>Du choix du médecin (déjà choisi : Return) au menu, puis l'écran des paramètres.</summary>
+    Friend Shared Sub OuvrirParametres(ByVal p As Programme)
+        Ecran.Touche("Return")
+        Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+        Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+        ' La tuile Paramètres : son image (la voisine de l'étiquette) porte le clic.
+        Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Param", True)))
+        Assert.True(Ecran.Attendre("Laboratoires"))
+    End Sub
+
+    <Fact>
+    Public Sub LeCabinetLeTelephoneEtLeModeTestSontRelusAuRedemarrage()
+        Using p As Programme = Installation()
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            OuvrirParametres(p)
+            Ecran.Onglet(1)
+            Ecran.Cliquer(Ecran.Trouver("Modifier", parent:="Cabinet"))
+            Ecran.Cliquer(Ecran.Trouver("Cabinet test"))
+            Ecran.Touche("ctrl+a")
+            Ecran.Taper("Cabinet du Parc")
+            Ecran.Cliquer(Ecran.Trouver("Enregistrer", parent:="Cabinet"))
+            Ecran.Onglet(2)
+            Ecran.Cliquer(Ecran.Trouver("Utiliser en mode test"))
+            Dim frameTel As String = "Num" ' le cadre du numéro de la ligne
+            Ecran.Cliquer(Ecran.Trouver("Modifier", parent:=frameTel))
+            Ecran.Cliquer(Ecran.Trouver("", parent:=frameTel))
+            Ecran.Taper("0102030405")
+            Ecran.Cliquer(Ecran.Trouver("Enregistrer", parent:=frameTel))
+            Ecran.Attendre("0102030405")
+            Assert.Equal("Cabinet du Parc", Lire(p, "SELECT cabinet FROM tableCode WHERE num = 1"))
+            Assert.Equal("0102030405", Lire(p, "SELECT noTel FROM tableCode WHERE num = 1"))
+            Assert.Contains("mode_test=True", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini")))
+            Ecran.Cliquer(Ecran.Trouver("Retour"))
+            Assert.True(Ecran.Attendre("Terminer"))
+            Ecran.Cliquer(Ecran.Trouver("Terminer"))
+            Assert.True(Ecran.AttendreFin())
+
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            OuvrirParametres(p)
+            Ecran.Onglet(1)
+            Assert.True(Ecran.Attendre("Cabinet du Parc"))
+            Ecran.Onglet(2)
+            Assert.True(Ecran.Attendre("0102030405"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeMedecinChoisiEstPreselectionneAuDemarrageSuivant()
+        Using p As Programme = Installation()
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            Ecran.Cliquer(Ecran.Trouver("DUPONT Jean"))
+            Ecran.Touche("Down")
+            Assert.True(Ecran.Attendre("MARTIN Paul"))
+            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
+            Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+            Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
+            Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+            Ecran.Cliquer(Ecran.Trouver("Terminer"))
+            Assert.True(Ecran.AttendreFin())
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("MARTIN Paul"))
+        End Using
+    End Sub
+
+    ''' <summary>Le déverrouillage HPRIM de l'onglet Codes refuse un code vide et un code faux : la base reste verrouillée.</summary>
+    <Fact>
+    Public Sub LeCodeHprimRefuseUnCodeVideEtUnCodeFaux()
+        Using p As Programme = Installation()
+            p.Lancer()
+            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            OuvrirParametres(p)
+            Ecran.Onglet(3)
+            LicenceTests.Refus(Ecran.Trouver("Valider"))
+            ' Après le refus du code vide, le curseur est dans la case du code.
+            Ecran.Taper("12345")
+            LicenceTests.Refus(Ecran.Trouver("Valider"))
+            Assert.Equal(-1L, CLng(Lire(p, "SELECT verrouHPRIM FROM tableCode WHERE num = 1")))
+        End Using
+    End Sub
+
+    Friend Shared Function Lire(ByVal p As Programme, ByVal sql As String, Optional ByVal base As String = "hprim") As Object
+        Using c As New SqliteConnection("Data Source=" & Path.Combine(p.Dossier, base & ".mdb"))
+            c.Open()
+            Using cmd As SqliteCommand = c.CreateCommand()
+                cmd.CommandText = sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Class
+
+''' <summary>
+''' L'écran X du test vu comme un utilisateur : fenêtres (chaque contrôle Mono en est une, nommée par son texte),
+''' clics et touches par l'extension XTest.
+''' </summary>
+Friend Module Ecran
+
+    Private Class Fenetre
+        Public Id As IntPtr
+        Public Nom As String
+        Public Parent As String
+    End Class
+
+    ''' <summary>Les fenêtres affichées, dans l'ordre de l'arbre (la plus haute en dernier).</summary>
+    Private Function Affichees() As List(Of Fenetre)
+        Dim liste As New List(Of Fenetre)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Parcourir(d, XDefaultRootWindow(d), "", liste)
+        XCloseDisplay(d)
+        Return liste
+    End Function
+
+    Private Sub Parcourir(ByVal d As IntPtr, ByVal w As IntPtr, ByVal parent As String, ByVal liste As List(Of Fenetre))
+        Dim attributs(255) As Byte
+        If XGetWindowAttributes(d, w, attributs) = 0 OrElse BitConverter.ToInt32(attributs, 92) <> 2 Then Exit Sub
+        Dim nom As String = ""
+        Dim p As IntPtr
+        If XFetchName(d, w, p) <> 0 And p <> IntPtr.Zero Then
+            nom = Marshal.PtrToStringAnsi(p)
+            XFree(p)
+        End If
+        liste.Add(New Fenetre With {.Id = w, .Nom = nom, .Parent = parent})
+        Dim racine, pere, enfants As IntPtr
+        Dim n As UInteger
+        If XQueryTree(d, w, racine, pere, enfants, n) = 0 Then Exit Sub
+        For i As Integer = 0 To CInt(n) - 1
+            Parcourir(d, Marshal.ReadIntPtr(enfants, i * IntPtr.Size), If(nom <> "", nom, parent), liste)
+        Next
+        If enfants <> IntPtr.Zero Then XFree(enfants)
+    End Sub
+
+    ''' <summary>La dernière fenêtre affichée de ce nom (ou qui commence par lui), sous un cadre qui commence par parent.</summary>
+    Public Function Trouver(ByVal nom As String, Optional ByVal debut As Boolean = False, Optional ByVal parent As String = Nothing) As IntPtr
+        Dim fin As Date = Now.AddSeconds(20)
+        Do
+            Dim f As Fenetre = Affichees().LastOrDefault(Function(x) (x.Nom = nom Or (debut And x.Nom.StartsWith(nom))) And (parent Is Nothing OrElse x.Parent.StartsWith(parent)))
+            If f IsNot Nothing Then Return f.Id
+            Threading.Thread.Sleep(250)
+        Loop While Now < fin
+        Throw New Xunit.Sdk.XunitException("Aucune fenêtre " & nom)
+    End Function
+
+    Public Function Attendre(ByVal nom As String, Optional ByVal secondes As Integer = 20) As Boolean
+        Dim fin As Date = Now.AddSeconds(secondes)
+        Do
+            If Affichees().Exists(Function(x) x.Nom = nom) Then Return True
+            Threading.Thread.Sleep(250)
+        Loop While Now < fin
+        Return False
+    End Function
+
+    Public Function Nombre(ByVal nom As String) As Integer
+        Return Affichees().Where(Function(x) x.Nom = nom).Count()
+    End Function
+
+    ''' <summary>Vrai dès que n fenêtres affichées portent ce nom (un message porte le titre du programme).</summary>
+    Public Function AttendreNombre(ByVal nom As String, ByVal n As Integer, Optional ByVal secondes As Integer = 20) As Boolean
+        Dim fin As Date = Now.AddSeconds(secondes)
+        Do
+            If Nombre(nom) >= n Then Return True
+            Threading.Thread.Sleep(250)
+        Loop While Now < fin
+        Return False
+    End Function
+
+    ''' <summary>Vrai quand le programme n'a plus de fenêtre à l'écran.</summary>
+    Public Function AttendreFin(Optional ByVal secondes As Integer = 20) As Boolean
+        Dim fin As Date = Now.AddSeconds(secondes)
+        Do
+            If Not Affichees().Exists(Function(x) x.Nom.StartsWith("TALMERA")) Then Return True
+            Threading.Thread.Sleep(250)
+        Loop While Now < fin
+        Return False
+    End Function
+
+    ''' <summary>L'autre enfant du parent de w (l'image d'une tuile dont w est l'étiquette).</summary>
+    Public Function Voisine(ByVal w As IntPtr) As IntPtr
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim racine, pere, enfants As IntPtr
+        Dim n As UInteger
+        XQueryTree(d, w, racine, pere, enfants, n)
+        XQueryTree(d, pere, racine, pere, enfants, n)
+        Dim v As IntPtr = w
+        For i As Integer = 0 To CInt(n) - 1
+            If Marshal.ReadIntPtr(enfants, i * IntPtr.Size) <> w Then v = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
+        Next
+        XFree(enfants)
+        XCloseDisplay(d)
+        Return v
+    End Function
+
+    ''' <summary>Un clic au point (x, y) de w, son centre par défaut.</summary>
+    Public Sub Cliquer(ByVal w As IntPtr, Optional ByVal x As Integer = -1, Optional ByVal y As Integer = -1)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim attributs(255) As Byte
+        XGetWindowAttributes(d, w, attributs)
+        If x < 0 Then x = BitConverter.ToInt32(attributs, 8) \ 2
+        If y < 0 Then y = BitConverter.ToInt32(attributs, 12) \ 2
+        Dim ex, ey As Integer
+        Dim enfant As IntPtr
+        XTranslateCoordinates(d, w, XDefaultRootWindow(d), x, y, ex, ey, enfant)
+        XTestFakeMotionEvent(d, -1, ex, ey, IntPtr.Zero)
+        XTestFakeButtonEvent(d, 1, 1, IntPtr.Zero)
+        XTestFakeButtonEvent(d, 1, 0, IntPtr.Zero)
+        XFlush(d)
+        XCloseDisplay(d)
+        Threading.Thread.Sleep(700)
+    End Sub
+
+    ''' <summary>L'onglet n (depuis 0) des paramètres : clic sur le premier, puis flèche droite.</summary>
+    Public Sub Onglet(ByVal n As Integer)
+        Dim page As IntPtr = Trouver("Laboratoires")
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim racine, onglets, enfants As IntPtr
+        Dim nb As UInteger
+        XQueryTree(d, page, racine, onglets, enfants, nb)
+        XFree(enfants)
+        XCloseDisplay(d)
+        Cliquer(onglets, 20, 8)
+        For i As Integer = 1 To n
+            Touche("Right")
+        Next
+    End Sub
+
+    ''' <summary>Comme un gestionnaire de fenêtres, la fenêtre principale prend l'écran.</summary>
+    Public Sub Agrandir(ByVal nom As String)
+        Dim w As IntPtr = Trouver(nom)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        XMoveResizeWindow(d, w, 0, 0, 1280, 1000)
+        XFlush(d)
+        XCloseDisplay(d)
+        Threading.Thread.Sleep(1500)
+    End Sub
+
+    ''' <summary>Une touche (keysym X), "ctrl+" devant pour la tenir avec Control.</summary>
+    Public Sub Touche(ByVal keysym As String)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim ctrl As UInteger = XKeysymToKeycode(d, XStringToKeysym("Control_L"))
+        If keysym.StartsWith("ctrl+") Then XTestFakeKeyEvent(d, ctrl, 1, IntPtr.Zero)
+        Appuyer(d, keysym.Replace("ctrl+", ""), False)
+        If keysym.StartsWith("ctrl+") Then XTestFakeKeyEvent(d, ctrl, 0, IntPtr.Zero)
+        XFlush(d)
+        XCloseDisplay(d)
+        Threading.Thread.Sleep(500)
+    End Sub
+
+    ''' <summary>Du texte de lettres, chiffres et espaces.</summary>
+    Public Sub Taper(ByVal texte As String)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        For Each c As Char In texte
+            Appuyer(d, If(c = " "c, "space", c.ToString()), Char.IsUpper(c))
+            XFlush(d)
+            Threading.Thread.Sleep(40)
+        Next
+        XCloseDisplay(d)
+        Threading.Thread.Sleep(300)
+    End Sub
+
+    Private Sub Appuyer(ByVal d As IntPtr, ByVal keysym As String, ByVal majuscule As Boolean)
+        Dim shift As UInteger = XKeysymToKeycode(d, XStringToKeysym("Shift_L"))
+        Dim code As UInteger = XKeysymToKeycode(d, XStringToKeysym(keysym))
+        If majuscule Then XTestFakeKeyEvent(d, shift, 1, IntPtr.Zero)
+        XTestFakeKeyEvent(d, code, 1, IntPtr.Zero)
+        XTestFakeKeyEvent(d, code, 0, IntPtr.Zero)
+        If majuscule Then XTestFakeKeyEvent(d, shift, 0, IntPtr.Zero)
+    End Sub
+
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nom As IntPtr) As IntPtr
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal d As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef racine As IntPtr, ByRef parent As IntPtr, ByRef enfants As IntPtr, ByRef n As UInteger) As Integer
+    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef nom As IntPtr) As Integer
+    Private Declare Function XGetWindowAttributes Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal attributs As Byte()) As Integer
+    Private Declare Function XTranslateCoordinates Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal dest As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef dx As Integer, ByRef dy As Integer, ByRef enfant As IntPtr) As Integer
+    Private Declare Function XMoveResizeWindow Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal largeur As UInteger, ByVal hauteur As UInteger) As Integer
+    Private Declare Function XFree Lib "libX11.so.6" (ByVal p As IntPtr) As Integer
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Ansi Function XStringToKeysym Lib "libX11.so.6" (ByVal s As String) As IntPtr
+    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (ByVal d As IntPtr, ByVal k As IntPtr) As Byte
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal code As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal ecran As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delai As IntPtr) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal bouton As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
+
+End Module
