@@ -19,9 +19,9 @@ Partial Class MDIPrincipal
 	Private components As System.ComponentModel.IContainer
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Public WithEvents Ti As System.Windows.Forms.Timer
-    Public WithEvents _boutonMenu_0 As System.Windows.Forms.Button
-    Public WithEvents _boutonMenu_1 As System.Windows.Forms.Button
-    Public WithEvents _boutonMenu_2 As System.Windows.Forms.Button
+    Public WithEvents _boutonMenu_0 As BoutonMenu
+    Public WithEvents _boutonMenu_1 As BoutonMenu
+    Public WithEvents _boutonMenu_2 As BoutonMenu
     Public WithEvents Picture1 As System.Windows.Forms.Panel
     Public WithEvents t_message As System.Windows.Forms.Label
     Public WithEvents Image1 As System.Windows.Forms.PictureBox
@@ -35,9 +35,9 @@ Partial Class MDIPrincipal
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Ti = New System.Windows.Forms.Timer(Me.components)
         Me.Picture1 = New System.Windows.Forms.Panel()
-        Me._boutonMenu_0 = New System.Windows.Forms.Button()
-        Me._boutonMenu_1 = New System.Windows.Forms.Button()
-        Me._boutonMenu_2 = New System.Windows.Forms.Button()
+        Me._boutonMenu_0 = New BoutonMenu()
+        Me._boutonMenu_1 = New BoutonMenu()
+        Me._boutonMenu_2 = New BoutonMenu()
         Me.t_message = New System.Windows.Forms.Label()
         Me.lmessage = New System.Windows.Forms.Panel()
         Me.Image1 = New System.Windows.Forms.PictureBox()

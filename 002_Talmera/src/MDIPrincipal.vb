@@ -178,3 +178,12 @@ MDIPrincipal_Load_Error:
     Private Sub Ti_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ti.Tick
     End Sub
 End Class
+
+''' <summary>
+''' A button of the menu bar (Picture1) that keeps its pressed state in Value, which
+''' boutonMenu_MouseUp and frmKermit_R2 read and set.
+''' </summary>
+Friend Class BoutonMenu
+    Inherits System.Windows.Forms.Button
+    Public Property Value As Boolean
+End Class

@@ -34,7 +34,7 @@ Partial Module bascommun
 	Public glossaire_titre As DAO.Recordset
 	Public num_glossaire, num_sous_glossaire As Short
 	'preference doit etre mise à jour de fichier ini
-	Public bpref() As Boolean
+	Public bpref(76) As Boolean
 	Public vpref() As Short
 	
 	' initialise les tables communes

@@ -145,7 +145,7 @@ error1:
             'cache l'ecran
             f.tout.Visible = False
             If flg_HPRIM = False Then
-                f.enregistre_Click()
+                f.enregistre_Click(Nothing, New System.EventArgs())
                 f.enregistre.enabled = False
             End If
             flg_deactive = False
@@ -394,7 +394,7 @@ erreur_maj_cnom:
 		flg_cnom = True
 		If f.n_data > 0 Then
 			If Not flg_HPRIM Then
-				f.enregistre_Click()
+				f.enregistre_Click(Nothing, New System.EventArgs())
 			End If
 		End If
 		flg_cnom = False

@@ -145,6 +145,8 @@ Partial Friend Class frmHPRIM2
                     Dim fs As FileStream = File.Open(strCreaFromFich.cheminFichier, FileMode.Open)
                     strCreaFromFich.contenu = StreamUtil.getStandardStringFromStream(fs)
                     fs.Close()
+                    ' Aucun message d'un fichier reçu n'est traité : un "N" par message.
+                    strCreaFromFich.messTraites = StrDup(Math.Max(NbMessDansEnvoi(strCreaFromFich.contenu), 1), "N")
 
                     lststr.Add(strCreaFromFich)
                 End If

@@ -1230,7 +1230,7 @@ error_segment:
 
             If bascommun.num_classe_var = 4 Or bascommun.num_classe_var = 3 Or bascommun.num_classe_var = 2 Then
                 lettre_clef.Text = reduc(var_ext.Fields("lettre_clef").Value, 0)
-                coef.Text = verif_sep_deci(var_ext.Fields("coeff").Value)
+                coef.Text = verif_sep_deci(CStr(var_ext.Fields("coeff").Value))
             End If
 
             Select Case bascommun.num_type_var
@@ -1400,6 +1400,7 @@ error_segment:
             End If
             rs_tmp.Close()
             n_data = basbase.addnew_enr(var_ext)
+            var_ext.Fields("annule").Value = False
             ajout_n(n_data, mem_n)
         Else
             basbase.selenr(n_data, var_ext)
@@ -1428,7 +1429,7 @@ error_segment:
         End If
         If bascommun.num_classe_var = 4 Or bascommun.num_classe_var = 3 Or bascommun.num_classe_var = 2 Then
             var_ext.Fields("lettre_clef").Value = lettre_clef.Text
-            var_ext.Fields("coeff").Value = Val(verif_sep_deci(coef.Text).Replace(",", "."))
+            var_ext.Fields("coeff").Value = Val(Replace(coef.Text, ",", "."))
         End If
 
         ' param1: the member variables of a list, the two norms, or the choices, each behind its

@@ -125,6 +125,7 @@ PROBLEME_ECRITURE:
         On Error GoTo L0
 
         fichier = chemin & "\imprim.hpm"
+        fichierImpression(fichier)
 
         'mise en place imprim
         choixImpr.orientation = 1

@@ -1,10 +1,12 @@
-Option Compare Text
+﻿Option Compare Text
 Option Strict Off
 Option Explicit On
 
 Imports System.IO
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports Teleservices.fonctionsCommunes
+Imports Teleservices.CommunBiologie
+Imports DMPLibrary.Tools.CDAReader
 
 ''' <summary>
 ''' Réception des résultats HPRIM : état partagé par frmHPRIM2, frmTConsult, frmresult et les
@@ -421,7 +423,9 @@ Module hprim
         ReDim liste_fichiers(0)
         nb_fichiers = 0
         If Directory.Exists(dossier) Then
-            fichiers = Directory.GetFiles(dossier, Path.GetFileName(masque.Replace("\", "/")), IIf(sousDossiers, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly))
+            ' Windows compare les noms sans la casse (Option Compare Text : Like aussi).
+            fichiers = Array.FindAll(Directory.GetFiles(dossier, "*", IIf(sousDossiers, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly)),
+                                     Function(f) Path.GetFileName(f) Like Path.GetFileName(masque.Replace("\", "/")))
             Array.Sort(fichiers, StringComparer.OrdinalIgnoreCase)
             ReDim liste_fichiers(fichiers.Length)
             For Each f As String In fichiers
@@ -490,6 +494,10 @@ Module hprim
                 Case ".TXT", ".HPM", ".HPB", ".HPR", ""
                     If videsinothing(.contenuFichier) <> "" And Not Directory.Exists(nom) Then
                         contenuFichierTemporaire = .contenuFichier
+                        If File.Exists(nom) Then cheminFichierTemporaire = nom
+                        hprim1 = isHPRIM1(.contenuFichier)
+                        infosPatient(.contenuFichier, Math.Max(.place_dans_fich, 1))
+                        lectureResultats(.contenuFichier, Math.Max(.place_dans_fich, 1))
                         plusDeLectureMedPatVar = True
                         Exit Sub
                     End If
@@ -535,10 +543,153 @@ Module hprim
         pasDansBase = num_patient = 0
         frmresult.Show()
         frmresult.attente()
+        If Not (annulProcedure Or pasDeChoix) And frmresult._SSChoixSauve_1.Checked Then
+            sauveResultatsBase()
+            frmpause.Hide()
+            annulProcedure = annulVar
+        End If
+        ' Fermée par le code, frmresult refuse (FormClosing) : la suivante en est une neuve, rechargée.
+        frmresult.Dispose()
         If annulProcedure Or pasDeChoix Then Exit Sub
+        If numMess < 0 And File.Exists(res_donnees(resulSelect).nomFichier) Then numMess = envoiDansBase(res_donnees(resulSelect).nomFichier)
         If numMess >= 0 Then majEtatMessage(numMess, place, nomChampMessTraites, "O")
         res_donnees(resulSelect).messTraites = True
+        With frmHPRIM2.ListViewResult.Items(resulSelect - 1)
+            .Text = "Traité"
+            .ImageIndex = IIf(num_patient > 0, 4, 5)
+        End With
     End Sub
+
+    ''' <summary>
+    ''' Range dans la table hprim l'envoi reçu en fichier dont un message vient d'être traité (ses
+    ''' messages non traités, patient connu) et garde le fichier sous le nom .old, comme
+    ''' l'effacement ; les messages listés de ce fichier pointent désormais sur la ligne. Rend son numMess.
+    ''' </summary>
+    Private Function envoiDansBase(ByVal fichier As String) As Integer
+        Dim rs As DAO.Recordset
+        Dim contenu As String = videsinothing(res_donnees(resulSelect).contenuFichier)
+        Dim etats As String = StrDup(Math.Max(NbMessDansEnvoi(contenu), 1), "N")
+        Dim k As Integer
+        rs = baseHPRIM.OpenRecordset(nomTableHPRIM, DAO.RecordsetTypeEnum.dbOpenTable)
+        rs.AddNew()
+        envoiDansBase = rs.Fields("numMess").Value
+        rs.Fields(nomContenu).Value = contenu
+        rs.Fields(nomDate).Value = File.GetLastWriteTime(fichier)
+        rs.Fields(nomExtension).Value = LCase(Mid(Path.GetExtension(fichier), 2))
+        rs.Fields(nomChampMessTraites).Value = etats
+        rs.Fields(nomChampProp).Value = etats
+        rs.Fields(nomChampConsulte).Value = etats
+        rs.Fields(nomChampPatConnu).Value = Replace(etats, "N", "O")
+        rs.Fields(nomChampTraite).Value = False
+        rs.Update()
+        rs.Close()
+        File.Move(fichier, fichier & ".old")
+        For k = 1 To UBound(res_donnees)
+            If res_donnees(k).nomFichier = fichier Then listeMess(k).numMess = envoiDansBase
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Classe les lignes RES du message en cours dans la biologie du patient (choix "Base de
+    ''' données" de frmresult) : chaque libellé trouve sa variable bio_base par la table des
+    ''' correspondances, sinon par son nom ; un libellé inconnu ouvre frmVarInconnue (lier, créer,
+    ''' ignorer ou annuler : annulVar). Crée un examen bio_data et ses lignes ; rend son numéro,
+    ''' 0 quand rien n'est classé. Sans partie codée, le texte n'est classé (bio_com) qu'avec stockageNonStructure.
+    ''' </summary>
+    Public Function sauveResultatsBase() As Integer
+        Dim frm As New frmbio
+        Dim k, numVar, u As Integer
+        annulVar = False
+        If num_patient = 0 Or (pasStruct And Not stockageNonStructure) Then Return 0
+        frm.ts = New List(Of type_biologie)
+        For k = 1 To nbChamps
+            indexResult = k
+            numVar = numVariableBio(resultats(k).libelleAnalyse, u)
+            If numVar = 0 Then numVar = variableInconnue(k, u)
+            If annulVar Then Return 0
+            If numVar > 0 Then
+                Dim tb As New type_biologie
+                tb.Initialize()
+                tb.IdExType = numVar
+                tb.Etat = "E"
+                tb.variable.codeVariable = resultats(k).codeAnalyse
+                tb.variable.libelleVariable = resultats(k).libelleAnalyse
+                Dim v As type_valeur = resultats(k).valeurs(u)
+                tb.variable.uniteVariable.Add(New uneUniteVariable With {.valeurVariable = v.result, .uniteVariable = v.unite, .lowRef = v.valNormInf, .highRef = v.valNormSup})
+                frm.ts.Add(tb)
+            End If
+        Next
+        If frm.ts.Count = 0 And Not pasStruct Then Return 0
+        sauveResultatsBase = basbase.addnew_enr(bio, Nothing, Nothing)
+        bio.Fields("num_patient").Value = num_patient
+        bio.Fields("num_medecin").Value = num_medecin
+        bio.Fields("date").Value = CDate(date_jour)
+        bio.Fields("num_document").Value = 0
+        bio.Fields("num_consult").Value = 1
+        bio.Fields("entete").Value = "¤" & videsinull(medecin.Fields("nom")) & "¤¤¤¤¤" & date_jour & "¤"
+        bio.Fields("saisie").Value = True
+        bio.Fields("nom").Value = Left("Résultat " & laboHPRIM, 255)
+        bio.Fields("date_preleve").Value = IIf(IsDate(datePreleve), VB6.Format(datePreleve, "dd/mm/yyyy"), date_jour)
+        If pasStruct Then bio.Fields("bio_com").Value = messageCourant()
+        frm.sauvegardeComposition(bio, sauveResultatsBase, True)
+        basbase.update_enr(bio, Nothing)
+        frm.Dispose()
+    End Function
+
+    ''' <summary>
+    ''' Variable bio_base du libellé reçu : celle de la table des correspondances (u reçoit l'unité
+    ''' du résultat en cours, 0 ou 1, qui est la sienne), sinon la variable non annulée de ce nom ; 0 sinon.
+    ''' </summary>
+    Private Function numVariableBio(ByVal libelle As String, ByRef u As Integer) As Integer
+        Dim qd As DAO.QueryDef
+        Dim rs As DAO.Recordset
+        u = 0
+        qd = baseHPRIM.CreateQueryDef("", "PARAMETERS pNom Text ( 255 ); SELECT numBioBase, unite FROM [" & nomTableHPRIMCORRESP & "] WHERE nom = pNom;")
+        qd.Parameters("pNom").Value = libelle
+        rs = qd.OpenRecordset()
+        If Not rs.EOF Then
+            numVariableBio = Val(videsinull(rs.Fields("numBioBase")))
+            If videsinull(rs.Fields("unite")) <> "" And videsinull(rs.Fields("unite")) = resultats(indexResult).valeurs(1).unite Then u = 1
+        End If
+        rs.Close()
+        qd.Close()
+        If numVariableBio > 0 Then Exit Function
+        qd = base_com.CreateQueryDef("", "PARAMETERS pNom Text ( 255 ); SELECT num FROM bio_base WHERE nom = pNom AND annule = False;")
+        qd.Parameters("pNom").Value = libelle
+        rs = qd.OpenRecordset()
+        If Not rs.EOF Then numVariableBio = rs.Fields("num").Value
+        rs.Close()
+        qd.Close()
+    End Function
+
+    ''' <summary>
+    ''' Montre frmVarInconnue pour le résultat k et attend le choix : rend la variable liée ou
+    ''' créée (u : l'unité choisie), 0 pour une variable ignorée ou un traitement annulé.
+    ''' </summary>
+    Private Function variableInconnue(ByVal k As Integer, ByRef u As Integer) As Integer
+        Dim d As Double
+        var_num = Double.TryParse(resultats(k).valeurs(0).result, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d)
+        variable_de_liste = False
+        variable_creation = ""
+        continue_Renamed = False
+        continueVar = False
+        With frmVarInconnue
+            .varInconnue.Text = resultats(k).libelleAnalyse
+            ._unite_0.Text = resultats(k).valeurs(0).unite
+            ._unite_1.Text = resultats(k).valeurs(1).unite
+            .Show()
+            .label_no_var.Text = k & "/" & nbChamps
+            .MAJ_liste_var()
+        End With
+        While Not continue_Renamed
+            System.Windows.Forms.Application.DoEvents()
+        End While
+        frmVarInconnue.Hide()
+        If annulVar Or Not continueVar Then Return 0
+        u = IIf(frmVarInconnue._SSUnite_1.Checked, 1, 0)
+        If choixMAJVar(1) Then Return numVariableBio(variable_creation, 0)
+        Return numVariableBio(resultats(k).libelleAnalyse, 0)
+    End Function
 
     ''' <summary>Met la lettre etat à la place du message dans le champ d'état de la ligne numMess.</summary>
     Public Sub majEtatMessage(ByVal numMess As Integer, ByVal place As Integer, ByVal nomChamp As String, ByVal etat As String)
@@ -578,10 +729,35 @@ Module hprim
         rs.Fields("texte").Value = texte
         basbase.update_enr(rs, Nothing)
         rs.Close()
-        Directory.CreateDirectory(cheminBasesTeltarex & "\basedoc")
-        File.WriteAllText(cheminBasesTeltarex & "\basedoc\" & n & ".txt", texte, System.Text.Encoding.Default)
+        Directory.CreateDirectory(Path.Combine(cheminBasesTeltarex, "basedoc"))
+        File.WriteAllText(Path.Combine(cheminBasesTeltarex, "basedoc", n & ".txt"), texte, System.Text.Encoding.Default)
         transfert_Document = True
     End Function
+
+    ''' <summary>
+    ''' Écrit le fichier que frmresult imprime : six lignes d'en-tête (laboratoire, patient,
+    ''' naissance, adresse, prélèvement, prescripteur), puis le texte du message en cours sans
+    ''' ses lignes d'en-tête ni sa partie codée.
+    ''' </summary>
+    Public Sub fichierImpression(ByVal fichier As String)
+        Dim l() As String = lignesEnvoi(messageCourant())
+        Dim k As Integer
+        Dim n As Integer = FreeFile()
+        ' frmTConsult_t a peut-être déjà ajouté le code postal et la ville à l'adresse.
+        Dim adresse As String = IIf(InStr(adrPatient, CPPatient & " " & VillePatient) > 0, adrPatient, adrPatient & " " & CPPatient & " " & VillePatient)
+        FileOpen(n, fichier, OpenMode.Output)
+        PrintLine(n, "Laboratoire : " & laboHPRIM)
+        PrintLine(n, "Patient : " & nomPatient & " " & prenomPatient)
+        PrintLine(n, "Né(e) le : " & dateNaissPatient)
+        PrintLine(n, "Adresse : " & Trim(adresse))
+        PrintLine(n, "Prélèvement du : " & datePreleve)
+        PrintLine(n, "Prescripteur : " & medecinHPRIM)
+        For k = NbLignesEntete To l.Length - 1
+            If Trim(l(k)) = MarqueCodage Then Exit For
+            PrintLine(n, l(k))
+        Next
+        FileClose(n)
+    End Sub
 
     ''' <summary>Texte du message en cours (sa place dans l'envoi en cours de traitement).</summary>
     Private Function messageCourant() As String

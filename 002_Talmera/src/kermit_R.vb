@@ -347,6 +347,8 @@ Module kermit_R
                         rs.Fields(nomExtension).Value = "hpm"
                         rs.Fields(nomChampMessTraites).Value = "N"
                         rs.Fields(nomChampProp).Value = ""
+                        rs.Fields(nomChampConsulte).Value = ""
+                        rs.Fields(nomChampPatConnu).Value = ""
                         rs.Update()
                         rs.Close()
                     End If

@@ -48,11 +48,12 @@ Public Class BiologieTests
         num_patient = 2
         table_pat = base_pat.OpenRecordset("patient_data", DAO.RecordsetTypeEnum.dbOpenTable)
         selenr(num_patient, table_pat)
+        clear_tampon()
         frmbio.frmbio_Load(Nothing, New EventArgs())
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        frmbio.Close()
+        frmbio.Hide()
         installation.Dispose()
         Threading.Thread.CurrentThread.CurrentCulture = culture
     End Sub
@@ -159,7 +160,7 @@ Public Class BiologieTests
         frmbio.enregistre_Click(Nothing, New EventArgs())
         Dim examen As DAO.Recordset = Lire(base_pat, "SELECT * FROM bio_data WHERE num_patient = 2")
         Assert.Equal("15/03/2024", examen.Fields("date_preleve").Value)
-        Assert.Equal("Glycémie : 0,9  -  Sodium : 130", examen.Fields("nom").Value)
+        Assert.Equal("Glycémie : 0,9 g/l  -  Sodium : 130 mmol/l", examen.Fields("nom").Value)
         Assert.NotEqual("", examen.Fields("composition").Value)
 
         Montrer(1)
@@ -168,6 +169,40 @@ Public Class BiologieTests
         Assert.Equal({"0,9", "", "130"}, Enumerable.Range(0, 3).Select(Function(i) frmbio.saisie(i).Text))
         Assert.Equal({"Glycémie", "Potassium", "Sodium"}, Enumerable.Range(0, 3).Select(Function(i) frmbio.libelle(i).Text))
         Assert.Equal({Couleur(0), Couleur(4)}, {frmbio.saisie(0).ForeColor, frmbio.saisie(2).ForeColor})
+    End Sub
+
+    <Fact>
+    Public Sub UneVariableDefinieSertALaSaisie()
+        ' Comme Alt+Inser sur la liste des variables de l'écran de saisie : la classe biologie, une nouvelle.
+        tampon(0) = "bio"
+        tampon(1) = CStr(calcul_num_var_ext(4, 1))
+        Using f As New frmdefvar1
+            f.Show()
+            f.nom.Text = "Hémoglobine"
+            f._stype_2.Checked = True
+            f.stype_Click(f._stype_2, New EventArgs())
+            f.libelle.Text = "Hémoglobine"
+            f.unite.Text = "g/dl"
+            f.min.Text = "12"
+            f.max.Text = "16"
+            ' F5 sur la norme basse (bleu), F2 sur la haute (rouge).
+            f.min.Tag = "4"
+            f.max.Tag = "1"
+            Assert.True(f.enregistre.Enabled)
+            f.enregistre_Click(Nothing, New EventArgs())
+        End Using
+        Dim v As DAO.Recordset = Lire(base_com, "SELECT * FROM bio_base WHERE nom = 'Hémoglobine'")
+        Assert.Equal({"0Hémoglobine", "g/dl", "2", "¤412¤116¤"}, {v.Fields("libelle_ordo").Value, v.Fields("unite").Value, CStr(v.Fields("num_forme").Value), v.Fields("param1").Value})
+
+        Montrer(1)
+        frmbio.date_preleve.Text = "16/03/2024"
+        frmbio.maj_bouton()
+        Poser("HEM", 0)
+        Assert.Equal("g/dl", frmbio.unite(0).Text)
+        frmbio.saisie(0).Text = "10,5"
+        Assert.Equal(Couleur(4), frmbio.saisie(0).ForeColor)
+        frmbio.saisie(0).Text = "17"
+        Assert.Equal(Couleur(1), frmbio.saisie(0).ForeColor)
     End Sub
 
 End Class

@@ -36,6 +36,8 @@ Public Class CourrierTests
         File.AppendAllText(Path.Combine(installation.Dossier, "Talmera.ini"), String.Join(vbCrLf, "", "[MsSante]", "active=1",
                            "url=http://127.0.0.1:" & port, "emails=" & Boite & ":1:100", "certificat=" & Path.Combine(donnees, "mail", "certificat-mssante.p12"), ""))
         installation.Executer("basecom", "UPDATE medecin_base SET nom = 'CARDIO', prenom = 'Felix' WHERE num = 100")
+        ' Le programme lit et écrit ses dates en jj/mm/aaaa (il tourne en français).
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         ' Ce que MDIPrincipal et frmNomMed posent avant le menu.
         CommunicationLibrary.Outils.Communication_librairie = New Interface_Communication_Entree
         chemin = installation.Dossier
@@ -84,7 +86,8 @@ Public Class CourrierTests
                                            Next
                                        End Sub
             minuterie.Start()
-            Call New frmChoixUtil().receptionMsSante()
+            ' Le menu sans sa fenêtre : son constructeur montre MDIPrincipal, que receptionMsSante n'emploie pas.
+            CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmChoixUtil)), frmChoixUtil).receptionMsSante()
         End Using
     End Sub
 
@@ -114,42 +117,126 @@ Public Class CourrierTests
         Assert.Single(Directory.GetFiles(Path.Combine(boites, Boite), "*.lu"))
     End Sub
 
-    <Fact>
-    Public Sub UnCompteRenduDeBiologiePourUnPatientInconnuLeCreeEtRangeSesResultats()
-        Relever("mail/mssante/" & Boite & "/2-cda.eml")
-        Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", vues)
-        Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
-        Dim num As String = patient.Split("|"c)(0)
-        Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)
-        Dim examen As String = Assert.Single(Lire("basepat", "SELECT num, num_medecin, date_preleve, nom FROM bio_data WHERE num_patient = " & num))
-        Assert.EndsWith("|100|02/03/2024|Glucose : 5.2  -  Groupe ABO : A positif", examen)
-        Assert.Equal({"5.2", "A positif"}, Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
-        Dim document As String = Assert.Single(Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num))
-        Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(chemin, "basedoc", document & ".xml")))
-        Assert.Equal({"40." & examen.Split("|"c)(0) & "|1.2.250.1.999.1.CRBIO-42", "30." & document & "|"},
-                     Lire("hprim", "SELECT id, uuid FROM hprim ORDER BY numMess"))
-    End Sub
-
-    <Fact>
-    Public Sub UnCompteRenduRecuDeNouveauRemplaceSesResultats()
-        Relever("mail/mssante/" & Boite & "/2-cda.eml")
-        Relever("mail/mssante/" & Boite & "/2-cda.eml")
-        Assert.Single(vues, Function(v) v.StartsWith("frm_pb_patient"))
-        Assert.Single(Lire("basepat", "SELECT num FROM bio_data WHERE num_patient > 0"))
-        Assert.Equal("3|Remplacé", Lire("hprim", "SELECT criticite, commentaires FROM hprim ORDER BY numMess")(0))
+    ''' <summary>Mme MARTIN (née DURAND), la patiente des messages, déjà au dossier sous le numéro 2.</summary>
+    Private Sub CreerPatiente()
+        installation.Executer("basepat", "INSERT INTO patient_data (num, nom, prenom, nom_naissance, date_nais, annule, ant_med, ant_chir, ant_famil, post_it, fact_famil, fact_pro, Allergie, Pathologie) " &
+                              "VALUES (2, 'MARTIN', 'Marie', 'DURAND', '1976-04-14 00:00:00', 0, '', '', '', '', '', '', '', '')")
     End Sub
 
     <Fact>
     Public Sub UnVoletDeSyntheseSIntegreAuDossierDuPatient()
-        installation.Executer("basepat", "INSERT INTO patient_data (num, nom, prenom, nom_naissance, date_nais, annule, ant_med, ant_chir, ant_famil, post_it, fact_famil, fact_pro, Allergie, Pathologie) " &
-                              "VALUES (2, 'MARTIN', 'Marie', 'DURAND', '1976-04-14 00:00:00', 0, '', '', '', '', '', '', '', '')")
+        CreerPatiente()
         installation.Executer("basesemp", "INSERT INTO t4b (num, f2, f3) VALUES (57, 'METFORMINE 500 mg cp', 61266250), (58, 'AMOXICILLINE 1 g cp', 60234100)")
         Relever("courrier/3-vsm.eml")
         Assert.Equal({"VSM:VSM"}, vues.Distinct())
         Assert.Equal("Infarctus" & Chr(1) & "I21" & vbCrLf & "|Anticoagulant : surveiller l'INR" & vbCrLf & "|Exposition à l'amiante" & vbCrLf,
                      Assert.Single(Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
         Assert.Contains("$58$", Assert.Single(Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
-        Assert.Equal("2|METFORMINE 500 mg cp|-1", Assert.Single(Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+        Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
     End Sub
+
+    <Fact>
+    Public Sub DepuisLeMenuUnCompteRenduPourUnPatientInconnuLeCreeRangeSesResultatsEtSaNouvelleVersionLesRemplace()
+        installation.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'CARDIO', prenom = 'Felix', cabinet = 'Cabinet test' WHERE num = 1")
+        For Each copie As String In {"1.eml", "2.eml"}
+            File.Copy(Path.Combine(donnees, "mail", "mssante", Boite, "2-cda.eml"), Path.Combine(boites, Boite, copie))
+        Next
+        Environment.SetEnvironmentVariable("LANG", "fr_FR.UTF-8")
+        installation.Lancer()
+        Assert.True(installation.AttendreFenetre("CARDIO Felix"))
+        installation.Touche("Return")
+        Assert.True(installation.AttendreFenetre("TALMERA - [Mode d'utilisation]"))
+        Threading.Thread.Sleep(3000)
+        ' Sans gestionnaire de fenêtres, la fenêtre principale n'est pas agrandie : on lui donne l'écran.
+        Fenetre("TALMERA - [Mode d'utilisation]", Sub(d, w) XMoveResizeWindow(d, w, 0, 0, CUInt(XDisplayWidth(d, 0)), CUInt(XDisplayHeight(d, 0))))
+        Threading.Thread.Sleep(2000)
+        Fenetre("Réception ApiCrypt", AddressOf CliquerSurLImage)
+        Assert.True(installation.AttendreFenetre("Identification du patient impossible"))
+        Threading.Thread.Sleep(2000)
+        Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", installation.Fenetres())
+        Fenetre("Je confirme, ce patient est inconnu", AddressOf Cliquer)
+        Dim ok0 = installation.AttendreFenetre("Créer") : File.WriteAllLines("/tmp/courrier/f.txt", installation.Fenetres()) : Process.Start("import", "-window root /tmp/courrier/t.png").WaitForExit() 'DBG
+        Assert.True(ok0) 'DBG
+        Fenetre("Créer", AddressOf Cliquer)
+        Dim fin As Date = Now.AddSeconds(60)
+        Do While Lire("hprim", "SELECT id FROM hprim").Count < 4 And Now < fin
+            Threading.Thread.Sleep(500)
+        Loop
+        Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
+        Dim num As String = patient.Split("|"c)(0)
+        Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)
+        Dim examen As String = Assert.Single(Lire("basepat", "SELECT num, num_medecin, date_preleve, nom FROM bio_data WHERE num_patient = " & num))
+        Assert.EndsWith("|100|02/03/2024|Glucose : 5.2  -  Groupe ABO : A positif", examen)
+        Assert.Equal({"5.2", "A positif"}, Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
+        Dim documents As List(Of String) = Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num)
+        Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(installation.Dossier, "basedoc", documents(0) & ".xml")))
+        ' Le second envoi du même document (même id) remplace l'examen du premier, qui reste à l'historique marqué remplacé.
+        Dim id As String = "40." & examen.Split("|"c)(0)
+        Assert.Equal({id & "|1.2.250.1.999.1.CRBIO-42|Remplacé", "30." & documents(0) & "||", id & "|1.2.250.1.999.1.CRBIO-42|", "30." & documents(1) & "||"},
+                     Lire("hprim", "SELECT id, uuid, commentaires FROM hprim ORDER BY numMess"))
+    End Sub
+
+    Private Sub Fenetre(ByVal titre As String, ByVal action As Action(Of IntPtr, IntPtr))
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim w As IntPtr = Chercher(d, XDefaultRootWindow(d), titre)
+        Assert.NotEqual(IntPtr.Zero, w)
+        action(d, w)
+        XFlush(d)
+        XCloseDisplay(d)
+    End Sub
+
+    Private Shared Function Chercher(ByVal d As IntPtr, ByVal w As IntPtr, ByVal titre As String) As IntPtr
+        Dim racine, parent, enfants, nom As IntPtr
+        Dim n As UInteger
+        If XFetchName(d, w, nom) <> 0 AndAlso nom <> IntPtr.Zero Then
+            Dim trouve As Boolean = Runtime.InteropServices.Marshal.PtrToStringAnsi(nom) = titre
+            XFree(nom)
+            If trouve Then Return w
+        End If
+        Chercher = IntPtr.Zero
+        If XQueryTree(d, w, racine, parent, enfants, n) = 0 Then Exit Function
+        For k As Integer = 0 To CInt(n) - 1
+            If Chercher = IntPtr.Zero Then Chercher = Chercher(d, Runtime.InteropServices.Marshal.ReadIntPtr(enfants, k * IntPtr.Size), titre)
+        Next
+        If enfants <> IntPtr.Zero Then XFree(enfants)
+    End Function
+
+    ''' <summary>Un clic du bouton 1 près du coin haut gauche de la fenêtre w.</summary>
+    Private Shared Sub Cliquer(ByVal d As IntPtr, ByVal w As IntPtr)
+        Dim x, y As Integer
+        Dim enfant As IntPtr
+        XTranslateCoordinates(d, w, XDefaultRootWindow(d), 4, 4, x, y, enfant)
+        XTestFakeMotionEvent(d, -1, x, y, IntPtr.Zero)
+        XTestFakeButtonEvent(d, 1, 1, IntPtr.Zero)
+        XTestFakeButtonEvent(d, 1, 0, IntPtr.Zero)
+    End Sub
+
+    ''' <summary>Le clic sur l'autre fenêtre de la tuile de w (une tuile du menu : son libellé w et son image).</summary>
+    Private Shared Sub CliquerSurLImage(ByVal d As IntPtr, ByVal w As IntPtr)
+        Dim racine, tuile, enfants As IntPtr
+        Dim n As UInteger
+        XQueryTree(d, w, racine, tuile, enfants, n)
+        XFree(enfants)
+        XQueryTree(d, tuile, racine, racine, enfants, n)
+        For k As Integer = 0 To CInt(n) - 1
+            Dim f As IntPtr = Runtime.InteropServices.Marshal.ReadIntPtr(enfants, k * IntPtr.Size)
+            If f <> w Then Cliquer(d, f)
+        Next
+        XFree(enfants)
+    End Sub
+
+    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nom As IntPtr) As IntPtr
+    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal d As IntPtr) As IntPtr
+    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef racine As IntPtr, ByRef parent As IntPtr, ByRef enfants As IntPtr, ByRef n As UInteger) As Integer
+    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef nom As IntPtr) As Integer
+    Private Declare Function XFree Lib "libX11.so.6" (ByVal p As IntPtr) As Integer
+    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
+    Private Declare Function XDisplayWidth Lib "libX11.so.6" (ByVal d As IntPtr, ByVal ecran As Integer) As Integer
+    Private Declare Function XDisplayHeight Lib "libX11.so.6" (ByVal d As IntPtr, ByVal ecran As Integer) As Integer
+    Private Declare Function XMoveResizeWindow Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal largeur As UInteger, ByVal hauteur As UInteger) As Integer
+    Private Declare Function XTranslateCoordinates Lib "libX11.so.6" (ByVal d As IntPtr, ByVal de As IntPtr, ByVal vers As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef x2 As Integer, ByRef y2 As Integer, ByRef enfant As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal ecran As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delai As IntPtr) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal bouton As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
 
 End Class

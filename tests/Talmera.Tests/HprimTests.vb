@@ -1,9 +1,5 @@
 Imports Talmera
 
-' Le programme garde son état dans des modules partagés (hprim, bascommun) : les classes de test qui les
-' touchent ne tournent pas en même temps.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Lecture d'un envoi HPRIM (module hprim) : messages et leurs bornes, en-tête d'un message,
 ''' résultats codés, envoi en texte seul, envoi chiffré.

@@ -6,7 +6,7 @@ Public Class LicenceTests
 
     ''' <summary>Avec le logiciel hôte : son dossier (teltarex.ini, les bases du programme) nommé dans [Options].</summary>
     Private Shared Function InstallationHote(ByVal compte As String, ByVal version As String) As Programme
-        Dim p As New Programme()
+        Dim p As Programme = Ecran.Installer()
         Dim hote As String = Path.Combine(p.Dossier, "teltarex")
         Directory.CreateDirectory(hote)
         File.WriteAllText(Path.Combine(hote, "teltarex.ini"), String.Join(vbCrLf, "[init]", "num_medecin=100", "[base]", "chemin_serveur=" & p.Dossier & "/", "chemin_local=" & p.Dossier & "/", ""))
@@ -27,7 +27,7 @@ Public Class LicenceTests
 
     <Fact>
     Public Sub LeCodeDeDemarrageRefuseUnCodeVideEtUnCodeFaux()
-        Using p As New Programme()
+        Using p As Programme = Ecran.Installer()
             p.Lancer()
             Assert.True(p.AttendreFenetre("CODE D'ENREGISTREMENT"))
             Refus(Ecran.Trouver("Continuer"))
@@ -50,7 +50,7 @@ Public Class LicenceTests
             Refus(Ecran.Trouver("Continuer"))
             Threading.Thread.Sleep(1500)
             Ecran.Touche("Return")
-            Assert.True(Ecran.AttendreFin())
+            Assert.True(Ecran.AttendreFin(p))
             Assert.Equal("20000", ParametresTests.Lire(p, "SELECT VersTeltarex FROM tableCode WHERE num = 1"))
         End Using
     End Sub
@@ -65,9 +65,9 @@ Public Class LicenceTests
             For i As Integer = 1 To 15
                 Assert.False(Ecran.Attendre("NOM D'UTILISATEUR :", 2))
                 Ecran.Touche("Return")
-                If Ecran.AttendreFin(2) Then Exit For
+                If Ecran.AttendreFin(p, 2) Then Exit For
             Next
-            Assert.True(Ecran.AttendreFin(1))
+            Assert.True(Ecran.AttendreFin(p, 1))
         End Using
     End Sub
 
@@ -81,17 +81,16 @@ Public Class LicenceTests
             Ecran.Touche("ctrl+a")
             Ecran.Taper("FENMENIA")
             Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-            Assert.True(Ecran.Attendre("code"))
-            ' Le curseur est dans la case du code ; Tab mène au bouton de validation.
-            Ecran.Touche("Tab")
-            Refus()
+            Assert.True(Ecran.Attendre("CODE FENMENIA :"))
+            ' La case du code, puis les deux boutons sans texte : valider à gauche, quitter à droite.
+            Dim controles As List(Of IntPtr) = Ecran.Voisines(Ecran.Trouver("CODE FENMENIA :"))
+            Refus(controles(1))
+            Ecran.Cliquer(controles(0))
             Ecran.Taper("abcde")
-            Ecran.Touche("Tab")
-            Refus()
-            Ecran.Touche("Tab")
-            Ecran.Touche("Tab")
-            Ecran.Touche("space")
-            Assert.False(Ecran.Attendre("code", 3))
+            Refus(controles(1))
+            Ecran.Cliquer(controles(2))
+            Assert.False(Ecran.Attendre("CODE FENMENIA :", 3))
+            Assert.True(Ecran.Attendre("NOM D'UTILISATEUR :"))
             Assert.False(Ecran.Attendre("Mode d'utilisation", 3))
         End Using
     End Sub

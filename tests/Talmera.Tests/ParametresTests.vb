@@ -1,6 +1,9 @@
 Imports System.Runtime.InteropServices
 Imports Mono.Data.Sqlite
 
+' Les tests lancent le programme, qui refuse une seconde instance, sur un même écran : un à la fois.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Le choix du médecin et l'écran des paramètres (frmNomMed, frmParametres), du programme lancé jusqu'au
 ''' redémarrage qui relit ce qui a été enregistré dans la base et dans Talmera.ini.
@@ -9,7 +12,7 @@ Public Class ParametresTests
 
     ''' <summary>Une installation déverrouillée par le test, avec deux médecins dans [Cabinet].</summary>
     Friend Shared Function Installation() As Programme
-        Dim p As New Programme()
+        Dim p As Programme = Ecran.Installer()
         p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, cabinet = 'Cabinet test' WHERE num = 1")
         Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
         File.WriteAllText(ini, File.ReadAllText(ini).Replace("[Cabinet]" & vbCrLf, "[Cabinet]" & vbCrLf & "medecin1=DUPONT,Jean" & vbCrLf & "medecin2=MARTIN,Paul" & vbCrLf))
@@ -18,11 +21,11 @@ Public Class ParametresTests
 
     ''' <summary>Du choix du médecin (déjà choisi : Return) au menu, puis l'écran des paramètres.</summary>
     Friend Shared Sub OuvrirParametres(ByVal p As Programme)
-        Ecran.Touche("Return")
+        Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
         Assert.True(p.AttendreFenetre("Mode d'utilisation"))
         Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
         ' La tuile Paramètres : son image (la voisine de l'étiquette) porte le clic.
-        Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Param", True)))
+        Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Param", True))(0))
         Assert.True(Ecran.Attendre("Laboratoires"))
     End Sub
 
@@ -52,7 +55,7 @@ Public Class ParametresTests
             Ecran.Cliquer(Ecran.Trouver("Retour"))
             Assert.True(Ecran.Attendre("Terminer"))
             Ecran.Cliquer(Ecran.Trouver("Terminer"))
-            Assert.True(Ecran.AttendreFin())
+            Assert.True(Ecran.AttendreFin(p))
 
             p.Lancer()
             Assert.True(p.AttendreFenetre("DUPONT Jean"))
@@ -77,7 +80,7 @@ Public Class ParametresTests
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
             Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
             Ecran.Cliquer(Ecran.Trouver("Terminer"))
-            Assert.True(Ecran.AttendreFin())
+            Assert.True(Ecran.AttendreFin(p))
             p.Lancer()
             Assert.True(p.AttendreFenetre("MARTIN Paul"))
         End Using
@@ -185,34 +188,47 @@ Friend Module Ecran
         Return False
     End Function
 
-    ''' <summary>Vrai quand le programme n'a plus de fenêtre à l'écran.</summary>
-    Public Function AttendreFin(Optional ByVal secondes As Integer = 20) As Boolean
+    ''' <summary>Une installation neuve, lancée en français (les dates du programme sont jj/mm/aaaa).</summary>
+    Public Function Installer() As Programme
+        Environment.SetEnvironmentVariable("LANG", "fr_FR.UTF-8")
+        Dim p As New Programme()
+        File.WriteAllText(Path.Combine(p.Dossier, Path.GetFileName(p.Dossier)), "")
+        Return p
+    End Function
+
+    ''' <summary>Vrai quand plus aucun processus ne tourne dans le dossier de p (repéré par le fichier que pose Installer).</summary>
+    Public Function AttendreFin(ByVal p As Programme, Optional ByVal secondes As Integer = 20) As Boolean
         Dim fin As Date = Now.AddSeconds(secondes)
         Do
-            If Not Affichees().Exists(Function(x) x.Nom.StartsWith("TALMERA")) Then Return True
+            If Not Directory.GetDirectories("/proc").Any(Function(d) File.Exists(Path.Combine(d, "cwd", Path.GetFileName(p.Dossier)))) Then Return True
             Threading.Thread.Sleep(250)
         Loop While Now < fin
         Return False
     End Function
 
-    ''' <summary>L'autre enfant du parent de w (l'image d'une tuile dont w est l'étiquette).</summary>
-    Public Function Voisine(ByVal w As IntPtr) As IntPtr
+    ''' <summary>Les autres enfants du parent de w, de haut en bas puis de gauche à droite (les contrôles sans texte
+    ''' à côté de l'étiquette w).</summary>
+    Public Function Voisines(ByVal w As IntPtr) As List(Of IntPtr)
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
         Dim racine, pere, enfants As IntPtr
         Dim n As UInteger
         XQueryTree(d, w, racine, pere, enfants, n)
+        If enfants <> IntPtr.Zero Then XFree(enfants)
         XQueryTree(d, pere, racine, pere, enfants, n)
-        Dim v As IntPtr = w
+        Dim v As New List(Of Tuple(Of Integer, Integer, IntPtr))
+        Dim attributs(255) As Byte
         For i As Integer = 0 To CInt(n) - 1
-            If Marshal.ReadIntPtr(enfants, i * IntPtr.Size) <> w Then v = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
+            Dim e As IntPtr = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
+            XGetWindowAttributes(d, e, attributs)
+            If e <> w Then v.Add(Tuple.Create(BitConverter.ToInt32(attributs, 4), BitConverter.ToInt32(attributs, 0), e))
         Next
         XFree(enfants)
         XCloseDisplay(d)
-        Return v
+        Return v.OrderBy(Function(t) t.Item1).ThenBy(Function(t) t.Item2).Select(Function(t) t.Item3).ToList()
     End Function
 
-    ''' <summary>Un clic au point (x, y) de w, son centre par défaut.</summary>
-    Public Sub Cliquer(ByVal w As IntPtr, Optional ByVal x As Integer = -1, Optional ByVal y As Integer = -1)
+    ''' <summary>Un clic (fois clics : double clic…) au point (x, y) de w, son centre par défaut.</summary>
+    Public Sub Cliquer(ByVal w As IntPtr, Optional ByVal x As Integer = -1, Optional ByVal y As Integer = -1, Optional ByVal fois As Integer = 1)
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
         Dim attributs(255) As Byte
         XGetWindowAttributes(d, w, attributs)
@@ -222,8 +238,10 @@ Friend Module Ecran
         Dim enfant As IntPtr
         XTranslateCoordinates(d, w, XDefaultRootWindow(d), x, y, ex, ey, enfant)
         XTestFakeMotionEvent(d, -1, ex, ey, IntPtr.Zero)
-        XTestFakeButtonEvent(d, 1, 1, IntPtr.Zero)
-        XTestFakeButtonEvent(d, 1, 0, IntPtr.Zero)
+        For i As Integer = 1 To fois
+            XTestFakeButtonEvent(d, 1, 1, IntPtr.Zero)
+            XTestFakeButtonEvent(d, 1, 0, IntPtr.Zero)
+        Next
         XFlush(d)
         XCloseDisplay(d)
         Threading.Thread.Sleep(700)
@@ -231,7 +249,8 @@ Friend Module Ecran
 
     ''' <summary>L'onglet n (depuis 0) des paramètres : clic sur le premier, puis flèche droite.</summary>
     Public Sub Onglet(ByVal n As Integer)
-        Dim page As IntPtr = Trouver("Laboratoires")
+        Dim pages As String() = {"Laboratoires", "Cabinet - m", "Divers", "Codes", "API Crypt", "MSSant"}
+        Dim page As IntPtr = Affichees().Last(Function(x) pages.Any(Function(nom) x.Nom.StartsWith(nom))).Id
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
         Dim racine, onglets, enfants As IntPtr
         Dim nb As UInteger

@@ -1,0 +1,93 @@
+Imports AxMSCommLib
+
+''' <summary>
+''' Les règles Kermit du récepteur (modules kermit et kermit_R), sur des paquets relevés tels que C-Kermit
+''' les envoie : contrôle des paquets, caractères de contrôle cités, numéros de séquence, NAK. Les réponses
+''' passent par le contrôle MSComm sur une pty de socat dont le test lit l'autre bout.
+''' </summary>
+Public Class KermitTests
+
+    <Fact>
+    Public Sub LeControleDUnPaquetSurUnOuDeuxCaracteres()
+        Assert.Equal("H", calculCheckSum(1, "9 S~/ @-#Y3~^>J)0___N""U1A"))
+        Assert.Equal("S", calculCheckSum(1, "U%D#JGlycémie à jeun normale.#M#J****LAB****#M#JRES|G"))
+        ' Deux caractères : bits 6 à 11 puis 0 à 5 de la somme (790 pour ce paquet).
+        Assert.Equal(",6", calculCheckSum(2, "+!FRESUTEXT"))
+    End Sub
+
+    <Fact>
+    Public Sub UnPaquetAbimeEstRedemandePuisAccepteEtUnPaquetRepeteNEstPrisQuUneFois()
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "kermit-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dossier)
+        Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,link=" & dossier & "/ligne,rawer pty,link=" & dossier & "/labo,rawer") With {.UseShellExecute = False})
+        Dim ligne As New AxMSComm With {.CommPort = 8}
+        Dim labo As New AxMSComm With {.CommPort = 9}
+        Try
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_8", dossier & "/ligne")
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_9", dossier & "/labo")
+            Dim fin As Date = Now.AddSeconds(10)
+            Do Until File.Exists(dossier & "/labo") Or Now > fin
+                Threading.Thread.Sleep(100)
+            Loop
+            ligne.PortOpen = True
+            labo.PortOpen = True
+            init_variables_R()
+            chaine_recue_R = ""
+
+            ' Send-Init : l'accord (Y, séquence 0) fixe le contrôle sur un caractère et refuse les répétitions.
+            Dim r As String = Recevoir(ligne, labo, "9 S~/ @-#Y3~^>J)0___N""U1AH")
+            Assert.Equal("Y", Mid(r, 4, 1))
+            Assert.Equal(" ", Mid(r, 3, 1))
+            Assert.Equal("1", Mid(r, 12, 1))
+            Assert.Equal(" ", Mid(r, 13, 1))
+
+            ' Le paquet F au contrôle faux est refusé (N), puis le même, renvoyé, est accepté.
+            Assert.Equal("N", Mid(Recevoir(ligne, labo, "+!FRESUTEXT7"), 4, 1))
+            Dim essais As Integer = 0
+            Do
+                r = Recevoir(ligne, labo, "+!FRESUTEXT6")
+                essais += 1
+            Loop Until Mid(r, 4, 1) = "Y" Or essais = 3
+            Assert.Equal("Y!", Mid(r, 4, 1) & Mid(r, 3, 1))
+            Assert.Matches("^RESUTEXT\d{12}$", nom_fichier_R)
+
+            ' Les données D, caractères de contrôle cités (#M#J) et caractères 8 bits, sont rendues.
+            Const d As String = "U""DPAT002#M#JDURAND#M#JMarie#M#J3 place du Marché#M#J9"
+            Const attendu As String = "PAT002" & vbCrLf & "DURAND" & vbCrLf & "Marie" & vbCrLf & "3 place du Marché" & vbCrLf
+            r = Recevoir(ligne, labo, d)
+            Assert.Equal("Y""", Mid(r, 4, 1) & Mid(r, 3, 1))
+            Assert.Equal(attendu, chaine_recue_R)
+            ' Le même paquet répété (l'accord s'est perdu) est accordé de nouveau, sans être ajouté deux fois.
+            r = Recevoir(ligne, labo, d)
+            Assert.Equal("Y""", Mid(r, 4, 1) & Mid(r, 3, 1))
+            Assert.Equal(attendu, chaine_recue_R)
+            ' Un paquet qui saute un numéro (5 après 2) est refusé.
+            Assert.Equal("N", Mid(Recevoir(ligne, labo, "U%D#JGlycémie à jeun normale.#M#J****LAB****#M#JRES|GS"), 4, 1))
+            Assert.Equal(attendu, chaine_recue_R)
+        Finally
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_8", Nothing)
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_9", Nothing)
+            ligne.Dispose()
+            labo.Dispose()
+            socat.Kill()
+            Directory.Delete(dossier, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Le paquet (de LEN au contrôle) arrive au récepteur comme frmKermit_R2 le découpe ; rend sa réponse
+    ''' telle qu'elle part sur la ligne (marque, LEN, SEQ, TYPE… CR).
+    ''' </summary>
+    Private Shared Function Recevoir(ByVal ligne As AxMSComm, ByVal labo As AxMSComm, ByVal paquet As String) As String
+        paquet_recu_R = Chr(1) & paquet
+        decomposition_paquet_recu_R(ligne)
+        Dim r As String = ""
+        Dim fin As Date = Now.AddSeconds(5)
+        Do Until r.Contains(vbCr) Or Now > fin
+            Threading.Thread.Sleep(20)
+            r &= CStr(labo.Input)
+        Loop
+        Return r
+    End Function
+
+End Class

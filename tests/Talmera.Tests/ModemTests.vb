@@ -1,0 +1,82 @@
+''' <summary>
+''' La réception des résultats par modem, du menu (Réception point à point) à la liste des résultats :
+''' frmChoixPorts2 cherche le modem, frmKermit_R2 tient la ligne et reçoit les paquets Kermit. Les lignes
+''' sont des pty de socat que le contrôle MSComm ouvre par MSCOMM_PORT_n : COM1 ne répond pas (ce qu'on y
+''' écrit se perd), COM2 mène au modem du laboratoire (Data/modem/modem.sh, qui répond aux commandes AT,
+''' sonne, puis laisse C-Kermit envoyer un fichier par appel), COM3 n'existe pas.
+''' </summary>
+Public Class ModemTests
+
+    ' Deux envois HPRIM : caractères accentués (8 bits) et suites de caractères répétés.
+    Private Shared ReadOnly Envois As String() = {
+        String.Join(vbCrLf, {"PAT001", "DUPONT", "Jean", "", "", "", "01/02/1960", "", "REF123", "15/03/2024", "LABO CENTRAL", "MARTIN Paul",
+                             "Glycémie à jeun normale.", "****LAB****", "RES|Glycémie|GLY|N|1.05|g/l|0.70|1.10|||5.8|mmol/l|3.9|6.1", "****FIN****", "****FINFICHIER****", ""}),
+        String.Join(vbCrLf, {"PAT002", "DURAND", "Marie", "", "", "", "05/06/1975", "", "REF124", "16/03/2024", "LABO CENTRAL", "MARTIN Paul",
+                             "Numération sans particularité.", "****FIN****", "****FINFICHIER****", ""})}
+
+    <Fact>
+    Public Sub DeuxEnvoisDuLaboratoireArriventParLeModemDansLeDossierLaTableEtLaListe()
+        Dim ansi As Text.Encoding = Text.Encoding.GetEncoding(1252)
+        Dim modem As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(modem, "tests", "Talmera.Tests", "Data", "modem"))
+            modem = Path.GetDirectoryName(modem.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        modem = Path.Combine(modem, "tests", "Talmera.Tests", "Data", "modem", "modem.sh")
+        Dim lignes As New List(Of Process)
+        Using p As New Programme()
+            Try
+                p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
+                Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
+                File.WriteAllText(ini, File.ReadAllText(ini).Replace("insert_base_hprim=0", "insert_base_hprim=-1"))
+                For i As Integer = 0 To 1
+                    File.WriteAllText(Path.Combine(p.Dossier, "envoi" & i & ".hpr"), Envois(i), ansi)
+                Next
+                lignes.Add(Process.Start(New ProcessStartInfo("socat", "-u pty,link=" & p.Dossier & "/com1,rawer /dev/null") With {.UseShellExecute = False}))
+                lignes.Add(Process.Start(New ProcessStartInfo("socat", "pty,link=" & p.Dossier & "/com2,rawer ""EXEC:bash " & modem & " " & p.Dossier & "/envoi0.hpr " & p.Dossier & "/envoi1.hpr"",pty,rawer,setsid,ctty") With {.UseShellExecute = False}))
+                For n As Integer = 1 To 3
+                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
+                Next
+                Threading.Thread.Sleep(1000)
+                p.Lancer()
+                Assert.True(p.AttendreFenetre("MARTIN Paul"))
+                Ecran.Touche("Return")
+                Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+                Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+                Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Réception point à point")))
+                ' COM1 se tait deux secondes, COM2 répond, COM3 arrête la recherche par l'erreur 8018 du contrôle.
+                Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
+                Ecran.Touche("Return")
+                ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir.
+                Ecran.Cliquer(Ecran.Trouver("Connexion"))
+                Dim dossier As String = Path.Combine(p.Dossier, "hprim")
+                Dim fin As Date = Now.AddSeconds(120)
+                Do While Directory.GetFiles(dossier, "RESUTEXT*").Length < 2 And Now < fin
+                    Threading.Thread.Sleep(500)
+                Loop
+                ' Après le second appel, la ligne est rouverte pour le suivant.
+                Assert.True(Ecran.Attendre("Attente de réception d'un fichier...", 40))
+                Dim recus As String() = Directory.GetFiles(dossier, "RESUTEXT*").OrderBy(Function(f) f).ToArray()
+                Assert.Equal(2, recus.Length)
+                For i As Integer = 0 To 1
+                    Assert.Equal(ansi.GetBytes(Envois(i)), File.ReadAllBytes(recus(i)))
+                    Assert.Equal(Envois(i), ParametresTests.Lire(p, "SELECT contenu FROM hprim WHERE numMess = " & i + 1))
+                Next
+                Ecran.Cliquer(Ecran.Trouver("Arreter"))
+                Assert.True(Ecran.Attendre("Fermeture de la connexion"))
+                Ecran.Touche("Return")
+                ' Le menu revient en icône : un double clic le rouvre.
+                Ecran.Cliquer(Ecran.Trouver("Mode d'utilisation"), fois:=2)
+                Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Consultation des résultats")))
+                Assert.True(Ecran.Attendre("2 résultat(s) non traité(s).", 40))
+            Finally
+                For n As Integer = 1 To 3
+                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
+                Next
+                For Each l As Process In lignes
+                    l.Kill()
+                Next
+            End Try
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,168 @@
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Les résultats HPRIM reçus (frmHPRIM2), du menu du programme lancé : la liste, le traitement d'un
+''' résultat et de tous (dossier du patient, correspondances, écrans des inconnus), la consultation
+''' et l'impression, l'effacement, la purge et les options. Fichiers de Data/hprim : RESUTEXT01.HPM,
+''' deux messages (MARTIN Marie, connue, Glycémie connue et CRP inconnue ; DURAND Paul, inconnu),
+''' resutext02.hpr en texte seul, RESUTEXT04.hpr tronqué.
+''' </summary>
+Public Class ResultatsTests
+
+    ''' <summary>Une installation déverrouillée par le test, avec sa patiente, ses variables et les fichiers reçus.</summary>
+    Private Shared Function Installation() As Programme
+        Dim p As New Programme()
+        p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, cabinet = 'Cabinet test', nom = 'Test', prenom = 'T' WHERE num = 1")
+        p.Executer("basecom", "UPDATE medecin_base SET nom = 'DUPONT', prenom = 'Jean' WHERE num = 100; " &
+            "INSERT INTO bio_base (num, nom, libelle_ordo, unite, num_forme, code, suivie, ""unique"", annule) VALUES (2, 'Glycémie', '0Glycémie', 'g/l', 2, 'GLY', -1, 0, 0)")
+        p.Executer("basepat", "INSERT INTO patient_data (num, nom, nom_naissance, prenom, date_nais, annule) VALUES (2, 'MARTIN', 'MARTIN', 'Marie', '1976-04-14 00:00:00', 0)")
+        Dim donnees As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(donnees, "tests", "Talmera.Tests", "Data"))
+            donnees = Path.GetDirectoryName(donnees.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        For Each f As String In Directory.GetFiles(Path.Combine(donnees, "tests", "Talmera.Tests", "Data", "hprim"))
+            File.Copy(f, Path.Combine(p.Dossier, "hprim", Path.GetFileName(f)))
+        Next
+        Return p
+    End Function
+
+    ''' <summary>Du lancement au menu, puis la tuile de consultation des résultats.</summary>
+    Private Shared Sub Ouvrir(ByVal p As Programme)
+        p.Lancer()
+        Assert.True(p.AttendreFenetre("Test T"))
+        Ecran.Touche("Return")
+        Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+        Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+        Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des r", True))(0))
+        Assert.True(Ecran.Attendre("Gestion HPRIM - Test T", 40))
+    End Sub
+
+    Private Shared Function Lire(ByVal p As Programme, ByVal base As String, ByVal sql As String) As String
+        Using c As New SqliteConnection("Data Source=" & Path.Combine(p.Dossier, base & ".mdb"))
+            c.Open()
+            Using cmd As SqliteCommand = c.CreateCommand()
+                cmd.CommandText = sql
+                Return String.Join(";", LireLignes(cmd))
+            End Using
+        End Using
+    End Function
+
+    Private Shared Iterator Function LireLignes(ByVal cmd As SqliteCommand) As IEnumerable(Of String)
+        Using r As SqliteDataReader = cmd.ExecuteReader()
+            Do While r.Read()
+                Dim champs As New List(Of String)
+                For i As Integer = 0 To r.FieldCount - 1
+                    champs.Add(Convert.ToString(r.GetValue(i)))
+                Next
+                Yield String.Join("|", champs)
+            Loop
+        End Using
+    End Function
+
+    ''' <summary>Vrai dès que la requête rend ce texte (le programme écrit après les clics).</summary>
+    Private Shared Function AttendreLecture(ByVal p As Programme, ByVal base As String, ByVal sql As String, ByVal attendu As String) As Boolean
+        Dim fin As Date = Now.AddSeconds(20)
+        Do
+            If Lire(p, base, sql) = attendu Then Return True
+            Threading.Thread.Sleep(250)
+        Loop While Now < fin
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub LaListeMontreChaqueMessageDesFichiersRecus()
+        Using p As Programme = Installation()
+            Ouvrir(p)
+            ' Les deux messages du premier fichier, le texte seul, le fichier tronqué.
+            Assert.True(Ecran.Attendre("4 résultat(s) non traité(s)."))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TraiterClasseLeResultatDansLeDossierEtLaBiologie()
+        Using p As Programme = Installation()
+            Ouvrir(p)
+            Ecran.Cliquer(Ecran.Trouver("Traiter"))
+            Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
+            Ecran.Cliquer(Ecran.Trouver("Base de données"))
+            Ecran.Cliquer(Ecran.Trouver("Continuer"))
+            ' CRP n'est ni dans les correspondances ni dans bio_base : son écran, où on l'ignore.
+            Assert.True(Ecran.Attendre("Variable inconnue :"))
+            Ecran.Cliquer(Ecran.Trouver("Ignorer"))
+            Ecran.Cliquer(Ecran.Trouver("OK"))
+            Assert.True(AttendreLecture(p, "hprim", "SELECT messTraites2, traite FROM hprim", "ON|0"))
+            Assert.Equal("2|2|100|10/12/2026", Lire(p, "basepat", "SELECT num, num_patient, num_medecin, date_preleve FROM bio_data WHERE num > 1"))
+            Assert.Equal("2|1.05|g/l", Lire(p, "basepat", "SELECT num_var, valeur, unite FROM BioLigneExamen WHERE id_exam = 2"))
+            Assert.Equal("1|2|15", Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data"))
+            Assert.StartsWith("P001" & vbCrLf & "MARTIN", File.ReadAllText(Path.Combine(p.Dossier, "basedoc", "1.txt")))
+            Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ToutTraiterCreeLePatientInconnuEtClasseChaqueResultat()
+        Using p As Programme = Installation()
+            Ouvrir(p)
+            Ecran.Cliquer(Ecran.Trouver("Tout traiter"))
+            For message As Integer = 1 To 4
+                If message = 2 Then
+                    ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé.
+                    Ecran.Cliquer(Ecran.Trouver("Je confirme, ce patient est inconnu"))
+                    Ecran.Cliquer(Ecran.Trouver("Créer"))
+                End If
+                Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
+                Ecran.Cliquer(Ecran.Trouver("Continuer"))
+            Next
+            Assert.True(AttendreLecture(p, "basedocu", "SELECT count(*) FROM docu_data", "4"))
+            Assert.Equal("3|DURAND|Paul|1950-03-02 00:00:00|100", Lire(p, "basepat", "SELECT num, nom, prenom, date_nais, num_medecin FROM patient_data WHERE num > 2"))
+            Assert.Equal("2;3;2;2", Lire(p, "basedocu", "SELECT num_patient FROM docu_data ORDER BY num"))
+            Assert.Equal("OO|-1;O|-1;O|-1", Lire(p, "hprim", "SELECT messTraites2, traite FROM hprim ORDER BY numMess"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConsulterMontreLeTexteEtLeTableauEtImprime()
+        Using p As Programme = Installation()
+            Ouvrir(p)
+            Ecran.Cliquer(Ecran.Trouver("Consulter"))
+            Ecran.Cliquer(Ecran.Trouver("Imprimer"))
+            Dim impressions As String = Path.Combine(p.Dossier, "impressions")
+            Dim fin As Date = Now.AddSeconds(20)
+            Do Until Directory.Exists(impressions) AndAlso Directory.GetFiles(impressions, "*.png").Length = 1 Or Now > fin
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.Single(Directory.GetFiles(impressions, "*.png"))
+            ' Le fichier imprimé est effacé après l'impression.
+            Assert.False(File.Exists(Path.Combine(p.Dossier, "imprim.hpm")))
+            Ecran.Cliquer(Ecran.Trouver("Tableau"))
+            Assert.True(Ecran.Attendre("1 / 2"))
+            Ecran.Cliquer(Ecran.Trouver("Suiv >>"))
+            Assert.True(Ecran.Attendre("2 / 2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EffacerPurgerEtLesOptionsDInsertion()
+        Using p As Programme = Installation()
+            File.SetLastWriteTime(Path.Combine(p.Dossier, "hprim", "resutext02.hpr"), Now.AddDays(-200))
+            File.SetCreationTime(Path.Combine(p.Dossier, "hprim", "resutext02.hpr"), Now.AddDays(-200))
+            Ouvrir(p)
+            ' Le premier résultat est choisi à l'ouverture : son fichier est gardé en .old.
+            Ecran.Cliquer(Ecran.Trouver("Effacer"))
+            Ecran.Cliquer(Ecran.Trouver("Yes"))
+            Assert.True(Ecran.Attendre("2 résultat(s) non traité(s)."))
+            Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
+            ' L'onglet Paramètres de la fenêtre agrandie.
+            Ecran.Cliquer(Ecran.Trouver("TALMERA - [Gestion HPRIM - Test T]"), 723, 207)
+            Ecran.Cliquer(Ecran.Trouver("insertion sous forme non structurée"))
+            Assert.Contains("insert_non_structure=1", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini")))
+            ' La purge garde en .old les fichiers d'avant la date (trois mois par défaut).
+            Ecran.Cliquer(Ecran.Trouver("Supprimer"))
+            Ecran.Cliquer(Ecran.Trouver("Yes"))
+            Ecran.Cliquer(Ecran.Trouver("OK"))
+            Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "resutext02.hpr.old")))
+            Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT04.hpr")))
+        End Using
+    End Sub
+
+End Class
