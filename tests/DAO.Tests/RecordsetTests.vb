@@ -14,6 +14,7 @@ Public Class RecordsetTests
     <Fact>
     Public Sub Seek_on_a_two_field_index_finds_equal_and_following_keys_and_sets_NoMatch()
         Dim db = engine.OpenDatabase(Fresh("basepat"))
+        db.Execute("DELETE FROM bio_data")
         Dim rs = db.OpenRecordset("bio_data", RecordsetTypeEnum.dbOpenTable)
         AddBio(rs, 1, 7, #3/1/2024#)
         AddBio(rs, 2, 5, #1/1/2024#)

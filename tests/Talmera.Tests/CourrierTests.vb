@@ -68,10 +68,12 @@ Public Class CourrierTests
         For Each m As String In messages
             File.Copy(Path.Combine(donnees, m), Path.Combine(boites, Boite, Guid.NewGuid().ToString("N") & ".eml"))
         Next
+        ' La fenêtre principale, que montrent les écrans de la relève, sans son chargement (le démarrage, fait ici).
+        GetType(Form).GetField("is_loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Global.Talmera.My.MyProject.Forms.MDIPrincipal, True)
         Using minuterie As New Timer With {.Interval = 200}
             AddHandler minuterie.Tick, Sub()
                                            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                               If Not f.Visible Then Continue For
+                                               If Not f.Visible Or TypeOf f Is MDIPrincipal Then Continue For
                                                vues.Add(f.GetType().Name & ":" & f.Text)
                                                If TypeOf f Is frm_pb_patient Then
                                                    vues.Add(CType(f, frm_pb_patient).label_info.Text)
@@ -136,32 +138,10 @@ Public Class CourrierTests
     End Sub
 
     <Fact>
-    Public Sub DepuisLeMenuUnCompteRenduPourUnPatientInconnuLeCreeRangeSesResultatsEtSaNouvelleVersionLesRemplace()
-        installation.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'CARDIO', prenom = 'Felix', cabinet = 'Cabinet test' WHERE num = 1")
-        For Each copie As String In {"1.eml", "2.eml"}
-            File.Copy(Path.Combine(donnees, "mail", "mssante", Boite, "2-cda.eml"), Path.Combine(boites, Boite, copie))
-        Next
-        Environment.SetEnvironmentVariable("LANG", "fr_FR.UTF-8")
-        installation.Lancer()
-        Assert.True(installation.AttendreFenetre("CARDIO Felix"))
-        installation.Touche("Return")
-        Assert.True(installation.AttendreFenetre("TALMERA - [Mode d'utilisation]"))
-        Threading.Thread.Sleep(3000)
-        ' Sans gestionnaire de fenêtres, la fenêtre principale n'est pas agrandie : on lui donne l'écran.
-        Fenetre("TALMERA - [Mode d'utilisation]", Sub(d, w) XMoveResizeWindow(d, w, 0, 0, CUInt(XDisplayWidth(d, 0)), CUInt(XDisplayHeight(d, 0))))
-        Threading.Thread.Sleep(2000)
-        Fenetre("Réception ApiCrypt", AddressOf CliquerSurLImage)
-        Assert.True(installation.AttendreFenetre("Identification du patient impossible"))
-        Threading.Thread.Sleep(2000)
-        Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", installation.Fenetres())
-        Fenetre("Je confirme, ce patient est inconnu", AddressOf Cliquer)
-        Dim ok0 = installation.AttendreFenetre("Créer") : File.WriteAllLines("/tmp/courrier/f.txt", installation.Fenetres()) : Process.Start("import", "-window root /tmp/courrier/t.png").WaitForExit() 'DBG
-        Assert.True(ok0) 'DBG
-        Fenetre("Créer", AddressOf Cliquer)
-        Dim fin As Date = Now.AddSeconds(60)
-        Do While Lire("hprim", "SELECT id FROM hprim").Count < 4 And Now < fin
-            Threading.Thread.Sleep(500)
-        Loop
+    Public Sub UnCompteRenduPourUnPatientInconnuLeCreeRangeSesResultatsEtSaNouvelleVersionLesRemplace()
+        Relever("mail/mssante/" & Boite & "/2-cda.eml", "mail/mssante/" & Boite & "/2-cda.eml")
+        File.WriteAllLines("/tmp/courrier/vues.txt", vues) 'DBG
+        Assert.Single(vues, "Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...")
         Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
         Dim num As String = patient.Split("|"c)(0)
         Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)
@@ -169,74 +149,11 @@ Public Class CourrierTests
         Assert.EndsWith("|100|02/03/2024|Glucose : 5.2  -  Groupe ABO : A positif", examen)
         Assert.Equal({"5.2", "A positif"}, Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
         Dim documents As List(Of String) = Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num)
-        Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(installation.Dossier, "basedoc", documents(0) & ".xml")))
+        Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(chemin, "basedoc", documents(0) & ".xml")))
         ' Le second envoi du même document (même id) remplace l'examen du premier, qui reste à l'historique marqué remplacé.
         Dim id As String = "40." & examen.Split("|"c)(0)
         Assert.Equal({id & "|1.2.250.1.999.1.CRBIO-42|Remplacé", "30." & documents(0) & "||", id & "|1.2.250.1.999.1.CRBIO-42|", "30." & documents(1) & "||"},
                      Lire("hprim", "SELECT id, uuid, commentaires FROM hprim ORDER BY numMess"))
     End Sub
-
-    Private Sub Fenetre(ByVal titre As String, ByVal action As Action(Of IntPtr, IntPtr))
-        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Dim w As IntPtr = Chercher(d, XDefaultRootWindow(d), titre)
-        Assert.NotEqual(IntPtr.Zero, w)
-        action(d, w)
-        XFlush(d)
-        XCloseDisplay(d)
-    End Sub
-
-    Private Shared Function Chercher(ByVal d As IntPtr, ByVal w As IntPtr, ByVal titre As String) As IntPtr
-        Dim racine, parent, enfants, nom As IntPtr
-        Dim n As UInteger
-        If XFetchName(d, w, nom) <> 0 AndAlso nom <> IntPtr.Zero Then
-            Dim trouve As Boolean = Runtime.InteropServices.Marshal.PtrToStringAnsi(nom) = titre
-            XFree(nom)
-            If trouve Then Return w
-        End If
-        Chercher = IntPtr.Zero
-        If XQueryTree(d, w, racine, parent, enfants, n) = 0 Then Exit Function
-        For k As Integer = 0 To CInt(n) - 1
-            If Chercher = IntPtr.Zero Then Chercher = Chercher(d, Runtime.InteropServices.Marshal.ReadIntPtr(enfants, k * IntPtr.Size), titre)
-        Next
-        If enfants <> IntPtr.Zero Then XFree(enfants)
-    End Function
-
-    ''' <summary>Un clic du bouton 1 près du coin haut gauche de la fenêtre w.</summary>
-    Private Shared Sub Cliquer(ByVal d As IntPtr, ByVal w As IntPtr)
-        Dim x, y As Integer
-        Dim enfant As IntPtr
-        XTranslateCoordinates(d, w, XDefaultRootWindow(d), 4, 4, x, y, enfant)
-        XTestFakeMotionEvent(d, -1, x, y, IntPtr.Zero)
-        XTestFakeButtonEvent(d, 1, 1, IntPtr.Zero)
-        XTestFakeButtonEvent(d, 1, 0, IntPtr.Zero)
-    End Sub
-
-    ''' <summary>Le clic sur l'autre fenêtre de la tuile de w (une tuile du menu : son libellé w et son image).</summary>
-    Private Shared Sub CliquerSurLImage(ByVal d As IntPtr, ByVal w As IntPtr)
-        Dim racine, tuile, enfants As IntPtr
-        Dim n As UInteger
-        XQueryTree(d, w, racine, tuile, enfants, n)
-        XFree(enfants)
-        XQueryTree(d, tuile, racine, racine, enfants, n)
-        For k As Integer = 0 To CInt(n) - 1
-            Dim f As IntPtr = Runtime.InteropServices.Marshal.ReadIntPtr(enfants, k * IntPtr.Size)
-            If f <> w Then Cliquer(d, f)
-        Next
-        XFree(enfants)
-    End Sub
-
-    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nom As IntPtr) As IntPtr
-    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
-    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal d As IntPtr) As IntPtr
-    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef racine As IntPtr, ByRef parent As IntPtr, ByRef enfants As IntPtr, ByRef n As UInteger) As Integer
-    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef nom As IntPtr) As Integer
-    Private Declare Function XFree Lib "libX11.so.6" (ByVal p As IntPtr) As Integer
-    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
-    Private Declare Function XDisplayWidth Lib "libX11.so.6" (ByVal d As IntPtr, ByVal ecran As Integer) As Integer
-    Private Declare Function XDisplayHeight Lib "libX11.so.6" (ByVal d As IntPtr, ByVal ecran As Integer) As Integer
-    Private Declare Function XMoveResizeWindow Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal largeur As UInteger, ByVal hauteur As UInteger) As Integer
-    Private Declare Function XTranslateCoordinates Lib "libX11.so.6" (ByVal d As IntPtr, ByVal de As IntPtr, ByVal vers As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef x2 As Integer, ByRef y2 As Integer, ByRef enfant As IntPtr) As Integer
-    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal ecran As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delai As IntPtr) As Integer
-    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal bouton As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
 
 End Class

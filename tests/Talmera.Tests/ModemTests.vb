@@ -23,7 +23,7 @@ Public Class ModemTests
         Loop
         modem = Path.Combine(modem, "tests", "Talmera.Tests", "Data", "modem", "modem.sh")
         Dim lignes As New List(Of Process)
-        Using p As New Programme()
+        Using p As Programme = Ecran.Installer()
             Try
                 p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
                 Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
@@ -42,7 +42,7 @@ Public Class ModemTests
                 Ecran.Touche("Return")
                 Assert.True(p.AttendreFenetre("Mode d'utilisation"))
                 Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
-                Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Réception point à point")))
+                Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
                 ' COM1 se tait deux secondes, COM2 répond, COM3 arrête la recherche par l'erreur 8018 du contrôle.
                 Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
                 Ecran.Touche("Return")
@@ -66,7 +66,7 @@ Public Class ModemTests
                 Ecran.Touche("Return")
                 ' Le menu revient en icône : un double clic le rouvre.
                 Ecran.Cliquer(Ecran.Trouver("Mode d'utilisation"), fois:=2)
-                Ecran.Cliquer(Ecran.Voisine(Ecran.Trouver("Consultation des résultats")))
+                Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des résultats"))(0))
                 Assert.True(Ecran.Attendre("2 résultat(s) non traité(s).", 40))
             Finally
                 For n As Integer = 1 To 3

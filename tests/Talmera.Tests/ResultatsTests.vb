@@ -11,7 +11,7 @@ Public Class ResultatsTests
 
     ''' <summary>Une installation déverrouillée par le test, avec sa patiente, ses variables et les fichiers reçus.</summary>
     Private Shared Function Installation() As Programme
-        Dim p As New Programme()
+        Dim p As Programme = Ecran.Installer()
         p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, cabinet = 'Cabinet test', nom = 'Test', prenom = 'T' WHERE num = 1")
         p.Executer("basecom", "UPDATE medecin_base SET nom = 'DUPONT', prenom = 'Jean' WHERE num = 100; " &
             "INSERT INTO bio_base (num, nom, libelle_ordo, unite, num_forme, code, suivie, ""unique"", annule) VALUES (2, 'Glycémie', '0Glycémie', 'g/l', 2, 'GLY', -1, 0, 0)")
@@ -35,6 +35,11 @@ Public Class ResultatsTests
         Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
         Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des r", True))(0))
         Assert.True(Ecran.Attendre("Gestion HPRIM - Test T", 40))
+        ' Le message d'attente disparaît quand le premier résultat est choisi.
+        Dim fin As Date = Now.AddSeconds(20)
+        Do While Ecran.Nombre("Recherche des résultats non traités...") > 0 And Now < fin
+            Threading.Thread.Sleep(250)
+        Loop
     End Sub
 
     Private Shared Function Lire(ByVal p As Programme, ByVal base As String, ByVal sql As String) As String
@@ -90,7 +95,7 @@ Public Class ResultatsTests
             Assert.True(Ecran.Attendre("Variable inconnue :"))
             Ecran.Cliquer(Ecran.Trouver("Ignorer"))
             Ecran.Cliquer(Ecran.Trouver("OK"))
-            Assert.True(AttendreLecture(p, "hprim", "SELECT messTraites2, traite FROM hprim", "ON|0"))
+            Assert.True(AttendreLecture(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim", "ON|0"))
             Assert.Equal("2|2|100|10/12/2026", Lire(p, "basepat", "SELECT num, num_patient, num_medecin, date_preleve FROM bio_data WHERE num > 1"))
             Assert.Equal("2|1.05|g/l", Lire(p, "basepat", "SELECT num_var, valeur, unite FROM BioLigneExamen WHERE id_exam = 2"))
             Assert.Equal("1|2|15", Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data"))
@@ -114,9 +119,9 @@ Public Class ResultatsTests
                 Ecran.Cliquer(Ecran.Trouver("Continuer"))
             Next
             Assert.True(AttendreLecture(p, "basedocu", "SELECT count(*) FROM docu_data", "4"))
-            Assert.Equal("3|DURAND|Paul|1950-03-02 00:00:00|100", Lire(p, "basepat", "SELECT num, nom, prenom, date_nais, num_medecin FROM patient_data WHERE num > 2"))
+            Assert.Equal("3|DURAND|Paul|1950-03-02|100", Lire(p, "basepat", "SELECT num, nom, prenom, date(date_nais), num_medecin FROM patient_data WHERE num > 2"))
             Assert.Equal("2;3;2;2", Lire(p, "basedocu", "SELECT num_patient FROM docu_data ORDER BY num"))
-            Assert.Equal("OO|-1;O|-1;O|-1", Lire(p, "hprim", "SELECT messTraites2, traite FROM hprim ORDER BY numMess"))
+            Assert.Equal("OO|-1;O|-1;O|-1", Lire(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim ORDER BY numMess"))
         End Using
     End Sub
 

@@ -67,7 +67,7 @@ Public Class TeleservicesTests
 
     <Fact>
     Public Sub UnChampDeBiologiePrendSesNormesEtSesChoixDansBioBaseEtSEnregistreEnLignes()
-        Dim com As String = BaseNeuve("basecom",
+        Dim com As String = BaseNeuve("basecom", "delete from bio_base",
             "insert into bio_base (num, nom, libelle_ordo, unite, num_forme, param1) values (1, 'Glycémie', '2Glycémie', 'g/L', 2, '¤30,7¤11,1¤')",
             "insert into bio_base (num, nom, libelle_ordo, unite, num_forme, param1) values (2, 'Aspect', '0Aspect', '', 4, '¤2¤0clair¤1trouble¤')")
         Dim pat As String = BaseNeuve("basepat", "insert into BioLigneExamen (id_exam, num_var, valeur) values (7, 9, 'ancienne')")
