@@ -673,6 +673,8 @@ Module hprim
         variable_creation = ""
         continue_Renamed = False
         continueVar = False
+        ' Créer une variable passe par frmbio, que frmNomMed n'initialise (caché) qu'en mode Teltarex.
+        If frmbio.ts Is Nothing Then frmbio.frmbio_Load(Nothing, New System.EventArgs())
         With frmVarInconnue
             .varInconnue.Text = resultats(k).libelleAnalyse
             ._unite_0.Text = resultats(k).valeurs(0).unite

@@ -36,8 +36,6 @@ Public Class CourrierTests
         File.AppendAllText(Path.Combine(installation.Dossier, "Talmera.ini"), String.Join(vbCrLf, "", "[MsSante]", "active=1",
                            "url=http://127.0.0.1:" & port, "emails=" & Boite & ":1:100", "certificat=" & Path.Combine(donnees, "mail", "certificat-mssante.p12"), ""))
         installation.Executer("basecom", "UPDATE medecin_base SET nom = 'CARDIO', prenom = 'Felix' WHERE num = 100")
-        ' Le programme lit et écrit ses dates en jj/mm/aaaa (il tourne en français).
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         ' Ce que MDIPrincipal et frmNomMed posent avant le menu.
         CommunicationLibrary.Outils.Communication_librairie = New Interface_Communication_Entree
         chemin = installation.Dossier
@@ -68,12 +66,17 @@ Public Class CourrierTests
         For Each m As String In messages
             File.Copy(Path.Combine(donnees, m), Path.Combine(boites, Boite, Guid.NewGuid().ToString("N") & ".eml"))
         Next
+        ' Le programme lit et écrit ses dates en jj/mm/aaaa (il tourne en français).
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         ' La fenêtre principale, que montrent les écrans de la relève, sans son chargement (le démarrage, fait ici).
-        GetType(Form).GetField("is_loaded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Global.Talmera.My.MyProject.Forms.MDIPrincipal, True)
+        Dim cache As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
+        CType(GetType(System.ComponentModel.Component).GetProperty("Events", cache).GetValue(Global.Talmera.My.MyProject.Forms.MDIPrincipal), System.ComponentModel.EventHandlerList)(GetType(Form).GetField("LoadEvent", cache).GetValue(Nothing)) = Nothing
         Using minuterie As New Timer With {.Interval = 200}
             AddHandler minuterie.Tick, Sub()
                                            For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                                If Not f.Visible Or TypeOf f Is MDIPrincipal Then Continue For
+                                               ' L'écran du patient inconnu se répond une fois son message posé (patient "XXX" à l'ouverture).
+                                               If TypeOf f Is frm_pb_patient AndAlso CType(f, frm_pb_patient).label_info.Text.Contains("XXX") Then Continue For
                                                vues.Add(f.GetType().Name & ":" & f.Text)
                                                If TypeOf f Is frm_pb_patient Then
                                                    vues.Add(CType(f, frm_pb_patient).label_info.Text)
@@ -91,6 +94,8 @@ Public Class CourrierTests
             ' Le menu sans sa fenêtre : son constructeur montre MDIPrincipal, que receptionMsSante n'emploie pas.
             CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmChoixUtil)), frmChoixUtil).receptionMsSante()
         End Using
+        ' Une fenêtre TALMERA visible ferait croire au programme lancé par un autre test qu'il tourne déjà.
+        Global.Talmera.My.MyProject.Forms.MDIPrincipal.Hide()
     End Sub
 
     Private Function Lire(ByVal base As String, ByVal sql As String) As List(Of String)
@@ -140,8 +145,8 @@ Public Class CourrierTests
     <Fact>
     Public Sub UnCompteRenduPourUnPatientInconnuLeCreeRangeSesResultatsEtSaNouvelleVersionLesRemplace()
         Relever("mail/mssante/" & Boite & "/2-cda.eml", "mail/mssante/" & Boite & "/2-cda.eml")
-        File.WriteAllLines("/tmp/courrier/vues.txt", vues) 'DBG
-        Assert.Single(vues, "Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...")
+        Assert.Single(vues, Function(v) v.StartsWith("frm_pb_patient:"))
+        Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", vues)
         Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
         Dim num As String = patient.Split("|"c)(0)
         Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)

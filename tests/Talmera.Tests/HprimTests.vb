@@ -79,4 +79,37 @@ Public Class HprimTests
         Assert.Equal(1, hprim.leNbMessDansEnvoi)
     End Sub
 
+    <Fact>
+    Public Sub LesFichiersRecusSontTrouvesQuelleQueSoitLaCasseEtUnFichierVideEstRefuse()
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "hprim-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dossier)
+        Try
+            File.WriteAllText(Path.Combine(dossier, "RESUTEXT01.HPM"), Envoi)
+            File.WriteAllText(Path.Combine(dossier, "resutext02.hpr"), Envoi)
+            File.WriteAllText(Path.Combine(dossier, "autre.hpm"), Envoi)
+            Assert.Equal(2, hprim.recherche_fichiers(dossier & "\RESUTEXT*.*"))
+            Assert.Equal("resutext02.hpr", Path.GetFileName(hprim.liste_fichiers(2).nom))
+            hprim.cheminDirHPRIM = dossier
+            Assert.True(hprim.Verif_File_Format())
+            File.WriteAllText(Path.Combine(dossier, "RESUTEXT03.hpm"), "")
+            Assert.False(hprim.Verif_File_Format())
+        Finally
+            Directory.Delete(dossier, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LaPageImprimeeASixLignesDEnTeteEtLeTexteSansLaPartieCodee()
+        Dim fichier As String = Path.GetTempFileName()
+        hprim.contenuFichierTemporaire = Envoi
+        hprim.resulSelect = 1
+        ReDim hprim.res_donnees(1)
+        hprim.res_donnees(1).place_dans_fich = 1
+        hprim.infosPatient(Envoi, 1)
+        hprim.fichierImpression(fichier)
+        Assert.Equal({"Laboratoire : LABO CENTRAL", "Patient : DUPONT Jean", "Né(e) le : 01/02/1960", "Adresse : 12 rue des Lilas 75012 PARIS",
+                      "Prélèvement du : 15/03/2024", "Prescripteur : MARTIN Paul", "Glycémie à jeun normale."}, File.ReadAllLines(fichier, Text.Encoding.Default))
+        File.Delete(fichier)
+    End Sub
+
 End Class

@@ -31,15 +31,19 @@ Public Class KermitTests
             Loop
             ligne.PortOpen = True
             labo.PortOpen = True
+
+            ' La réponse au Send-Init (Y, séquence 0) fixe le contrôle sur un caractère et refuse les
+            ' répétitions. Le paquet S lui-même passe par l'écran de réception (de bout en bout : ModemTests).
             init_variables_R()
             chaine_recue_R = ""
-
-            ' Send-Init : l'accord (Y, séquence 0) fixe le contrôle sur un caractère et refuse les répétitions.
-            Dim r As String = Recevoir(ligne, labo, "9 S~/ @-#Y3~^>J)0___N""U1AH")
+            envoi_ack(ligne)
+            Dim r As String = Lire(labo)
             Assert.Equal("Y", Mid(r, 4, 1))
             Assert.Equal(" ", Mid(r, 3, 1))
             Assert.Equal("1", Mid(r, 12, 1))
             Assert.Equal(" ", Mid(r, 13, 1))
+            csCalc = True
+            paquet_init_R = False
 
             ' Le paquet F au contrôle faux est refusé (N), puis le même, renvoyé, est accepté.
             Assert.Equal("N", Mid(Recevoir(ligne, labo, "+!FRESUTEXT7"), 4, 1))
@@ -75,12 +79,17 @@ Public Class KermitTests
     End Sub
 
     ''' <summary>
-    ''' Le paquet (de LEN au contrôle) arrive au récepteur comme frmKermit_R2 le découpe ; rend sa réponse
-    ''' telle qu'elle part sur la ligne (marque, LEN, SEQ, TYPE… CR).
+    ''' Le paquet (de LEN au contrôle) arrive au récepteur comme frmKermit_R2 le découpe ; rend la réponse
+    ''' du récepteur.
     ''' </summary>
     Private Shared Function Recevoir(ByVal ligne As AxMSComm, ByVal labo As AxMSComm, ByVal paquet As String) As String
         paquet_recu_R = Chr(1) & paquet
         decomposition_paquet_recu_R(ligne)
+        Return Lire(labo)
+    End Function
+
+    ''' <summary>La réponse suivante sur la ligne (marque, LEN, SEQ, TYPE… CR).</summary>
+    Private Shared Function Lire(ByVal labo As AxMSComm) As String
         Dim r As String = ""
         Dim fin As Date = Now.AddSeconds(5)
         Do Until r.Contains(vbCr) Or Now > fin

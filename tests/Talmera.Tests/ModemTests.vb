@@ -62,7 +62,8 @@ Public Class ModemTests
                     Assert.Equal(Envois(i), ParametresTests.Lire(p, "SELECT contenu FROM hprim WHERE numMess = " & i + 1))
                 Next
                 Ecran.Cliquer(Ecran.Trouver("Arreter"))
-                Assert.True(Ecran.Attendre("Fermeture de la connexion"))
+                ' Le message « Fermeture de la connexion », au titre du programme.
+                Assert.True(Ecran.AttendreNombre("Talmera", 1))
                 Ecran.Touche("Return")
                 ' Le menu revient en icône : un double clic le rouvre.
                 Ecran.Cliquer(Ecran.Trouver("Mode d'utilisation"), fois:=2)

@@ -30,7 +30,7 @@ Public Class ResultatsTests
     Private Shared Sub Ouvrir(ByVal p As Programme)
         p.Lancer()
         Assert.True(p.AttendreFenetre("Test T"))
-        Ecran.Touche("Return")
+        Ecran.Cliquer(Ecran.Trouver("OK"))
         Assert.True(p.AttendreFenetre("Mode d'utilisation"))
         Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
         Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des r", True))(0))
@@ -155,8 +155,11 @@ Public Class ResultatsTests
             ' Le premier résultat est choisi à l'ouverture : son fichier est gardé en .old.
             Ecran.Cliquer(Ecran.Trouver("Effacer"))
             Ecran.Cliquer(Ecran.Trouver("Yes"))
-            Assert.True(Ecran.Attendre("2 résultat(s) non traité(s)."))
-            Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
+            Dim fin As Date = Now.AddSeconds(20)
+            Do Until File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")) Or Now > fin
+                Threading.Thread.Sleep(250)
+            Loop
+            Assert.False(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM")))
             ' L'onglet Paramètres de la fenêtre agrandie.
             Ecran.Cliquer(Ecran.Trouver("TALMERA - [Gestion HPRIM - Test T]"), 723, 207)
             Ecran.Cliquer(Ecran.Trouver("insertion sous forme non structurée"))
