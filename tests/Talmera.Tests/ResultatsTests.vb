@@ -130,6 +130,8 @@ Public Class ResultatsTests
         Using p As Programme = Installation()
             Ouvrir(p)
             Ecran.Cliquer(Ecran.Trouver("Consulter"))
+            ' Sous Mono, un premier clic peut rester sans effet : on clique de nouveau.
+            If Not Ecran.Attendre("Imprimer", 10) Then Ecran.Cliquer(Ecran.Trouver("Consulter"))
             Ecran.Cliquer(Ecran.Trouver("Imprimer"))
             Dim impressions As String = Path.Combine(p.Dossier, "impressions")
             Dim fin As Date = Now.AddSeconds(20)
