@@ -21,6 +21,8 @@ Public Class DemarrageTests
             p.Lancer()
             Assert.True(p.AttendreFenetre("MARTIN Paul"))
             p.Touche("Return")
+            ' Sans gestionnaire de fenêtres, la touche peut partir avant que la fenêtre ait le focus.
+            If Not p.AttendreFenetre("Mode d'utilisation", 15) Then p.Touche("Return")
             Assert.True(p.AttendreFenetre("Mode d'utilisation"))
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
         End Using
