@@ -20,9 +20,8 @@ Public Class DemarrageTests
             p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet des Lilas' WHERE num = 1")
             p.Lancer()
             Assert.True(p.AttendreFenetre("MARTIN Paul"))
-            p.Touche("Return")
-            ' Sans gestionnaire de fenêtres, la touche peut partir avant que la fenêtre ait le focus.
-            If Not p.AttendreFenetre("Mode d'utilisation", 15) Then p.Touche("Return")
+            ' Sans gestionnaire de fenêtres, le focus clavier peut être ailleurs : on clique sur OK.
+            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
             Assert.True(p.AttendreFenetre("Mode d'utilisation"))
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
         End Using
