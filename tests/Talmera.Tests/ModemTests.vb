@@ -39,7 +39,7 @@ Public Class ModemTests
                 Threading.Thread.Sleep(1000)
                 p.Lancer()
                 Assert.True(p.AttendreFenetre("MARTIN Paul"))
-                Ecran.Touche("Return")
+                Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
                 Assert.True(p.AttendreFenetre("Mode d'utilisation"))
                 Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
