@@ -109,6 +109,8 @@ Public Class ResultatsTests
         Using p As Programme = Installation()
             Ouvrir(p)
             Ecran.Cliquer(Ecran.Trouver("Tout traiter"))
+            ' Sous Mono, un premier clic peut rester sans effet : on clique de nouveau.
+            If Not Ecran.Attendre("Fichier resultat ..", 10) Then Ecran.Cliquer(Ecran.Trouver("Tout traiter"))
             For message As Integer = 1 To 4
                 If message = 2 Then
                     ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé.
