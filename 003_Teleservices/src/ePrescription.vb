@@ -807,6 +807,12 @@ fin:
             dpiX = g.DpiX
             dpiY = g.DpiY
         End Using
+        ' Mono's libgdiplus records nothing into a metafile (its Graphics has no resolution) and has no
+        ' GdipEmfToWmfBits: there the image goes in as a PNG picture, its resolution set for width × height at 96 dpi.
+        If dpiX = 0 Then
+            DirectCast(image, Bitmap).SetResolution(image.Width * 96 / width, image.Height * 96 / height)
+            Return InsertPngImage(image)
+        End If
 
         ' After GetHenhmetafile, the Metafile object can no longer be drawn on; only the handle is
         ' used from here.

@@ -154,14 +154,17 @@ Public Module Taches
         Dim dateId As Date = getDateDeIdentifiantEPrescription(id)
         resultat("identifiant unique", id.Length = 18 And Math.Abs((dateId - Now).TotalSeconds) < 5, id & " daté du " & dateId)
         Dim texte As String = creerQrCodeEPrescription(id, HoteExemple.PatientCourant.nom, HoteExemple.PatientCourant.prenom, "1980-01-15")
-        Try
-            Dim rtf As String = getRTFImageQrCode(QRCoder.QRCodeGenerator.ECCLevel.M, texte)
-            File.WriteAllText(Path.Combine(basePath, "qrcode.rtf"), "{\rtf1" & rtf & "}")
-            resultat("QR code en RTF", rtf.Contains("\pict"), rtf.Length & " caractères, " & Path.Combine(basePath, "qrcode.rtf"))
-        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is OverflowException
-            ' The picture goes through a GDI+ metafile, which Mono's libgdiplus neither records nor converts to WMF.
-            journal("[LIMITE] QR code en RTF : métafichier GDI+ non géré par libgdiplus sous Mono (" & ex.GetType().Name & ")")
-        End Try
+        Dim rtf As String = getRTFImageQrCode(QRCoder.QRCodeGenerator.ECCLevel.M, texte)
+        File.WriteAllText(Path.Combine(basePath, "qrcode.rtf"), "{\rtf1" & rtf & "}")
+        resultat("QR code en RTF", rtf.Contains("\pict"), rtf.Length & " caractères, " & Path.Combine(basePath, "qrcode.rtf"))
+        ' Mono's RichTextBox draws no RTF picture: the example shows the one the RTF holds (hex after the header).
+        Dim hex As String = rtf.Substring(rtf.IndexOf(" ") + 1).TrimEnd("}"c)
+        Dim octets As Byte() = Enumerable.Range(0, hex.Length \ 2).Select(Function(i) Convert.ToByte(hex.Substring(i * 2, 2), 16)).ToArray()
+        Dim document As New Form With {.Text = "QR code en RTF : " & rtf.Substring(0, rtf.IndexOf(" ")), .Width = 420, .Height = 460}
+        document.Controls.Add(New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.CenterImage, .Image = Drawing.Image.FromStream(New MemoryStream(octets))})
+        document.Show()
+        capturer("qrcode-rtf")
+        document.Close()
         Dim fenetre As New Form With {.Text = "QR code de l'ePrescription " & id, .Width = 420, .Height = 460}
         Dim image As New PictureBox With {.Width = 380, .Height = 380, .Left = 10, .Top = 10}
         fenetre.Controls.Add(image)

@@ -215,6 +215,27 @@ Public Class TeleservicesServeursTests
         Assert.Equal(1, rappels)
     End Sub
 
+    ''' <summary>
+    ''' The RTF picture is the code drawn at 35 mm (1984 twips): each module's centre is dark where the code's is.
+    ''' </summary>
+    <Fact>
+    Public Sub LeQrCodeEnRtfEstLImageDuCodeA35mm()
+        Dim texte As String = creerQrCodeEPrescription(creerIdentifiantUniquePrescription(Now), "DUPONT", "JEAN", "1980-01-15")
+        Dim rtf As String = getRTFImageQrCode(QRCoder.QRCodeGenerator.ECCLevel.M, texte)
+        Assert.Matches("^\{\\pict\\pngblip\\picw\d+\\pich\d+\\picwgoal198\d\\pichgoal198\d [0-9A-F]+\}$", rtf)
+        Dim hex As String = rtf.Substring(rtf.IndexOf(" ") + 1).TrimEnd("}"c)
+        Dim octets As Byte() = Enumerable.Range(0, hex.Length \ 2).Select(Function(i) Convert.ToByte(hex.Substring(i * 2, 2), 16)).ToArray()
+        Using image As New Bitmap(New MemoryStream(octets)), generateur As New QRCoder.QRCodeGenerator()
+            Dim modules = generateur.CreateQrCode(Text.Encoding.UTF8.GetBytes(texte), QRCoder.QRCodeGenerator.ECCLevel.M).ModuleMatrix
+            Dim pas As Double = image.Width / modules.Count
+            For ligne As Integer = 0 To modules.Count - 1
+                For colonne As Integer = 0 To modules.Count - 1
+                    Assert.Equal(modules(ligne)(colonne), image.GetPixel(CInt((colonne + 0.5) * pas), CInt((ligne + 0.5) * pas)).GetBrightness() < 0.5)
+                Next
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LAnnuaireChargeDeLExtractionTrouveLesMedecinsParRppsEtParNom()
         Dim ligne = Function(rpps As String, nom As String, prenom As String) String.Join("|", Enumerable.Range(0, 50).Select(Function(i) If(i = 2, rpps, If(i = 7, nom, If(i = 8, prenom, If(i = 9, "10", ""))))))
