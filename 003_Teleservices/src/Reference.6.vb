@@ -95,7 +95,7 @@ Public Interface DMTService
     ''' </summary>
     <System.ServiceModel.OperationContractAttribute(Action:="urn:MT:2.1.0:TeledeclarerMT", ReplyAction:="*"),
      System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=True),
-     System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.type_identifiant)),
+     System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.ServiceIMT.type_identifiant)),
      System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.type_NIR))>
     Function TeledeclarerMT(ByVal request As Teleservices.TeledeclarerMTRequest) As Teleservices.TeledeclarerMTResponse
 
@@ -112,7 +112,7 @@ Public Interface DMTService
     ''' </summary>
     <System.ServiceModel.OperationContractAttribute(Action:="urn:MT:3.0.0:LireMT", ReplyAction:="*"),
      System.ServiceModel.XmlSerializerFormatAttribute(SupportFaults:=True),
-     System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.type_identifiant)),
+     System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.ServiceIMT.type_identifiant)),
      System.ServiceModel.ServiceKnownTypeAttribute(GetType(Teleservices.type_NIR))>
     Function LireMT(ByVal request As Teleservices.InfoMTRequest) As Teleservices.InfoMTResponse
 
