@@ -49,8 +49,7 @@ Public Class DBEngine
     ''' <summary>Copies SrcName, compacted, to DstName, which must not exist (error 3204). As with Jet, the
     ''' source must not be open (error 3356): the program renames the files afterwards.</summary>
     Public Sub CompactDatabase(ByVal SrcName As String, ByVal DstName As String, Optional ByVal DstLocale As Object = Nothing, Optional ByVal Options As Object = Nothing, Optional ByVal SrcLocale As Object = Nothing)
-        Dim src = Conn.Resolve(SrcName), dst = Conn.Resolve(DstName)
-        If Not File.Exists(src) Then Throw Conn.Fault(3024, "Could not find file '" & SrcName & "'.")
+        Dim src = Conn.Existing(SrcName), dst = Conn.Resolve(DstName)
         If File.Exists(dst) Then Throw Conn.Fault(3204, "Database already exists.")
         If Conn.IsOpen(src) Then Throw Conn.Fault(3356, "You attempted to open a database that is already opened exclusively by another user.")
         Using c = Conn.OpenRaw(src)
@@ -64,10 +63,8 @@ Public Class DBEngine
 
     ''' <summary>Rebuilds the file in place (VACUUM); a file that is not a database raises 3049.</summary>
     Public Sub RepairDatabase(ByVal Name As String)
-        Dim path = Conn.Resolve(Name)
-        If Not File.Exists(path) Then Throw Conn.Fault(3024, "Could not find file '" & Name & "'.")
         Try
-            Using c = Conn.OpenRaw(path)
+            Using c = Conn.OpenRaw(Conn.Existing(Name))
                 Using cmd = c.CreateCommand()
                     cmd.CommandText = "VACUUM"
                     cmd.ExecuteNonQuery()
@@ -85,9 +82,10 @@ Public Class DBEngineClass
 End Class
 
 Public Class Workspace
+    Implements INamed
     Private ReadOnly _databases As New Databases()
     Private _depth As Integer
-    Public ReadOnly Property Name As String
+    Public ReadOnly Property Name As String Implements INamed.Name
 
     Friend Sub New(ByVal name As String)
         Me.Name = name
@@ -100,9 +98,7 @@ Public Class Workspace
     End Property
 
     Public Function OpenDatabase(ByVal Name As String, Optional ByVal Options As Object = Nothing, Optional ByVal [ReadOnly] As Object = Nothing, Optional ByVal Connect As Object = Nothing) As Database
-        Dim path = Conn.Resolve(Name)
-        If Not File.Exists(path) Then Throw Conn.Fault(3024, "Could not find file '" & Name & "'.")
-        Return Attach(New Database(Me, Name, Conn.Acquire(path), Conn.IsTrue([ReadOnly])))
+        Return Attach(New Database(Me, Name, Conn.Acquire(Conn.Existing(Name)), CBool(Arg([ReadOnly], False))))
     End Function
 
     Public Function CreateDatabase(ByVal Name As String, ByVal Locale As String, Optional ByVal Options As Object = Nothing) As Database
@@ -132,20 +128,23 @@ Public Class Workspace
     End Sub
 
     Public Sub CommitTrans(Optional ByVal Options As Integer = 0)
-        If _depth = 0 Then Throw Conn.Fault(3034, "You tried to commit or rollback a transaction without first beginning a transaction.")
-        _depth -= 1
-        For Each c In OpenConnections()
+        For Each c In EndTrans()
             c.Commit()
         Next
     End Sub
 
     Public Sub Rollback()
-        If _depth = 0 Then Throw Conn.Fault(3034, "You tried to commit or rollback a transaction without first beginning a transaction.")
-        _depth -= 1
-        For Each c In OpenConnections()
+        For Each c In EndTrans()
             c.Rollback()
         Next
     End Sub
+
+    ''' <summary>Leaves the innermost transaction: the connections that end it.</summary>
+    Private Function EndTrans() As List(Of Conn)
+        If _depth = 0 Then Throw Conn.Fault(3034, "You tried to commit or rollback a transaction without first beginning a transaction.")
+        _depth -= 1
+        Return OpenConnections()
+    End Function
 
     Private Function OpenConnections() As List(Of Conn)
         Dim l As New List(Of Conn)
@@ -158,24 +157,21 @@ End Class
 
 Public Class Workspaces
     Inherits DaoCollection(Of Workspace)
-    Protected Overrides Function KeyOf(ByVal item As Workspace) As String
-        Return item.Name
-    End Function
 End Class
 
 Public Class Databases
     Inherits DaoCollection(Of Database)
-    Protected Overrides Function KeyOf(ByVal item As Database) As String
-        Return item.Name
-    End Function
 End Class
+
+''' <summary>What a DAO collection finds its items by.</summary>
+Friend Interface INamed
+    ReadOnly Property Name As String
+End Interface
 
 ''' <summary>Collections indexed by position or by name, as DAO's are; a missing item raises 3265.</summary>
 Public MustInherit Class DaoCollection(Of T)
     Implements IEnumerable
     Friend ReadOnly Items As New List(Of T)
-
-    Protected MustOverride Function KeyOf(ByVal item As T) As String
 
     Default Public ReadOnly Property Item(ByVal Index As Object) As T
         Get
@@ -202,12 +198,19 @@ Public MustInherit Class DaoCollection(Of T)
     Friend Function IndexOf(ByVal Index As Object) As Integer
         If TypeOf Index Is String Then
             For i = 0 To Items.Count - 1
-                If String.Equals(KeyOf(Items(i)), CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return i
+                If String.Equals(DirectCast(Items(i), INamed).Name, CStr(Index), StringComparison.OrdinalIgnoreCase) Then Return i
             Next
             Return -1
         End If
         Dim n = CInt(Index)
         Return If(n >= 0 AndAlso n < Items.Count, n, -1)
+    End Function
+
+    ''' <summary>The position of a named item that must be there (3265 otherwise).</summary>
+    Friend Function Existing(ByVal Name As String) As Integer
+        Dim i = IndexOf(Name)
+        If i < 0 Then Throw MyClass.Missing()
+        Return i
     End Function
 
     Friend Sub Add(ByVal item As T)
@@ -314,6 +317,26 @@ Friend Class Conn
         End Using
     End Function
 
+    ''' <summary>Run, an SQLite failure raised under DAO's number.</summary>
+    Friend Function RunChecked(ByVal sql As String, Optional ByVal args As Dictionary(Of String, Object) = Nothing) As Integer
+        Try
+            Return Run(sql, args)
+        Catch ex As SqliteException
+            Throw Fault(ex)
+        End Try
+    End Function
+
+    ''' <summary>The rows of a query, one after the other.</summary>
+    Friend Iterator Function Records(ByVal sql As String, Optional ByVal args As Dictionary(Of String, Object) = Nothing) As IEnumerable(Of SqliteDataReader)
+        Using cmd = Command(sql, args)
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    Yield r
+                End While
+            End Using
+        End Using
+    End Function
+
     Friend Function Scalar(ByVal sql As String, Optional ByVal args As Dictionary(Of String, Object) = Nothing) As Object
         Using cmd = Command(sql, args)
             Return cmd.ExecuteScalar()
@@ -348,9 +371,11 @@ Friend Class Conn
         Return Fault(3049, m)
     End Function
 
-    Friend Shared Function IsTrue(ByVal v As Object) As Boolean
-        If v Is Nothing OrElse TypeOf v Is Reflection.Missing Then Return False
-        Return CBool(v)
+    ''' <summary>The local path of a database file that must exist (3024 otherwise).</summary>
+    Friend Shared Function Existing(ByVal name As String) As String
+        Dim path = Resolve(name)
+        If Not File.Exists(path) Then Throw Fault(3024, "Could not find file '" & name & "'.")
+        Return path
     End Function
 
     ''' <summary>The program writes Windows paths: backslashes become the local separator, and each

@@ -104,9 +104,7 @@ Friend Module JetSql
     Friend Function TargetTable(ByVal sql As String) As String
         Dim m = Regex.Match(sql, "^\s*(?:INSERT\s+(?:OR\s+\w+\s+)?INTO|UPDATE|DELETE\s+FROM)\s+(""(?:[^""]|"""")+""|[^\s(;]+)", RegexOptions.IgnoreCase)
         If Not m.Success Then Return Nothing
-        Dim t = m.Groups(1).Value
-        If t.StartsWith("""") Then t = t.Substring(1, t.Length - 2).Replace("""""", """")
-        Return t
+        Return Unquote(m.Groups(1).Value)
     End Function
 
     ''' <summary>The table of a plain one-table SELECT (no join, grouping or DISTINCT), whose rows a
@@ -116,7 +114,11 @@ Friend Module JetSql
         If Not m.Success Then Return Nothing
         If Regex.IsMatch(m.Groups(1).Value, "\b(count|sum|max|min|avg|first|last)\s*\(", RegexOptions.IgnoreCase) Then Return Nothing
         If Regex.IsMatch(m.Groups(3).Value, "\b(GROUP\s+BY|UNION)\b", RegexOptions.IgnoreCase) Then Return Nothing
-        Dim t = m.Groups(2).Value
+        Return Unquote(m.Groups(2).Value)
+    End Function
+
+    ''' <summary>A table name as written in the SQL, without its quotes.</summary>
+    Private Function Unquote(ByVal t As String) As String
         If t.StartsWith("""") Then t = t.Substring(1, t.Length - 2).Replace("""""", """")
         Return t
     End Function

@@ -113,13 +113,9 @@ Friend Class RowStore
     End Sub
 
     Private Function AutoColumn() As String
-        Using cmd = _conn.Command("PRAGMA table_info(" & JetSql.Quote(Table) & ")")
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    If Convert.ToInt64(r("pk")) = 1 AndAlso Convert.ToString(r("type")).ToUpperInvariant() = "INTEGER" Then Return CStr(r("name"))
-                End While
-            End Using
-        End Using
+        For Each r In _conn.Records("PRAGMA table_info(" & JetSql.Quote(Table) & ")")
+            If Convert.ToInt64(r("pk")) = 1 AndAlso Convert.ToString(r("type")).ToUpperInvariant() = "INTEGER" Then Return CStr(r("name"))
+        Next
         Return Nothing
     End Function
 
@@ -142,6 +138,7 @@ Friend Class RowStore
 End Class
 
 Public Class Recordset
+    Implements INamed
     Private ReadOnly _db As Database
     Private _store As RowStore
     Private ReadOnly _shared As Boolean
@@ -157,7 +154,7 @@ Public Class Recordset
     Private _dirty As Boolean()
     Private _fields As Fields
     Private _closed As Boolean
-    Public ReadOnly Property Name As String
+    Public ReadOnly Property Name As String Implements INamed.Name
     Public ReadOnly Property Type As RecordsetTypeEnum
     Public ReadOnly Property NoMatch As Boolean
     Public Property LockEdits As Boolean = True
@@ -235,7 +232,7 @@ Public Class Recordset
 
     Private Function CurrentRow() As Row
         Sync()
-        If _current Is Nothing Then Throw Conn.Fault(3021, "No current record.")
+        If _current Is Nothing Then Throw NoCurrentRecord()
         If _current.Deleted Then Throw Conn.Fault(3167, "Record is deleted.")
         Return _current
     End Function
@@ -261,15 +258,17 @@ Public Class Recordset
         End Get
     End Property
 
+    Private Shared Function NoCurrentRecord() As Exception
+        Return Conn.Fault(3021, "No current record.")
+    End Function
+
     Public Sub MoveFirst()
-        Sync()
-        If _view.Count = 0 Then Throw Conn.Fault(3021, "No current record.")
+        If RecordCount = 0 Then Throw NoCurrentRecord()
         MoveTo(0)
     End Sub
 
     Public Sub MoveLast(Optional ByVal Options As Integer = 0)
-        Sync()
-        If _view.Count = 0 Then Throw Conn.Fault(3021, "No current record.")
+        If RecordCount = 0 Then Throw NoCurrentRecord()
         MoveTo(_view.Count - 1)
     End Sub
 
@@ -279,7 +278,7 @@ Public Class Recordset
         If _current IsNot Nothing AndAlso _current.Deleted Then
             MoveTo(_pos)
         ElseIf _pos >= _view.Count Then
-            Throw Conn.Fault(3021, "No current record.")
+            Throw NoCurrentRecord()
         Else
             MoveTo(_pos + 1)
         End If
@@ -287,13 +286,13 @@ Public Class Recordset
 
     Public Sub MovePrevious()
         Sync()
-        If _pos < 0 Then Throw Conn.Fault(3021, "No current record.")
+        If _pos < 0 Then Throw NoCurrentRecord()
         MoveTo(_pos - 1)
     End Sub
 
     Public Sub Move(ByVal Rows As Integer, Optional ByVal StartBookmark As Object = Nothing)
         Sync()
-        If _current Is Nothing AndAlso Rows <> 0 Then Throw Conn.Fault(3021, "No current record.")
+        If _current Is Nothing AndAlso Rows <> 0 Then Throw NoCurrentRecord()
         MoveTo(_pos + Rows)
     End Sub
 
@@ -303,7 +302,7 @@ Public Class Recordset
             Return _index
         End Get
         Set(ByVal value As String)
-            If Type <> RecordsetTypeEnum.dbOpenTable Then Throw Conn.Fault(3251, "Operation is not supported for this type of object.")
+            CheckTable()
             Dim idx = _db.TableDefs(_store.Table).Indexes
             Dim n = idx.IndexOf(value)
             If n < 0 Then Throw Conn.Fault(3800, "'" & value & "' is not an index in this table.")
@@ -321,7 +320,7 @@ Public Class Recordset
     ''' <summary>Finds, by the current Index, the first record equal to (=), after (&gt;, &gt;=) or the last
     ''' before (&lt;, &lt;=) the keys; a shorter key compares the first index fields only.</summary>
     Public Sub Seek(ByVal Comparison As String, ByVal ParamArray Keys As Object())
-        If Type <> RecordsetTypeEnum.dbOpenTable Then Throw Conn.Fault(3251, "Operation is not supported for this type of object.")
+        CheckTable()
         If _keys.Length = 0 Then Throw Conn.Fault(3019, "Operation invalid without a current index.")
         Sync()
         Dim n = Math.Min(Keys.Length, _keys.Length)
@@ -387,6 +386,10 @@ Public Class Recordset
         If c.AutoIncrement AndAlso _mode = 1 Then Throw Conn.Fault(3164, "Field cannot be updated.")
         _buffer(column) = Values.FromDb(Values.ToDb(v), c.Type)
         _dirty(column) = True
+    End Sub
+
+    Private Sub CheckTable()
+        If Type <> RecordsetTypeEnum.dbOpenTable Then Throw Conn.Fault(3251, "Operation is not supported for this type of object.")
     End Sub
 
     Private Sub CheckUpdatable()
@@ -459,22 +462,22 @@ Public Class Recordset
             Throw Conn.Fault(ex)
         End Try
         _mode = 0
+        Changed()
+    End Sub
+
+    ''' <summary>The other cursors on the rows see the change; a query's rows leave the table's shared rows stale.</summary>
+    Private Sub Changed()
         _store.Version += 1
-        If Not _shared Then c.Invalidate(_store.Table)
+        If Not _shared Then _db.Connection.Invalidate(_store.Table)
     End Sub
 
     Public Sub Delete()
         CheckUpdatable()
         Dim row = CurrentRow()
-        Try
-            _db.Connection.Run("DELETE FROM " & JetSql.Quote(_store.Table) & " WHERE rowid = @id", New Dictionary(Of String, Object) From {{"@id", row.Id}})
-        Catch ex As SqliteException
-            Throw Conn.Fault(ex)
-        End Try
+        _db.Connection.RunChecked("DELETE FROM " & JetSql.Quote(_store.Table) & " WHERE rowid = @id", New Dictionary(Of String, Object) From {{"@id", row.Id}})
         row.Deleted = True
         _store.Rows.Remove(row)
-        _store.Version += 1
-        If Not _shared Then _db.Connection.Invalidate(_store.Table)
+        Changed()
     End Sub
 
     ''' <summary>A second cursor on the same rows, in physical order until its Index is set.</summary>

@@ -8,18 +8,10 @@ Public Class TableDefs
 
     Friend Sub New(ByVal db As Database)
         _db = db
-        Using cmd = db.Connection.Command("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name")
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    Add(New TableDef(db, r.GetString(0), True))
-                End While
-            End Using
-        End Using
+        For Each r In db.Connection.Records("SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name")
+            Add(New TableDef(db, r.GetString(0), True))
+        Next
     End Sub
-
-    Protected Overrides Function KeyOf(ByVal item As TableDef) As String
-        Return item.Name
-    End Function
 
     ''' <summary>Creates the table, its indexes and its properties in the file.</summary>
     Public Sub Append(ByVal td As TableDef)
@@ -41,7 +33,7 @@ Public Class TableDefs
     End Sub
 
     Public Sub Delete(ByVal Name As String)
-        If IndexOf(Name) < 0 Then Throw Conn.Fault(3265, "Item not found in this collection.")
+        Existing(Name)
         _db.Connection.Run("DROP TABLE " & JetSql.Quote(Name))
         If Properties.Exists(_db.Connection) Then _db.Connection.Run("DELETE FROM MSysDaoProperties WHERE nom_table = @t", New Dictionary(Of String, Object) From {{"@t", Name}})
         _db.Connection.Stores.Remove(Name)
@@ -54,12 +46,13 @@ Public Class TableDefs
 End Class
 
 Public Class TableDef
+    Implements INamed
     Friend ReadOnly Db As Database
     Private _attached As Boolean
     Private _fields As Fields
     Private _indexes As Indexes
     Private _properties As Properties
-    Public Property Name As String
+    Public Property Name As String Implements INamed.Name
     Public Property Connect As String = ""
     Public Property SourceTableName As String = ""
     Private _attributes As Integer
@@ -119,11 +112,11 @@ Public Class TableDef
     End Function
 
     Public Function CreateIndex(Optional ByVal Name As Object = Nothing) As Index
-        Return New Index(If(Name Is Nothing OrElse TypeOf Name Is Reflection.Missing, "", CStr(Name)))
+        Return New Index(CStr(Arg(Name, "")))
     End Function
 
     Public Function CreateProperty(Optional ByVal Name As Object = Nothing, Optional ByVal Type As Object = Nothing, Optional ByVal Value As Object = Nothing, Optional ByVal DDL As Object = Nothing) As [Property]
-        Return New [Property](If(Name Is Nothing, "", CStr(Name)), CType(If(Type Is Nothing OrElse TypeOf Type Is Reflection.Missing, DataTypeEnum.dbText, CInt(Type)), DataTypeEnum), Value)
+        Return New [Property](CStr(Arg(Name, "")), CType(CInt(Arg(Type, DataTypeEnum.dbText)), DataTypeEnum), Value)
     End Function
 End Class
 
@@ -138,27 +131,19 @@ Public Class Fields
         _recordset = rs
     End Sub
 
-    Protected Overrides Function KeyOf(ByVal item As Field) As String
-        Return item.Name
-    End Function
-
     Friend Sub Load()
-        Using cmd = _table.Db.Connection.Command("PRAGMA table_info(" & JetSql.Quote(_table.Name) & ")")
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    Dim size As Integer
-                    Dim declared = Convert.ToString(r("type"))
-                    Dim f = Field.Define(r("name"), Values.TypeOfName(declared, size), Nothing, _table.Name)
-                    f.Size = size
-                    f.Required = Convert.ToInt64(r("notnull")) <> 0
-                    f.AllowZeroLength = True
-                    If Convert.ToInt64(r("pk")) = 1 AndAlso declared.ToUpperInvariant() = "INTEGER" Then f.Attributes = FieldAttributeEnum.dbFixedField Or FieldAttributeEnum.dbAutoIncrField
-                    If Not IsDBNull(r("dflt_value")) Then f.DefaultValue = CStr(r("dflt_value"))
-                    f.OrdinalPosition = Count
-                    Add(f)
-                End While
-            End Using
-        End Using
+        For Each r In _table.Db.Connection.Records("PRAGMA table_info(" & JetSql.Quote(_table.Name) & ")")
+            Dim size As Integer
+            Dim declared = Convert.ToString(r("type"))
+            Dim f = Field.Define(r("name"), Values.TypeOfName(declared, size), Nothing, _table.Name)
+            f.Size = size
+            f.Required = Convert.ToInt64(r("notnull")) <> 0
+            f.AllowZeroLength = True
+            If Convert.ToInt64(r("pk")) = 1 AndAlso declared.ToUpperInvariant() = "INTEGER" Then f.Attributes = FieldAttributeEnum.dbFixedField Or FieldAttributeEnum.dbAutoIncrField
+            If Not IsDBNull(r("dflt_value")) Then f.DefaultValue = CStr(r("dflt_value"))
+            f.OrdinalPosition = Count
+            Add(f)
+        Next
     End Sub
 
     ''' <summary>Lookup by name; a Jet name "table.field" also finds "field", and the reverse.</summary>
@@ -178,22 +163,22 @@ Public Class Fields
     Public Sub Append(ByVal f As Field)
         If _recordset IsNot Nothing Then Throw Conn.Fault(3219, "Invalid operation.")
         If IndexOf(f.Name) >= 0 Then Throw Conn.Fault(3191, "Cannot define field more than once.")
-        If _table IsNot Nothing AndAlso _table.Attached Then
-            _table.Db.Connection.Run("ALTER TABLE " & JetSql.Quote(_table.Name) & " ADD COLUMN " & f.ColumnSql())
-            _table.Db.Connection.Stores.Remove(_table.Name)
-        End If
+        Alter(" ADD COLUMN " & f.ColumnSql())
         f.OrdinalPosition = Count
         Add(f)
     End Sub
 
     Public Sub Delete(ByVal Name As String)
-        Dim i = IndexOf(Name)
-        If i < 0 Then Throw Conn.Fault(3265, "Item not found in this collection.")
-        If _table IsNot Nothing AndAlso _table.Attached Then
-            _table.Db.Connection.Run("ALTER TABLE " & JetSql.Quote(_table.Name) & " DROP COLUMN " & JetSql.Quote(Items(i).Name))
-            _table.Db.Connection.Stores.Remove(_table.Name)
-        End If
+        Dim i = Existing(Name)
+        Alter(" DROP COLUMN " & JetSql.Quote(Items(i).Name))
         Items.RemoveAt(i)
+    End Sub
+
+    ''' <summary>Changes the columns of a table in the file; its shared rows are read again.</summary>
+    Private Sub Alter(ByVal change As String)
+        If _table Is Nothing OrElse Not _table.Attached Then Return
+        _table.Db.Connection.Run("ALTER TABLE " & JetSql.Quote(_table.Name) & change)
+        _table.Db.Connection.Stores.Remove(_table.Name)
     End Sub
 
     Public Sub Refresh()
@@ -203,9 +188,10 @@ End Class
 ''' <summary>A field of a TableDef or an Index, or a column of a Recordset (then Value reads and writes
 ''' the current record).</summary>
 Public Class Field
+    Implements INamed
     Private ReadOnly _recordset As Recordset
     Private ReadOnly _column As Integer
-    Public Property Name As String
+    Public Property Name As String Implements INamed.Name
     Public Property Type As Short
     Public Property Size As Integer
     Public Property Attributes As Integer
@@ -231,9 +217,9 @@ Public Class Field
 
     Friend Shared Function Define(ByVal name As Object, ByVal type As Object, ByVal size As Object, ByVal table As String) As Field
         Dim f As New Field()
-        f.Name = If(name Is Nothing OrElse TypeOf name Is Reflection.Missing, "", CStr(name))
-        If type IsNot Nothing AndAlso Not TypeOf type Is Reflection.Missing Then f.Type = CShort(type)
-        If size IsNot Nothing AndAlso Not TypeOf size Is Reflection.Missing Then f.Size = CInt(size)
+        f.Name = CStr(Arg(name, ""))
+        f.Type = CShort(Arg(type, 0))
+        f.Size = CInt(Arg(size, 0))
         If f.Size = 0 AndAlso f.Type = DataTypeEnum.dbText Then f.Size = 50
         f.SourceTable = table
         Return f
@@ -269,33 +255,21 @@ Public Class Indexes
         If Not table.Attached Then Return
         Dim c = table.Db.Connection
         Dim prefix = table.Name & "|"
-        Using cmd = c.Command("PRAGMA index_list(" & JetSql.Quote(table.Name) & ")")
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    Dim n = CStr(r("name"))
-                    If Not n.StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Continue While
-                    Dim parts = n.Substring(prefix.Length).Split("|"c)
-                    Dim i As New Index(parts(0))
-                    i.Primary = parts.Length > 1 AndAlso parts(1) = "primary"
-                    i.Unique = Convert.ToInt64(r("unique")) <> 0
-                    Add(i)
-                End While
-            End Using
-        End Using
+        For Each r In c.Records("PRAGMA index_list(" & JetSql.Quote(table.Name) & ")")
+            Dim n = CStr(r("name"))
+            If Not n.StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Continue For
+            Dim parts = n.Substring(prefix.Length).Split("|"c)
+            Dim i As New Index(parts(0))
+            i.Primary = parts.Length > 1 AndAlso parts(1) = "primary"
+            i.Unique = Convert.ToInt64(r("unique")) <> 0
+            Add(i)
+        Next
         For Each i As Index In Items
-            Using cmd = c.Command("PRAGMA index_info(" & JetSql.Quote(SqlName(i)) & ")")
-                Using r = cmd.ExecuteReader()
-                    While r.Read()
-                        i.Fields.Append(i.CreateField(CStr(r("name"))))
-                    End While
-                End Using
-            End Using
+            For Each r In c.Records("PRAGMA index_info(" & JetSql.Quote(SqlName(i)) & ")")
+                i.Fields.Append(i.CreateField(CStr(r("name"))))
+            Next
         Next
     End Sub
-
-    Protected Overrides Function KeyOf(ByVal item As Index) As String
-        Return item.Name
-    End Function
 
     Private Function SqlName(ByVal i As Index) As String
         Return _table.Name & "|" & i.Name & If(i.Primary, "|primary", "")
@@ -314,23 +288,19 @@ Public Class Indexes
         For Each f As Field In i.Fields
             cols.Add(JetSql.Quote(f.Name) & If((f.Attributes And 1) <> 0, " DESC", ""))
         Next
-        Try
-            _table.Db.Connection.Run("CREATE " & If(i.Primary OrElse i.Unique, "UNIQUE ", "") & "INDEX " & JetSql.Quote(SqlName(i)) & " ON " & JetSql.Quote(_table.Name) & " (" & String.Join(", ", cols) & ")")
-        Catch ex As Mono.Data.Sqlite.SqliteException
-            Throw Conn.Fault(ex)
-        End Try
+        _table.Db.Connection.RunChecked("CREATE " & If(i.Primary OrElse i.Unique, "UNIQUE ", "") & "INDEX " & JetSql.Quote(SqlName(i)) & " ON " & JetSql.Quote(_table.Name) & " (" & String.Join(", ", cols) & ")")
     End Sub
 
     Public Sub Delete(ByVal Name As String)
-        Dim n = IndexOf(Name)
-        If n < 0 Then Throw Conn.Fault(3265, "Item not found in this collection.")
+        Dim n = Existing(Name)
         If _table.Attached Then _table.Db.Connection.Run("DROP INDEX " & JetSql.Quote(SqlName(Items(n))))
         Items.RemoveAt(n)
     End Sub
 End Class
 
 Public Class Index
-    Public Property Name As String
+    Implements INamed
+    Public Property Name As String Implements INamed.Name
     Public Property Primary As Boolean
     Public Property Unique As Boolean
     Public ReadOnly Property Fields As New Fields(Nothing, Nothing)
@@ -352,19 +322,11 @@ Public Class Properties
     Friend Sub New(ByVal table As TableDef)
         _table = table
         If table Is Nothing OrElse Not table.Attached OrElse Not Exists(table.Db.Connection) Then Return
-        Using cmd = table.Db.Connection.Command("SELECT nom, type, valeur FROM MSysDaoProperties WHERE nom_table = @t ORDER BY rowid", New Dictionary(Of String, Object) From {{"@t", table.Name}})
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    Dim t = CType(Convert.ToInt32(r("type")), DataTypeEnum)
-                    Add(New [Property](CStr(r("nom")), t, Values.FromDb(r("valeur"), t)) With {.Owner = Me})
-                End While
-            End Using
-        End Using
+        For Each r In table.Db.Connection.Records("SELECT nom, type, valeur FROM MSysDaoProperties WHERE nom_table = @t ORDER BY rowid", New Dictionary(Of String, Object) From {{"@t", table.Name}})
+            Dim t = CType(Convert.ToInt32(r("type")), DataTypeEnum)
+            Add(New [Property](CStr(r("nom")), t, Values.FromDb(r("valeur"), t)) With {.Owner = Me})
+        Next
     End Sub
-
-    Protected Overrides Function KeyOf(ByVal item As [Property]) As String
-        Return item.Name
-    End Function
 
     Friend Shared Function Exists(ByVal c As Conn) As Boolean
         Return Convert.ToInt64(c.Scalar("SELECT count(*) FROM sqlite_master WHERE name = 'MSysDaoProperties'")) > 0
@@ -378,12 +340,11 @@ Public Class Properties
         If IndexOf(p.Name) >= 0 Then Throw Conn.Fault(3367, "Cannot append. An object with that name already exists in the collection.")
         p.Owner = Me
         Add(p)
-        If _table IsNot Nothing AndAlso _table.Attached Then Save(p)
+        Save(p)
     End Sub
 
     Public Sub Delete(ByVal Name As String)
-        Dim i = IndexOf(Name)
-        If i < 0 Then Throw Conn.Fault(3265, "Item not found in this collection.")
+        Dim i = Existing(Name)
         If _table IsNot Nothing AndAlso _table.Attached Then _table.Db.Connection.Run("DELETE FROM MSysDaoProperties WHERE nom_table = @t AND nom = @n", New Dictionary(Of String, Object) From {{"@t", _table.Name}, {"@n", Items(i).Name}})
         Items.RemoveAt(i)
     End Sub
@@ -397,15 +358,16 @@ Public Class Properties
 End Class
 
 Public Class [Property]
+    Implements INamed
     Friend Owner As Properties
     Private _value As Object
-    Public Property Name As String
+    Public Property Name As String Implements INamed.Name
     Public Property Type As DataTypeEnum
 
     Friend Sub New(ByVal name As String, ByVal type As DataTypeEnum, ByVal value As Object)
         Me.Name = name
         Me.Type = type
-        _value = If(value Is Nothing OrElse TypeOf value Is Reflection.Missing, DBNull.Value, value)
+        _value = Arg(value, DBNull.Value)
     End Sub
 
     ''' <summary>Setting it on a table in the file writes it there at once.</summary>

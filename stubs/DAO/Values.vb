@@ -7,6 +7,11 @@ Imports System.Globalization
 Friend Module Values
     Friend Const DateFormat As String = "yyyy-MM-dd HH:mm:ss"
 
+    ''' <summary>An optional argument's value, or the default where it was left out (Nothing or Missing).</summary>
+    Friend Function Arg(ByVal v As Object, ByVal omitted As Object) As Object
+        Return If(v Is Nothing OrElse TypeOf v Is Reflection.Missing, omitted, v)
+    End Function
+
     Friend Function TypeName(ByVal type As DataTypeEnum, ByVal size As Integer) As String
         Select Case type
             Case DataTypeEnum.dbBoolean : Return "BIT"

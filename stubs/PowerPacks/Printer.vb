@@ -68,7 +68,7 @@ Namespace Printing.Compatibility.VB6
                 Return m_Orientation
             End Get
             Set(ByVal value As Short)
-                If value <> 1 AndAlso value <> 2 Then Err.Raise(380, "Printer", "Valeur de propriété non valide")
+                Valide(value = 1 OrElse value = 2)
                 m_Orientation = value
             End Set
         End Property
@@ -80,10 +80,14 @@ Namespace Printing.Compatibility.VB6
                 Return m_ScaleMode
             End Get
             Set(ByVal value As Short)
-                If value < 0 OrElse value > 7 Then Err.Raise(380, "Printer", "Valeur de propriété non valide")
+                Valide(value >= 0 AndAlso value <= 7)
                 m_ScaleMode = value
             End Set
         End Property
+
+        Private Shared Sub Valide(ByVal Condition As Boolean)
+            If Not Condition Then Err.Raise(380, "Printer", "Valeur de propriété non valide")
+        End Sub
 
         ''' <summary>The page width in twips, in the current orientation; setting it sets the paper.</summary>
         Public Property Width() As Single
@@ -91,7 +95,7 @@ Namespace Printing.Compatibility.VB6
                 Return If(m_Orientation = 1, Math.Min(m_LargeurPapier, m_HauteurPapier), Math.Max(m_LargeurPapier, m_HauteurPapier))
             End Get
             Set(ByVal value As Single)
-                If value <= 0 Then Err.Raise(380, "Printer", "Valeur de propriété non valide")
+                Valide(value > 0)
                 m_LargeurPapier = value
             End Set
         End Property
@@ -101,7 +105,7 @@ Namespace Printing.Compatibility.VB6
                 Return If(m_Orientation = 1, Math.Max(m_LargeurPapier, m_HauteurPapier), Math.Min(m_LargeurPapier, m_HauteurPapier))
             End Get
             Set(ByVal value As Single)
-                If value <= 0 Then Err.Raise(380, "Printer", "Valeur de propriété non valide")
+                Valide(value > 0)
                 m_HauteurPapier = value
             End Set
         End Property
@@ -198,13 +202,16 @@ Namespace Printing.Compatibility.VB6
 
         ''' <summary>The height of the text's lines in the font, in scale units.</summary>
         Public Function TextHeight(ByVal Text As String) As Single
-            Dim lignes As Integer = Text.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).Length
-            Return lignes * Font.GetHeight(Dpi) * 1440 / Dpi / TwipsParUnite(False)
+            Return Lignes(Text).Length * Font.GetHeight(Dpi) * 1440 / Dpi / TwipsParUnite(False)
+        End Function
+
+        Private Shared Function Lignes(ByVal Texte As String) As String()
+            Return Texte.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
         End Function
 
         Public Function TextWidth(ByVal Text As String) As Single
             Dim largeur As Single = 0
-            For Each ligne As String In Text.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
+            For Each ligne As String In Lignes(Text)
                 largeur = Math.Max(largeur, Mesure(ligne).Width)
             Next
             Return largeur * 1440 / Dpi / TwipsParUnite(True)
@@ -215,7 +222,7 @@ Namespace Printing.Compatibility.VB6
             Dim texte As String = String.Concat(Array.ConvertAll(Args, Function(a As Object) CStr(a)))
             Dim g As Graphics = Feuille()
             Using b As New SolidBrush(ColorTranslator.FromOle(ForeColor))
-                For Each ligne As String In texte.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
+                For Each ligne As String In Lignes(texte)
                     g.DrawString(ligne, Font, b, PixelX(CurrentX), PixelY(CurrentY), StringFormat.GenericTypographic)
                     CurrentY += TextHeight("")
                     CurrentX = ScaleLeft

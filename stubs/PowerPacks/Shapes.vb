@@ -260,6 +260,18 @@ Public MustInherit Class SimpleShape
         End Set
     End Property
 
+    ''' <summary>Fills the shape with BackColor when opaque, then draws its border.</summary>
+    Protected Sub Peindre(ByVal Remplir As Action(Of Brush, Rectangle), ByVal Tracer As Action(Of Pen, Rectangle))
+        If BackStyle = BackStyle.Opaque Then
+            Using b As New SolidBrush(BackColor)
+                Remplir(b, Cadre)
+            End Using
+        End If
+        Using p As Pen = Crayon()
+            Tracer(p, Cadre)
+        End Using
+    End Sub
+
     ''' <summary>The bounds, one pixel in so that the border stays inside.</summary>
     Protected ReadOnly Property Cadre() As Rectangle
         Get
@@ -272,14 +284,7 @@ Public Class RectangleShape
     Inherits SimpleShape
 
     Friend Overrides Sub Dessiner(ByVal g As Graphics)
-        If BackStyle = BackStyle.Opaque Then
-            Using b As New SolidBrush(BackColor)
-                g.FillRectangle(b, Cadre)
-            End Using
-        End If
-        Using p As Pen = Crayon()
-            g.DrawRectangle(p, Cadre)
-        End Using
+        Peindre(AddressOf g.FillRectangle, AddressOf g.DrawRectangle)
     End Sub
 End Class
 
@@ -287,13 +292,6 @@ Public Class OvalShape
     Inherits SimpleShape
 
     Friend Overrides Sub Dessiner(ByVal g As Graphics)
-        If BackStyle = BackStyle.Opaque Then
-            Using b As New SolidBrush(BackColor)
-                g.FillEllipse(b, Cadre)
-            End Using
-        End If
-        Using p As Pen = Crayon()
-            g.DrawEllipse(p, Cadre)
-        End Using
+        Peindre(AddressOf g.FillEllipse, AddressOf g.DrawEllipse)
     End Sub
 End Class

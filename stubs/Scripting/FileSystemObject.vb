@@ -46,11 +46,36 @@ Public Class FileSystemObject
         Return Nom
     End Function
 
-    Friend Shared Sub Refus(ByVal ex As Exception)
-        If TypeOf ex Is FileNotFoundException Then Err.Raise(53, "FileSystemObject", ex.Message)
-        If TypeOf ex Is DirectoryNotFoundException Then Err.Raise(76, "FileSystemObject", ex.Message)
-        Err.Raise(70, "FileSystemObject", ex.Message)
+    ''' <summary>Runs a file system action; its failure is raised under the scripting runtime's number.</summary>
+    Private Shared Sub Essai(ByVal Action As Action)
+        Try
+            Action()
+        Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+            If TypeOf ex Is FileNotFoundException Then Err.Raise(53, "FileSystemObject", ex.Message)
+            If TypeOf ex Is DirectoryNotFoundException Then Err.Raise(76, "FileSystemObject", ex.Message)
+            Err.Raise(70, "FileSystemObject", ex.Message)
+        End Try
     End Sub
+
+    ''' <summary>The local path of a file that must exist (error 53).</summary>
+    Private Shared Function FichierExistant(ByVal Nom As String) As String
+        Nom = Chemin(Nom)
+        If Not IO.File.Exists(Nom) Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
+        Return Nom
+    End Function
+
+    ''' <summary>The local path of a folder that must exist (error 76).</summary>
+    Private Shared Function DossierExistant(ByVal Nom As String) As String
+        Nom = Chemin(Nom)
+        If Not IO.Directory.Exists(Nom) Then Err.Raise(76, "FileSystemObject", "Chemin d'accès introuvable")
+        Return Nom
+    End Function
+
+    ''' <summary>Where a file goes: a folder stands for the same name in it.</summary>
+    Private Shared Function CheminCible(ByVal Origine As String, ByVal Destination As String) As String
+        Dim nom As String = Chemin(Destination)
+        Return If(IO.Directory.Exists(nom), IO.Path.Combine(nom, IO.Path.GetFileName(Origine)), nom)
+    End Function
 
     Public Function FileExists(ByVal FileSpec As String) As Boolean
         Return IO.File.Exists(Chemin(FileSpec))
@@ -69,15 +94,11 @@ Public Class FileSystemObject
     End Function
 
     Public Function GetFile(ByVal FilePath As String) As File
-        Dim nom As String = Chemin(FilePath)
-        If Not IO.File.Exists(nom) Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
-        Return New File(nom)
+        Return New File(FichierExistant(FilePath))
     End Function
 
     Public Function GetFolder(ByVal FolderPath As String) As Folder
-        Dim nom As String = Chemin(FolderPath)
-        If Not IO.Directory.Exists(nom) Then Err.Raise(76, "FileSystemObject", "Chemin d'accès introuvable")
-        Return New Folder(nom)
+        Return New Folder(DossierExistant(FolderPath))
     End Function
 
     Public Function GetDrive(ByVal DriveSpec As String) As Drive
@@ -98,82 +119,43 @@ Public Class FileSystemObject
         Dim motif As String = IO.Path.GetFileName(nom)
         Dim fichiers As String()
         If motif.IndexOfAny(New Char() {"*"c, "?"c}) >= 0 Then
-            Dim dossier As String = IO.Path.GetDirectoryName(nom)
-            If Not IO.Directory.Exists(dossier) Then Err.Raise(76, "FileSystemObject", "Chemin d'accès introuvable")
-            fichiers = IO.Directory.GetFiles(dossier, motif)
+            fichiers = IO.Directory.GetFiles(DossierExistant(IO.Path.GetDirectoryName(nom)), motif)
         Else
             fichiers = If(IO.File.Exists(nom), New String() {nom}, New String() {})
         End If
         If fichiers.Length = 0 Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
-        Try
-            For Each f As String In fichiers
-                IO.File.Delete(f)
-            Next
-        Catch ex As IOException
-            Refus(ex)
-        Catch ex As UnauthorizedAccessException
-            Refus(ex)
-        End Try
+        Essai(Sub() Array.ForEach(fichiers, AddressOf IO.File.Delete))
     End Sub
 
     Public Sub DeleteFolder(ByVal FolderSpec As String, Optional ByVal Force As Boolean = False)
-        Dim nom As String = Chemin(FolderSpec)
-        If Not IO.Directory.Exists(nom) Then Err.Raise(76, "FileSystemObject", "Chemin d'accès introuvable")
-        Try
-            IO.Directory.Delete(nom, True)
-        Catch ex As IOException
-            Refus(ex)
-        Catch ex As UnauthorizedAccessException
-            Refus(ex)
-        End Try
+        Dim nom As String = DossierExistant(FolderSpec)
+        Essai(Sub() IO.Directory.Delete(nom, True))
     End Sub
 
     Public Sub CopyFile(ByVal Source As String, ByVal Destination As String, Optional ByVal OverWriteFiles As Boolean = True)
-        Dim origine As String = Chemin(Source)
-        Dim cible As String = Chemin(Destination)
-        If Not IO.File.Exists(origine) Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
-        If IO.Directory.Exists(cible) Then cible = IO.Path.Combine(cible, IO.Path.GetFileName(origine))
+        Dim origine As String = FichierExistant(Source)
+        Dim cible As String = CheminCible(origine, Destination)
         If IO.File.Exists(cible) AndAlso Not OverWriteFiles Then Err.Raise(58, "FileSystemObject", "Le fichier existe déjà")
-        Try
-            IO.File.Copy(origine, cible, True)
-        Catch ex As IOException
-            Refus(ex)
-        Catch ex As UnauthorizedAccessException
-            Refus(ex)
-        End Try
+        Essai(Sub() IO.File.Copy(origine, cible, True))
     End Sub
 
     ''' <summary>Moves or renames a file; a move onto its own name changes nothing.</summary>
     Public Sub MoveFile(ByVal Source As String, ByVal Destination As String)
-        Dim origine As String = Chemin(Source)
-        Dim cible As String = Chemin(Destination)
-        If Not IO.File.Exists(origine) Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
-        If IO.Directory.Exists(cible) Then cible = IO.Path.Combine(cible, IO.Path.GetFileName(origine))
+        Dim origine As String = FichierExistant(Source)
+        Dim cible As String = CheminCible(origine, Destination)
         If cible = origine Then Exit Sub
         If IO.File.Exists(cible) Then Err.Raise(58, "FileSystemObject", "Le fichier existe déjà")
-        Try
-            IO.File.Move(origine, cible)
-        Catch ex As IOException
-            Refus(ex)
-        Catch ex As UnauthorizedAccessException
-            Refus(ex)
-        End Try
+        Essai(Sub() IO.File.Move(origine, cible))
     End Sub
 
     Public Function OpenTextFile(ByVal FileName As String, Optional ByVal IOMode As IOMode = IOMode.ForReading,
             Optional ByVal Create As Boolean = False, Optional ByVal Format As Tristate = Tristate.TristateFalse) As TextStream
-        Dim nom As String = Chemin(FileName)
-        If Not Create AndAlso Not IO.File.Exists(nom) Then Err.Raise(53, "FileSystemObject", "Fichier introuvable")
+        Dim nom As String = If(Create, Chemin(FileName), FichierExistant(FileName))
         Dim mode As FileMode = If(IOMode = IOMode.ForReading, FileMode.Open, If(IOMode = IOMode.ForWriting, FileMode.Create, FileMode.Append))
         Dim acces As FileAccess = If(IOMode = IOMode.ForReading, FileAccess.Read, FileAccess.Write)
-        Try
-            Return New TextStream(New FileStream(nom, mode, acces, FileShare.Read))
-        Catch ex As IOException
-            Refus(ex)
-        Catch ex As UnauthorizedAccessException
-            Refus(ex)
-        End Try
-        Return Nothing
+        Dim flux As TextStream = Nothing
+        Essai(Sub() flux = New TextStream(New FileStream(nom, mode, acces, FileShare.Read)))
+        Return flux
     End Function
 
 End Class
@@ -190,11 +172,12 @@ Public Class TextStream
     End Sub
 End Class
 
-Public Class File
-    Private ReadOnly m_Info As FileInfo
+''' <summary>What a File and a Folder both give: the name and the time of the last change.</summary>
+Public MustInherit Class FileSystemItem(Of T As FileSystemInfo)
+    Protected ReadOnly m_Info As T
 
-    Friend Sub New(ByVal Nom As String)
-        m_Info = New FileInfo(Nom)
+    Friend Sub New(ByVal Info As T)
+        m_Info = Info
     End Sub
 
     Public ReadOnly Property Name() As String
@@ -202,6 +185,20 @@ Public Class File
             Return m_Info.Name
         End Get
     End Property
+
+    Public ReadOnly Property DateLastModified() As Date
+        Get
+            Return m_Info.LastWriteTime
+        End Get
+    End Property
+End Class
+
+Public Class File
+    Inherits FileSystemItem(Of FileInfo)
+
+    Friend Sub New(ByVal Nom As String)
+        MyBase.New(New FileInfo(Nom))
+    End Sub
 
     ''' <summary>The attribute bits the scripting runtime knows (a plain file is 0).</summary>
     Public ReadOnly Property Attributes() As __MIDL___MIDL_itf_scrrun_0000_0000_0001
@@ -213,12 +210,6 @@ Public Class File
     Public ReadOnly Property DateCreated() As Date
         Get
             Return m_Info.CreationTime
-        End Get
-    End Property
-
-    Public ReadOnly Property DateLastModified() As Date
-        Get
-            Return m_Info.LastWriteTime
         End Get
     End Property
 
@@ -244,23 +235,11 @@ Public Class File
 End Class
 
 Public Class Folder
-    Private ReadOnly m_Info As DirectoryInfo
+    Inherits FileSystemItem(Of DirectoryInfo)
 
     Friend Sub New(ByVal Nom As String)
-        m_Info = New DirectoryInfo(Nom)
+        MyBase.New(New DirectoryInfo(Nom))
     End Sub
-
-    Public ReadOnly Property Name() As String
-        Get
-            Return m_Info.Name
-        End Get
-    End Property
-
-    Public ReadOnly Property DateLastModified() As Date
-        Get
-            Return m_Info.LastWriteTime
-        End Get
-    End Property
 
     ''' <summary>The bytes of every file below the folder.</summary>
     Public ReadOnly Property Size() As Double

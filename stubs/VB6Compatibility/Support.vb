@@ -80,8 +80,7 @@ Namespace VB6
                 Select Case l
                     Case "d"c
                         Select Case n
-                            Case 1 : sb.Append(d.Day)
-                            Case 2 : sb.Append(d.Day.ToString("00"))
+                            Case 1, 2 : sb.Append(Chiffres(d.Day, n))
                             Case 3 : sb.Append(dtf.GetAbbreviatedDayName(d.DayOfWeek))
                             Case 4 : sb.Append(dtf.GetDayName(d.DayOfWeek))
                             Case 5 : sb.Append(d.ToString("d"))
@@ -90,11 +89,10 @@ Namespace VB6
                         apresHeure = False
                     Case "m"c
                         If apresHeure AndAlso n <= 2 Then
-                            sb.Append(If(n = 1, d.Minute.ToString(), d.Minute.ToString("00")))
+                            sb.Append(Chiffres(d.Minute, n))
                         Else
                             Select Case n
-                                Case 1 : sb.Append(d.Month)
-                                Case 2 : sb.Append(d.Month.ToString("00"))
+                                Case 1, 2 : sb.Append(Chiffres(d.Month, n))
                                 Case 3 : sb.Append(dtf.GetAbbreviatedMonthName(d.Month))
                                 Case Else : sb.Append(dtf.GetMonthName(d.Month))
                             End Select
@@ -108,13 +106,13 @@ Namespace VB6
                         End Select
                         apresHeure = False
                     Case "h"c
-                        sb.Append(If(n = 1, d.Hour.ToString(), d.Hour.ToString("00")))
+                        sb.Append(Chiffres(d.Hour, n))
                         apresHeure = True
                     Case "n"c
-                        sb.Append(If(n = 1, d.Minute.ToString(), d.Minute.ToString("00")))
+                        sb.Append(Chiffres(d.Minute, n))
                         apresHeure = False
                     Case "s"c
-                        sb.Append(If(n = 1, d.Second.ToString(), d.Second.ToString("00")))
+                        sb.Append(Chiffres(d.Second, n))
                         apresHeure = False
                     Case "q"c
                         sb.Append((d.Month - 1) \ 3 + 1)
@@ -139,40 +137,31 @@ Namespace VB6
             Return sb.ToString()
         End Function
 
+        ''' <summary>A date part as one token (d, m, h...) writes it: at least one digit, or two for a doubled token.</summary>
+        Private Function Chiffres(ByVal Valeur As Integer, ByVal n As Integer) As String
+            Return If(n = 1, Valeur.ToString(), Valeur.ToString("00"))
+        End Function
+
         ' @ stands for a character or a space, & for a character or nothing; the text fills the
         ' placeholders from the right, unless the style begins with "!".
         Private Function FormatChaine(ByVal s As String, ByVal Style As String) As String
-            Dim gauche As Boolean = Style.StartsWith("!")
-            If gauche Then Style = Style.Substring(1)
-            Dim places As Integer = 0
-            For Each c As Char In Style
-                If c = "@"c OrElse c = "&"c Then places += 1
-            Next
+            If Style.StartsWith("!") Then Return FormatGauche(s, Style.Substring(1))
+            Return StrReverse(FormatGauche(StrReverse(s), StrReverse(Style)))
+        End Function
+
+        ' The placeholders filled from the left; the text left over follows them.
+        Private Function FormatGauche(ByVal s As String, ByVal Style As String) As String
             Dim sb As New StringBuilder
-            If gauche Then
-                Dim k As Integer = 0
-                For Each c As Char In Style
-                    If c = "@"c OrElse c = "&"c Then
-                        If k < s.Length Then sb.Append(s(k)) Else If c = "@"c Then sb.Append(" "c)
-                        k += 1
-                    Else
-                        sb.Append(c)
-                    End If
-                Next
-                If k < s.Length Then sb.Append(s.Substring(k))
-                Return sb.ToString()
-            End If
-            Dim j As Integer = s.Length - 1
-            For i As Integer = Style.Length - 1 To 0 Step -1
-                Dim c As Char = Style(i)
+            Dim k As Integer = 0
+            For Each c As Char In Style
                 If c = "@"c OrElse c = "&"c Then
-                    If j >= 0 Then sb.Insert(0, s(j)) Else If c = "@"c Then sb.Insert(0, " "c)
-                    j -= 1
+                    If k < s.Length Then sb.Append(s(k)) Else If c = "@"c Then sb.Append(" "c)
+                    k += 1
                 Else
-                    sb.Insert(0, c)
+                    sb.Append(c)
                 End If
             Next
-            If j >= 0 Then sb.Insert(0, s.Substring(0, j + 1))
+            If k < s.Length Then sb.Append(s.Substring(k))
             Return sb.ToString()
         End Function
 

@@ -5,11 +5,16 @@ Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 ' The stand-ins' own work that the jobs rest on: printed pages, listed files, VB6 formats, drawn shapes.
 Public Class StandInTests
 
-    Private Shared Function DossierTemporaire() As String
+    ''' <summary>Runs the test in a fresh temporary folder, deleted afterwards.</summary>
+    Private Shared Sub DansUnDossier(ByVal Essai As Action(Of String))
         Dim d As String = Path.Combine(Path.GetTempPath(), "stubs_" & Path.GetRandomFileName())
         Directory.CreateDirectory(d)
-        Return d
-    End Function
+        Try
+            Essai(d)
+        Finally
+            Directory.Delete(d, True)
+        End Try
+    End Sub
 
     Private Shared Function Encre(ByVal b As Bitmap, ByVal r As Rectangle) As Boolean
         For x As Integer = r.Left To r.Right - 1
@@ -23,38 +28,37 @@ Public Class StandInTests
 
     <Fact>
     Public Sub LeTextePrintEstDessineSurUnePagePngParPage()
-        Dim dossier As String = DossierTemporaire()
-        Environment.SetEnvironmentVariable("TALMERA_PRINTER_DIR", dossier)
-        Try
-            Dim p As New Printer
-            p.CurrentX = 1440
-            p.CurrentY = 1440
-            p.Print("Glycémie 1,05 g/l")
-            Assert.Equal(0, p.CurrentX)
-            p.NewPage()
-            p.Print("Page 2")
-            p.EndDoc()
-            p.EndDoc()
-            Dim pages As String() = Directory.GetFiles(dossier, "*.png")
-            Array.Sort(pages)
-            Assert.Equal(2, pages.Length)
-            Using b As New Bitmap(pages(0))
-                ' A4 at 150 dots per inch; the line begins one inch (150 dots) from the corner.
-                Assert.Equal(New Size(1240, 1754), b.Size)
-                Assert.True(Encre(b, New Rectangle(150, 150, 400, 40)))
-                Assert.False(Encre(b, New Rectangle(0, 0, 1240, 145)))
-                Assert.False(Encre(b, New Rectangle(0, 0, 145, 1754)))
-            End Using
-        Finally
-            Environment.SetEnvironmentVariable("TALMERA_PRINTER_DIR", Nothing)
-            Directory.Delete(dossier, True)
-        End Try
+        DansUnDossier(Sub(dossier)
+            Environment.SetEnvironmentVariable("TALMERA_PRINTER_DIR", dossier)
+            Try
+                Dim p As New Printer
+                p.CurrentX = 1440
+                p.CurrentY = 1440
+                p.Print("Glycémie 1,05 g/l")
+                Assert.Equal(0, p.CurrentX)
+                p.NewPage()
+                p.Print("Page 2")
+                p.EndDoc()
+                p.EndDoc()
+                Dim pages As String() = Directory.GetFiles(dossier, "*.png")
+                Array.Sort(pages)
+                Assert.Equal(2, pages.Length)
+                Using b As New Bitmap(pages(0))
+                    ' A4 at 150 dots per inch; the line begins one inch (150 dots) from the corner.
+                    Assert.Equal(New Size(1240, 1754), b.Size)
+                    Assert.True(Encre(b, New Rectangle(150, 150, 400, 40)))
+                    Assert.False(Encre(b, New Rectangle(0, 0, 1240, 145)))
+                    Assert.False(Encre(b, New Rectangle(0, 0, 145, 1754)))
+                End Using
+            Finally
+                Environment.SetEnvironmentVariable("TALMERA_PRINTER_DIR", Nothing)
+            End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub LesListesDeDossiersEtDeFichiersMontrentLeDisque()
-        Dim dossier As String = DossierTemporaire()
-        Try
+        DansUnDossier(Sub(dossier)
             Directory.CreateDirectory(Path.Combine(dossier, "Resultats"))
             File.WriteAllText(Path.Combine(dossier, "labo.hpm"), "H")
             File.WriteAllText(Path.Combine(dossier, "note.txt"), "N")
@@ -77,9 +81,7 @@ Public Class StandInTests
             lecteurs.Drive = "/"
             Assert.Equal("/", lecteurs.Drive)
             Assert.ThrowsAny(Of Exception)(Sub() dossiers.Path = Path.Combine(dossier, "absent"))
-        Finally
-            Directory.Delete(dossier, True)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
@@ -97,8 +99,7 @@ Public Class StandInTests
 
     <Fact>
     Public Sub LeFileSystemObjectListeEfface()
-        Dim dossier As String = DossierTemporaire()
-        Try
+        DansUnDossier(Sub(dossier)
             Directory.CreateDirectory(Path.Combine(dossier, "sous"))
             File.WriteAllText(Path.Combine(dossier, "a.tmp"), "12345")
             File.WriteAllText(Path.Combine(dossier, "b.tmp"), "1")
@@ -123,9 +124,7 @@ Public Class StandInTests
                 numero = Err.Number
             End Try
             Assert.Equal(53, numero)
-        Finally
-            Directory.Delete(dossier, True)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
