@@ -13,11 +13,7 @@ Public Class ApicryptTests
     Private ReadOnly serveur As Process
 
     Public Sub New()
-        Dim mail As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(mail, "tests", "Talmera.Tests", "Data", "mail"))
-            mail = Path.GetDirectoryName(mail.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        mail = Path.Combine(mail, "tests", "Talmera.Tests", "Data", "mail")
+        Dim mail As String = Path.Combine(Programme.Donnees(), "mail")
         Dim messages As String = String.Join(" ", Directory.GetFiles(Path.Combine(mail, "apicrypt"), "*.eml").OrderBy(Function(f) f).Select(Function(f) """" & f & """"))
         serveur = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(mail, "pop3.sh") & """ """ & Path.Combine(dossier, "pop3") & """ medecin secret " & messages) With {.UseShellExecute = False})
         Dim fin As Date = Now.AddSeconds(20)

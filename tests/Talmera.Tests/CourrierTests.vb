@@ -1,7 +1,6 @@
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Windows.Forms
-Imports Mono.Data.Sqlite
 Imports Talmera
 
 ''' <summary>
@@ -14,17 +13,13 @@ Public Class CourrierTests
 
     Private Const Boite As String = "medecin@cabinet.mssante.test"
     Private ReadOnly installation As New Programme()
-    Private ReadOnly donnees As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly donnees As String = Programme.Donnees()
     Private ReadOnly boites As String
     Private ReadOnly serveur As MSSanteServer.ServeurMSSante
     ''' <summary>Les fenêtres que la relève a ouvertes, dans l'ordre, par leur type.</summary>
     Private ReadOnly vues As New List(Of String)
 
     Public Sub New()
-        Do Until Directory.Exists(Path.Combine(donnees, "tests", "Talmera.Tests", "Data"))
-            donnees = Path.GetDirectoryName(donnees.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        donnees = Path.Combine(donnees, "tests", "Talmera.Tests", "Data")
         boites = Path.Combine(installation.Dossier, "boites")
         Directory.CreateDirectory(Path.Combine(boites, Boite))
         Dim ecoute As New TcpListener(IPAddress.Loopback, 0)
@@ -98,22 +93,6 @@ Public Class CourrierTests
         Global.Talmera.My.MyProject.Forms.MDIPrincipal.Hide()
     End Sub
 
-    Private Function Lire(ByVal base As String, ByVal sql As String) As List(Of String)
-        Dim lignes As New List(Of String)
-        Using c As New SqliteConnection("Data Source=" & Path.Combine(installation.Dossier, base & ".mdb"))
-            c.Open()
-            Using cmd As SqliteCommand = c.CreateCommand()
-                cmd.CommandText = sql
-                Using r As SqliteDataReader = cmd.ExecuteReader()
-                    While r.Read()
-                        lignes.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(k) Convert.ToString(r.GetValue(k)))))
-                    End While
-                End Using
-            End Using
-        End Using
-        Return lignes
-    End Function
-
     <Fact>
     Public Sub UnePieceJointeHprimPrendUnNomQueLEcranDesResultatsListe()
         Relever("mail/mssante/" & Boite & "/1-hprim.eml")
@@ -137,9 +116,9 @@ Public Class CourrierTests
         Relever("courrier/3-vsm.eml")
         Assert.Equal({"VSM:VSM"}, vues.Distinct())
         Assert.Equal("Infarctus" & Chr(1) & "I21" & vbCrLf & "|Anticoagulant : surveiller l'INR" & vbCrLf & "|Exposition à l'amiante" & vbCrLf,
-                     Assert.Single(Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
-        Assert.Contains("$58$", Assert.Single(Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
-        Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+                     Assert.Single(installation.Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
+        Assert.Contains("$58$", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
+        Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(installation.Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
     End Sub
 
     <Fact>
@@ -147,18 +126,18 @@ Public Class CourrierTests
         Relever("mail/mssante/" & Boite & "/2-cda.eml", "mail/mssante/" & Boite & "/2-cda.eml")
         Assert.Single(vues, Function(v) v.StartsWith("frm_pb_patient:"))
         Assert.Contains("Le patient MARTIN Marie né(e) le 14/04/1976 n'est pas répertorié dans les bases d'Teltarex...", vues)
-        Dim patient As String = Assert.Single(Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
+        Dim patient As String = Assert.Single(installation.Lire("basepat", "SELECT num, nom, nom_naissance, nir FROM patient_data WHERE annule = 0"))
         Dim num As String = patient.Split("|"c)(0)
         Assert.Equal(num & "|MARTIN|DURAND|276041475012311", patient)
-        Dim examen As String = Assert.Single(Lire("basepat", "SELECT num, num_medecin, date_preleve, nom FROM bio_data WHERE num_patient = " & num))
+        Dim examen As String = Assert.Single(installation.Lire("basepat", "SELECT num, num_medecin, date_preleve, nom FROM bio_data WHERE num_patient = " & num))
         Assert.EndsWith("|100|02/03/2024|Glucose : 5.2  -  Groupe ABO : A positif", examen)
-        Assert.Equal({"5.2", "A positif"}, Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
-        Dim documents As List(Of String) = Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num)
+        Assert.Equal({"5.2", "A positif"}, installation.Lire("basevar", "SELECT valeur FROM var_data WHERE num_patient = " & num & " ORDER BY num"))
+        Dim documents As List(Of String) = installation.Lire("basepat", "SELECT num FROM dessin_data WHERE extension = 'xml' AND num_patient = " & num)
         Assert.Contains("<ClinicalDocument", File.ReadAllText(Path.Combine(chemin, "basedoc", documents(0) & ".xml")))
         ' Le second envoi du même document (même id) remplace l'examen du premier, qui reste à l'historique marqué remplacé.
         Dim id As String = "40." & examen.Split("|"c)(0)
         Assert.Equal({id & "|1.2.250.1.999.1.CRBIO-42|Remplacé", "30." & documents(0) & "||", id & "|1.2.250.1.999.1.CRBIO-42|", "30." & documents(1) & "||"},
-                     Lire("hprim", "SELECT id, uuid, commentaires FROM hprim ORDER BY numMess"))
+                     installation.Lire("hprim", "SELECT id, uuid, commentaires FROM hprim ORDER BY numMess"))
     End Sub
 
 End Class

@@ -7,10 +7,9 @@ Public Class DemarrageTests
     <Fact>
     Public Sub LInstallationLivreeSArreteAuCodeDEnregistrement()
         Using p As New Programme()
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("CODE D'ENREGISTREMENT"))
+            p.Lancer("CODE D'ENREGISTREMENT")
             Threading.Thread.Sleep(2000)
-            Assert.DoesNotContain("Mode d'utilisation", p.Fenetres())
+            Assert.DoesNotContain("Mode d'utilisation", Ecran.Titres())
         End Using
     End Sub
 
@@ -18,11 +17,9 @@ Public Class DemarrageTests
     Public Sub UneInstallationDeverrouilleeVaDuChoixDuMedecinAuMenu()
         Using p As New Programme()
             p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet des Lilas' WHERE num = 1")
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("MARTIN Paul"))
+            p.Lancer("MARTIN Paul")
             ' Sans gestionnaire de fenêtres, le focus clavier peut être ailleurs : on clique sur OK.
-            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-            Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+            Assert.True(Ecran.CliquerJusqua("OK", "Mode d'utilisation", "TALMERA"))
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
         End Using
     End Sub

@@ -28,22 +28,20 @@ Public Class LicenceTests
     <Fact>
     Public Sub LeCodeDeDemarrageRefuseUnCodeVideEtUnCodeFaux()
         Using p As Programme = Ecran.Installer()
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("CODE D'ENREGISTREMENT"))
+            p.Lancer("CODE D'ENREGISTREMENT")
             Refus(Ecran.Trouver("Continuer"))
             Ecran.Taper("12345")
             Refus(Ecran.Trouver("Continuer"))
             Assert.True(Ecran.Attendre("CODE D'ENREGISTREMENT"))
             Assert.False(Ecran.Attendre("Mode d'utilisation", 3))
-            Assert.Equal(-1L, CLng(ParametresTests.Lire(p, "SELECT verrouTalmera FROM tableCode WHERE num = 1")))
+            Assert.Equal("True", p.Lire("hprim", "SELECT verrouTalmera FROM tableCode WHERE num = 1")(0))
         End Using
     End Sub
 
     <Fact>
     Public Sub LeCodeDeMiseAJourRefuseUnCodeVideEtArreteLeProgrammeSurUnCodeFaux()
         Using p As Programme = InstallationHote("4711", "20000")
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)"))
+            p.Lancer("MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)")
             Refus(Ecran.Trouver("Continuer"))
             Ecran.Taper("12345")
             ' Un code faux : un second message, puis le programme s'arrête.
@@ -51,7 +49,7 @@ Public Class LicenceTests
             Threading.Thread.Sleep(1500)
             Ecran.Touche("Return")
             Assert.True(Ecran.AttendreFin(p))
-            Assert.Equal("20000", ParametresTests.Lire(p, "SELECT VersTeltarex FROM tableCode WHERE num = 1"))
+            Assert.Equal("20000", p.Lire("hprim", "SELECT VersTeltarex FROM tableCode WHERE num = 1")(0))
         End Using
     End Sub
 
@@ -59,8 +57,7 @@ Public Class LicenceTests
     Public Sub UnCompteDeDemonstrationArreteLeProgramme()
         Using p As Programme = InstallationHote("démo", "10000")
             p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0 WHERE num = 1")
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("TALMERA"))
+            p.Lancer("TALMERA")
             ' Le message du mode démonstration est fermé par Return ; le programme s'arrête avant le choix du médecin.
             For i As Integer = 1 To 15
                 Assert.False(Ecran.Attendre("NOM D'UTILISATEUR :", 2))
@@ -75,13 +72,11 @@ Public Class LicenceTests
     Public Sub LeCodeSuperUtilisateurRefuseUnCodeVideEtUnCodeFaux()
         Using p As Programme = InstallationHote("4711", "10000")
             p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0 WHERE num = 1")
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            p.Lancer("DUPONT Jean")
             Ecran.Cliquer(Ecran.Trouver("DUPONT Jean"))
             Ecran.Touche("ctrl+a")
             Ecran.Taper("FENMENIA")
-            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-            Assert.True(Ecran.Attendre("CODE FENMENIA :"))
+            Assert.True(Ecran.CliquerJusqua("OK", "CODE FENMENIA :", "TALMERA"))
             ' La case du code, puis les deux boutons sans texte : valider à gauche, quitter à droite.
             Dim controles As List(Of IntPtr) = Ecran.Voisines(Ecran.Trouver("CODE FENMENIA :"))
             Refus(controles(1))

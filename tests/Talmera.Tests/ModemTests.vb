@@ -17,11 +17,7 @@ Public Class ModemTests
     <Fact>
     Public Sub DeuxEnvoisDuLaboratoireArriventParLeModemDansLeDossierLaTableEtLaListe()
         Dim ansi As Text.Encoding = Text.Encoding.GetEncoding(1252)
-        Dim modem As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(modem, "tests", "Talmera.Tests", "Data", "modem"))
-            modem = Path.GetDirectoryName(modem.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        modem = Path.Combine(modem, "tests", "Talmera.Tests", "Data", "modem", "modem.sh")
+        Dim modem As String = Path.Combine(Programme.Donnees(), "modem", "modem.sh")
         Dim lignes As New List(Of Process)
         Using p As Programme = Ecran.Installer()
             Try
@@ -37,11 +33,8 @@ Public Class ModemTests
                     Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
                 Next
                 Threading.Thread.Sleep(1000)
-                p.Lancer()
-                Assert.True(p.AttendreFenetre("MARTIN Paul"))
-                Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-                Assert.True(p.AttendreFenetre("Mode d'utilisation"))
-                Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+                p.Lancer("MARTIN Paul")
+                Ecran.Menu()
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
                 ' COM1 se tait deux secondes, COM2 répond, COM3 arrête la recherche par l'erreur 8018 du contrôle.
                 Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
@@ -49,17 +42,14 @@ Public Class ModemTests
                 ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir.
                 Ecran.Cliquer(Ecran.Trouver("Connexion"))
                 Dim dossier As String = Path.Combine(p.Dossier, "hprim")
-                Dim fin As Date = Now.AddSeconds(120)
-                Do While Directory.GetFiles(dossier, "RESUTEXT*").Length < 2 And Now < fin
-                    Threading.Thread.Sleep(500)
-                Loop
+                Ecran.Jusqua(Function() Directory.GetFiles(dossier, "RESUTEXT*").Length >= 2, 120)
                 ' Après le second appel, la ligne est rouverte pour le suivant.
                 Assert.True(Ecran.Attendre("Attente de réception d'un fichier...", 40))
                 Dim recus As String() = Directory.GetFiles(dossier, "RESUTEXT*").OrderBy(Function(f) f).ToArray()
                 Assert.Equal(2, recus.Length)
                 For i As Integer = 0 To 1
                     Assert.Equal(ansi.GetBytes(Envois(i)), File.ReadAllBytes(recus(i)))
-                    Assert.Equal(Envois(i), ParametresTests.Lire(p, "SELECT contenu FROM hprim WHERE numMess = " & i + 1))
+                    Assert.Equal(Envois(i), p.Lire("hprim", "SELECT contenu FROM hprim WHERE numMess = " & i + 1)(0))
                 Next
                 Ecran.Cliquer(Ecran.Trouver("Arreter"))
                 ' Le message « Fermeture de la connexion », au titre du programme.

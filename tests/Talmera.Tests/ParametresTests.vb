@@ -1,5 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports Mono.Data.Sqlite
 
 ' Les tests lancent le programme, qui refuse une seconde instance, sur un même écran : un à la fois.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -19,11 +18,10 @@ Public Class ParametresTests
         Return p
     End Function
 
-    ''' <summary>Du choix du médecin (déjà choisi : Return) au menu, puis l'écran des paramètres.</summary>
+    ''' <summary>Du lancement au choix du médecin (déjà choisi), au menu, puis l'écran des paramètres.</summary>
     Friend Shared Sub OuvrirParametres(ByVal p As Programme)
-        Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-        Assert.True(p.AttendreFenetre("Mode d'utilisation"))
-        Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+        p.Lancer("DUPONT Jean")
+        Ecran.Menu()
         ' La tuile Paramètres : son image (la voisine de l'étiquette) porte le clic.
         Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Param", True))(0))
         Assert.True(Ecran.Attendre("Laboratoires"))
@@ -32,8 +30,6 @@ Public Class ParametresTests
     <Fact>
     Public Sub LeCabinetLeTelephoneEtLeModeTestSontRelusAuRedemarrage()
         Using p As Programme = Installation()
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("DUPONT Jean"))
             OuvrirParametres(p)
             Ecran.Onglet(1)
             Ecran.Cliquer(Ecran.Trouver("Modifier", parent:="Cabinet"))
@@ -49,16 +45,14 @@ Public Class ParametresTests
             Ecran.Taper("0102030405")
             Ecran.Cliquer(Ecran.Trouver("Enregistrer", parent:=frameTel))
             Ecran.Attendre("0102030405")
-            Assert.Equal("Cabinet du Parc", Lire(p, "SELECT cabinet FROM tableCode WHERE num = 1"))
-            Assert.Equal("0102030405", Lire(p, "SELECT noTel FROM tableCode WHERE num = 1"))
+            Assert.Equal("Cabinet du Parc", p.Lire("hprim", "SELECT cabinet FROM tableCode WHERE num = 1")(0))
+            Assert.Equal("0102030405", p.Lire("hprim", "SELECT noTel FROM tableCode WHERE num = 1")(0))
             Assert.Contains("mode_test=True", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini")))
             Ecran.Cliquer(Ecran.Trouver("Retour"))
             Assert.True(Ecran.Attendre("Terminer"))
             Ecran.Cliquer(Ecran.Trouver("Terminer"))
             Assert.True(Ecran.AttendreFin(p))
 
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("DUPONT Jean"))
             OuvrirParametres(p)
             Ecran.Onglet(1)
             Assert.True(Ecran.Attendre("Cabinet du Parc"))
@@ -70,19 +64,15 @@ Public Class ParametresTests
     <Fact>
     Public Sub LeMedecinChoisiEstPreselectionneAuDemarrageSuivant()
         Using p As Programme = Installation()
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("DUPONT Jean"))
+            p.Lancer("DUPONT Jean")
             Ecran.Cliquer(Ecran.Trouver("DUPONT Jean"))
             Ecran.Touche("Down")
             Assert.True(Ecran.Attendre("MARTIN Paul"))
-            Ecran.Cliquer(Ecran.Trouver("OK", parent:="TALMERA"))
-            Assert.True(p.AttendreFenetre("Mode d'utilisation"))
+            Ecran.Menu()
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
-            Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
             Ecran.Cliquer(Ecran.Trouver("Terminer"))
             Assert.True(Ecran.AttendreFin(p))
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("MARTIN Paul"))
+            p.Lancer("MARTIN Paul")
         End Using
     End Sub
 
@@ -90,27 +80,15 @@ Public Class ParametresTests
     <Fact>
     Public Sub LeCodeHprimRefuseUnCodeVideEtUnCodeFaux()
         Using p As Programme = Installation()
-            p.Lancer()
-            Assert.True(p.AttendreFenetre("DUPONT Jean"))
             OuvrirParametres(p)
             Ecran.Onglet(3)
             LicenceTests.Refus(Ecran.Trouver("Valider"))
             ' Après le refus du code vide, le curseur est dans la case du code.
             Ecran.Taper("12345")
             LicenceTests.Refus(Ecran.Trouver("Valider"))
-            Assert.Equal(-1L, CLng(Lire(p, "SELECT verrouHPRIM FROM tableCode WHERE num = 1")))
+            Assert.Equal("True", p.Lire("hprim", "SELECT verrouHPRIM FROM tableCode WHERE num = 1")(0))
         End Using
     End Sub
-
-    Friend Shared Function Lire(ByVal p As Programme, ByVal sql As String, Optional ByVal base As String = "hprim") As Object
-        Using c As New SqliteConnection("Data Source=" & Path.Combine(p.Dossier, base & ".mdb"))
-            c.Open()
-            Using cmd As SqliteCommand = c.CreateCommand()
-                cmd.CommandText = sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
 
 End Class
 
@@ -126,18 +104,18 @@ Friend Module Ecran
         Public Parent As String
     End Class
 
-    ''' <summary>Les fenêtres affichées, dans l'ordre de l'arbre (la plus haute en dernier).</summary>
-    Private Function Affichees() As List(Of Fenetre)
+    ''' <summary>Les fenêtres affichées (toutes, affichées ou non, avec toutes), dans l'ordre de l'arbre (la plus haute en dernier).</summary>
+    Private Function Affichees(Optional ByVal toutes As Boolean = False) As List(Of Fenetre)
         Dim liste As New List(Of Fenetre)
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Parcourir(d, XDefaultRootWindow(d), "", liste)
+        Parcourir(d, XDefaultRootWindow(d), "", liste, toutes)
         XCloseDisplay(d)
         Return liste
     End Function
 
-    Private Sub Parcourir(ByVal d As IntPtr, ByVal w As IntPtr, ByVal parent As String, ByVal liste As List(Of Fenetre))
+    Private Sub Parcourir(ByVal d As IntPtr, ByVal w As IntPtr, ByVal parent As String, ByVal liste As List(Of Fenetre), ByVal toutes As Boolean)
         Dim attributs(255) As Byte
-        If XGetWindowAttributes(d, w, attributs) = 0 OrElse BitConverter.ToInt32(attributs, 92) <> 2 Then Exit Sub
+        If XGetWindowAttributes(d, w, attributs) = 0 OrElse Not toutes And BitConverter.ToInt32(attributs, 92) <> 2 Then Exit Sub
         Dim nom As String = ""
         Dim p As IntPtr
         If XFetchName(d, w, p) <> 0 And p <> IntPtr.Zero Then
@@ -149,29 +127,43 @@ Friend Module Ecran
         Dim n As UInteger
         If XQueryTree(d, w, racine, pere, enfants, n) = 0 Then Exit Sub
         For i As Integer = 0 To CInt(n) - 1
-            Parcourir(d, Marshal.ReadIntPtr(enfants, i * IntPtr.Size), If(nom <> "", nom, parent), liste)
+            Parcourir(d, Marshal.ReadIntPtr(enfants, i * IntPtr.Size), If(nom <> "", nom, parent), liste, toutes)
         Next
         If enfants <> IntPtr.Zero Then XFree(enfants)
     End Sub
 
-    ''' <summary>La dernière fenêtre affichée de ce nom (ou qui commence par lui), sous un cadre qui commence par parent.</summary>
-    Public Function Trouver(ByVal nom As String, Optional ByVal debut As Boolean = False, Optional ByVal parent As String = Nothing) As IntPtr
-        Dim fin As Date = Now.AddSeconds(20)
+    ''' <summary>Les noms de toutes les fenêtres X de l'écran, affichées ou non.</summary>
+    Public Function Titres() As List(Of String)
+        Return Affichees(True).Select(Function(f) f.Nom).ToList()
+    End Function
+
+    ''' <summary>Vrai dès que la condition l'est (relue tous les quarts de seconde), faux après secondes secondes.</summary>
+    Public Function Jusqua(ByVal condition As Func(Of Boolean), Optional ByVal secondes As Integer = 20) As Boolean
+        Dim fin As Date = Now.AddSeconds(secondes)
         Do
-            Dim f As Fenetre = Affichees().LastOrDefault(Function(x) (x.Nom = nom Or (debut And x.Nom.StartsWith(nom))) And (parent Is Nothing OrElse x.Parent.StartsWith(parent)))
-            If f IsNot Nothing Then Return f.Id
+            If condition() Then Return True
             Threading.Thread.Sleep(250)
         Loop While Now < fin
+        Return False
+    End Function
+
+    ''' <summary>La dernière fenêtre affichée de ce nom (ou qui commence par lui), sous un cadre qui commence par parent.</summary>
+    Private Function Chercher(ByVal nom As String, ByVal debut As Boolean, ByVal parent As String) As Fenetre
+        Return Affichees().LastOrDefault(Function(x) (x.Nom = nom Or (debut And x.Nom.StartsWith(nom))) And (parent Is Nothing OrElse x.Parent.StartsWith(parent)))
+    End Function
+
+    ''' <summary>La fenêtre que rend Chercher, attendue 20 secondes.</summary>
+    Public Function Trouver(ByVal nom As String, Optional ByVal debut As Boolean = False, Optional ByVal parent As String = Nothing) As IntPtr
+        Dim f As Fenetre = Nothing
+        If Jusqua(Function()
+                      f = Chercher(nom, debut, parent)
+                      Return f IsNot Nothing
+                  End Function) Then Return f.Id
         Throw New Xunit.Sdk.XunitException("Aucune fenêtre " & nom)
     End Function
 
     Public Function Attendre(ByVal nom As String, Optional ByVal secondes As Integer = 20) As Boolean
-        Dim fin As Date = Now.AddSeconds(secondes)
-        Do
-            If Affichees().Exists(Function(x) x.Nom = nom) Then Return True
-            Threading.Thread.Sleep(250)
-        Loop While Now < fin
-        Return False
+        Return Jusqua(Function() Affichees().Exists(Function(x) x.Nom = nom), secondes)
     End Function
 
     Public Function Nombre(ByVal nom As String) As Integer
@@ -180,13 +172,28 @@ Friend Module Ecran
 
     ''' <summary>Vrai dès que n fenêtres affichées portent ce nom (un message porte le titre du programme).</summary>
     Public Function AttendreNombre(ByVal nom As String, ByVal n As Integer, Optional ByVal secondes As Integer = 20) As Boolean
+        Return Jusqua(Function() Nombre(nom) >= n, secondes)
+    End Function
+
+    ''' <summary>
+    ''' Clique sur le bouton de ce nom (sous parent) jusqu'à ce que la fenêtre fenetre s'affiche : sans gestionnaire de
+    ''' fenêtres, Mono perd parfois le premier clic sur une fenêtre neuve. Faux si elle ne vient pas en secondes secondes.
+    ''' </summary>
+    Public Function CliquerJusqua(ByVal bouton As String, ByVal fenetre As String, Optional ByVal parent As String = Nothing, Optional ByVal secondes As Integer = 60) As Boolean
         Dim fin As Date = Now.AddSeconds(secondes)
         Do
-            If Nombre(nom) >= n Then Return True
-            Threading.Thread.Sleep(250)
+            Dim f As Fenetre = Chercher(bouton, False, parent)
+            If f IsNot Nothing Then Cliquer(f.Id)
+            If Attendre(fenetre, 10) Then Return True
         Loop While Now < fin
         Return False
     End Function
+
+    ''' <summary>OK sur le choix du médecin, jusqu'au menu, que l'on agrandit.</summary>
+    Public Sub Menu()
+        Assert.True(CliquerJusqua("OK", "Mode d'utilisation", "TALMERA"))
+        Agrandir("TALMERA - [Mode d'utilisation]")
+    End Sub
 
     ''' <summary>Une installation neuve, lancée en français (les dates du programme sont jj/mm/aaaa).</summary>
     Public Function Installer() As Programme
@@ -198,12 +205,7 @@ Friend Module Ecran
 
     ''' <summary>Vrai quand plus aucun processus ne tourne dans le dossier de p (repéré par le fichier que pose Installer).</summary>
     Public Function AttendreFin(ByVal p As Programme, Optional ByVal secondes As Integer = 20) As Boolean
-        Dim fin As Date = Now.AddSeconds(secondes)
-        Do
-            If Not Directory.GetDirectories("/proc").Any(Function(d) File.Exists(Path.Combine(d, "cwd", Path.GetFileName(p.Dossier)))) Then Return True
-            Threading.Thread.Sleep(250)
-        Loop While Now < fin
-        Return False
+        Return Jusqua(Function() Not Directory.GetDirectories("/proc").Any(Function(d) File.Exists(Path.Combine(d, "cwd", Path.GetFileName(p.Dossier)))), secondes)
     End Function
 
     ''' <summary>Les autres enfants du parent de w, de haut en bas puis de gauche à droite (les contrôles sans texte

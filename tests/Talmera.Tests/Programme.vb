@@ -1,11 +1,9 @@
-Imports System.Runtime.InteropServices
 Imports Mono.Data.Sqlite
 
 ''' <summary>
 ''' Une installation neuve du programme dans un dossier temporaire (l'exécutable et les
 ''' bibliothèques de sa sortie de construction, les bases faites des scripts livrés,
-''' Talmera.ini tiré de Talmera.ini.in), lancée avec mono sur l'écran X de la session de test,
-''' dont on lit les fenêtres et où l'on tape.
+''' Talmera.ini tiré de Talmera.ini.in), lancée avec mono sur l'écran X de la session de test.
 ''' </summary>
 Friend NotInheritable Class Programme
     Implements IDisposable
@@ -16,12 +14,8 @@ Friend NotInheritable Class Programme
     Public Sub New()
         ' bin/<configuration>/net48 du test : le programme est construit dans la même configuration.
         Dim bin As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar))
-        Dim racine As DirectoryInfo = bin
-        Do Until Directory.Exists(Path.Combine(racine.FullName, "002_Talmera", "data"))
-            racine = racine.Parent
-        Loop
-        Dim data As String = Path.Combine(racine.FullName, "002_Talmera", "data")
-        Dim sortie As String = Path.Combine(racine.FullName, "002_Talmera", "src", "bin", bin.Parent.Name, bin.Name)
+        Dim data As String = Path.Combine(Racine(), "002_Talmera", "data")
+        Dim sortie As String = Path.Combine(Racine(), "002_Talmera", "src", "bin", bin.Parent.Name, bin.Name)
         Directory.CreateDirectory(Dossier)
         For Each f As String In Directory.GetFiles(sortie)
             If f.EndsWith(".dll") Or Path.GetFileName(f).StartsWith("Talmera.exe") Then File.Copy(f, Path.Combine(Dossier, Path.GetFileName(f)))
@@ -35,6 +29,20 @@ Friend NotInheritable Class Programme
         Next
     End Sub
 
+    ''' <summary>Le dossier des sources, celui qui tient 002_Talmera.</summary>
+    Private Shared Function Racine() As String
+        Dim dossier As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(dossier, "002_Talmera", "data"))
+            dossier = Path.GetDirectoryName(dossier.TrimEnd(Path.DirectorySeparatorChar))
+        Loop
+        Return dossier
+    End Function
+
+    ''' <summary>Les données des tests : tests/Talmera.Tests/Data.</summary>
+    Public Shared Function Donnees() As String
+        Return Path.Combine(Racine(), "tests", "Talmera.Tests", "Data")
+    End Function
+
     ''' <summary>Exécute du SQL dans la base nom.mdb du dossier.</summary>
     Public Sub Executer(ByVal base As String, ByVal sql As String)
         Using c As New SqliteConnection("Data Source=" & Path.Combine(Dossier, base & ".mdb"))
@@ -46,53 +54,29 @@ Friend NotInheritable Class Programme
         End Using
     End Sub
 
-    Public Sub Lancer()
+    ''' <summary>Les lignes que rend la requête dans la base nom.mdb du dossier, leurs champs séparés par |.</summary>
+    Public Function Lire(ByVal base As String, ByVal sql As String) As List(Of String)
+        Dim lignes As New List(Of String)
+        Using c As New SqliteConnection("Data Source=" & Path.Combine(Dossier, base & ".mdb"))
+            c.Open()
+            Using cmd As SqliteCommand = c.CreateCommand()
+                cmd.CommandText = sql
+                Using r As SqliteDataReader = cmd.ExecuteReader()
+                    While r.Read()
+                        lignes.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(k) Convert.ToString(r.GetValue(k)))))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return lignes
+    End Function
+
+    ''' <summary>Lance le programme, qui doit montrer une fenêtre de ce titre en moins d'une minute.</summary>
+    Public Sub Lancer(ByVal titre As String)
         Dim info As New ProcessStartInfo("mono", "Talmera.exe") With {.WorkingDirectory = Dossier, .UseShellExecute = False}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         _processus = Process.Start(info)
-    End Sub
-
-    ''' <summary>Vrai dès qu'une fenêtre porte ce titre (en moins de secondes secondes).</summary>
-    Public Function AttendreFenetre(ByVal titre As String, Optional ByVal secondes As Integer = 60) As Boolean
-        Dim fin As Date = Now.AddSeconds(secondes)
-        Do
-            If Fenetres().Contains(titre) Then Return True
-            Threading.Thread.Sleep(250)
-        Loop While Now < fin And Not _processus.HasExited
-        Return False
-    End Function
-
-    ''' <summary>Titres de toutes les fenêtres X de l'écran.</summary>
-    Public Function Fenetres() As List(Of String)
-        Dim titres As New List(Of String)
-        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Parcourir(d, XDefaultRootWindow(d), titres)
-        XCloseDisplay(d)
-        Return titres
-    End Function
-
-    Private Shared Sub Parcourir(ByVal d As IntPtr, ByVal w As IntPtr, ByVal titres As List(Of String))
-        Dim racine, parent, enfants, nom As IntPtr
-        Dim n As UInteger
-        If XFetchName(d, w, nom) <> 0 And nom <> IntPtr.Zero Then
-            titres.Add(Marshal.PtrToStringAnsi(nom))
-            XFree(nom)
-        End If
-        If XQueryTree(d, w, racine, parent, enfants, n) = 0 Then Exit Sub
-        For i As Integer = 0 To CInt(n) - 1
-            Parcourir(d, Marshal.ReadIntPtr(enfants, i * IntPtr.Size), titres)
-        Next
-        If enfants <> IntPtr.Zero Then XFree(enfants)
-    End Sub
-
-    ''' <summary>Tape une touche (nom de keysym X : "Return"…) dans la fenêtre qui a le focus.</summary>
-    Public Sub Touche(ByVal keysym As String)
-        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Dim code As UInteger = XKeysymToKeycode(d, XStringToKeysym(keysym))
-        XTestFakeKeyEvent(d, code, 1, IntPtr.Zero)
-        XTestFakeKeyEvent(d, code, 0, IntPtr.Zero)
-        XFlush(d)
-        XCloseDisplay(d)
+        Assert.True(Ecran.Jusqua(Function() _processus.HasExited OrElse Ecran.Titres().Contains(titre), 60) AndAlso Not _processus.HasExited, "Aucune fenêtre " & titre)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -105,16 +89,5 @@ Friend NotInheritable Class Programme
         Catch ex As IOException
         End Try
     End Sub
-
-    Private Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal nom As IntPtr) As IntPtr
-    Private Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
-    Private Declare Function XDefaultRootWindow Lib "libX11.so.6" (ByVal d As IntPtr) As IntPtr
-    Private Declare Function XQueryTree Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef racine As IntPtr, ByRef parent As IntPtr, ByRef enfants As IntPtr, ByRef n As UInteger) As Integer
-    Private Declare Function XFetchName Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByRef nom As IntPtr) As Integer
-    Private Declare Function XFree Lib "libX11.so.6" (ByVal p As IntPtr) As Integer
-    Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
-    Private Declare Ansi Function XStringToKeysym Lib "libX11.so.6" (ByVal s As String) As IntPtr
-    Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (ByVal d As IntPtr, ByVal k As IntPtr) As Byte
-    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal code As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
 
 End Class

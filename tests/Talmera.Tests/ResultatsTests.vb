@@ -1,5 +1,3 @@
-Imports Mono.Data.Sqlite
-
 ''' <summary>
 ''' Les résultats HPRIM reçus (frmHPRIM2), du menu du programme lancé : la liste, le traitement d'un
 ''' résultat et de tous (dossier du patient, correspondances, écrans des inconnus), la consultation
@@ -16,11 +14,7 @@ Public Class ResultatsTests
         p.Executer("basecom", "UPDATE medecin_base SET nom = 'DUPONT', prenom = 'Jean' WHERE num = 100; " &
             "INSERT INTO bio_base (num, nom, libelle_ordo, unite, num_forme, code, suivie, ""unique"", annule) VALUES (2, 'Glycémie', '0Glycémie', 'g/l', 2, 'GLY', -1, 0, 0)")
         p.Executer("basepat", "INSERT INTO patient_data (num, nom, nom_naissance, prenom, date_nais, annule) VALUES (2, 'MARTIN', 'MARTIN', 'Marie', '1976-04-14 00:00:00', 0)")
-        Dim donnees As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(donnees, "tests", "Talmera.Tests", "Data"))
-            donnees = Path.GetDirectoryName(donnees.TrimEnd(Path.DirectorySeparatorChar))
-        Loop
-        For Each f As String In Directory.GetFiles(Path.Combine(donnees, "tests", "Talmera.Tests", "Data", "hprim"))
+        For Each f As String In Directory.GetFiles(Path.Combine(Programme.Donnees(), "hprim"))
             File.Copy(f, Path.Combine(p.Dossier, "hprim", Path.GetFileName(f)))
         Next
         Return p
@@ -28,50 +22,17 @@ Public Class ResultatsTests
 
     ''' <summary>Du lancement au menu, puis la tuile de consultation des résultats.</summary>
     Private Shared Sub Ouvrir(ByVal p As Programme)
-        p.Lancer()
-        Assert.True(p.AttendreFenetre("Test T"))
-        Ecran.Cliquer(Ecran.Trouver("OK"))
-        Assert.True(p.AttendreFenetre("Mode d'utilisation"))
-        Ecran.Agrandir("TALMERA - [Mode d'utilisation]")
+        p.Lancer("Test T")
+        Ecran.Menu()
         Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des r", True))(0))
         Assert.True(Ecran.Attendre("Gestion HPRIM - Test T", 40))
         ' Le message d'attente disparaît quand le premier résultat est choisi.
-        Dim fin As Date = Now.AddSeconds(20)
-        Do While Ecran.Nombre("Recherche des résultats non traités...") > 0 And Now < fin
-            Threading.Thread.Sleep(250)
-        Loop
+        Ecran.Jusqua(Function() Ecran.Nombre("Recherche des résultats non traités...") = 0)
     End Sub
 
+    ''' <summary>Les lignes que rend la requête, séparées par ;.</summary>
     Private Shared Function Lire(ByVal p As Programme, ByVal base As String, ByVal sql As String) As String
-        Using c As New SqliteConnection("Data Source=" & Path.Combine(p.Dossier, base & ".mdb"))
-            c.Open()
-            Using cmd As SqliteCommand = c.CreateCommand()
-                cmd.CommandText = sql
-                Return String.Join(";", LireLignes(cmd))
-            End Using
-        End Using
-    End Function
-
-    Private Shared Iterator Function LireLignes(ByVal cmd As SqliteCommand) As IEnumerable(Of String)
-        Using r As SqliteDataReader = cmd.ExecuteReader()
-            Do While r.Read()
-                Dim champs As New List(Of String)
-                For i As Integer = 0 To r.FieldCount - 1
-                    champs.Add(Convert.ToString(r.GetValue(i)))
-                Next
-                Yield String.Join("|", champs)
-            Loop
-        End Using
-    End Function
-
-    ''' <summary>Vrai dès que la requête rend ce texte (le programme écrit après les clics).</summary>
-    Private Shared Function AttendreLecture(ByVal p As Programme, ByVal base As String, ByVal sql As String, ByVal attendu As String) As Boolean
-        Dim fin As Date = Now.AddSeconds(20)
-        Do
-            If Lire(p, base, sql) = attendu Then Return True
-            Threading.Thread.Sleep(250)
-        Loop While Now < fin
-        Return False
+        Return String.Join(";", p.Lire(base, sql))
     End Function
 
     <Fact>
@@ -87,7 +48,7 @@ Public Class ResultatsTests
     Public Sub TraiterClasseLeResultatDansLeDossierEtLaBiologie()
         Using p As Programme = Installation()
             Ouvrir(p)
-            Ecran.Cliquer(Ecran.Trouver("Traiter"))
+            Assert.True(Ecran.CliquerJusqua("Traiter", "Fichier resultat .."))
             Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
             Ecran.Cliquer(Ecran.Trouver("Base de données"))
             Ecran.Cliquer(Ecran.Trouver("Continuer"))
@@ -95,7 +56,8 @@ Public Class ResultatsTests
             Assert.True(Ecran.Attendre("Variable inconnue :"))
             Ecran.Cliquer(Ecran.Trouver("Ignorer"))
             Ecran.Cliquer(Ecran.Trouver("OK"))
-            Assert.True(AttendreLecture(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim", "ON|0"))
+            ' Le programme écrit après les clics.
+            Assert.True(Ecran.Jusqua(Function() Lire(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim") = "ON|0"))
             Assert.Equal("2|2|100|10/12/2026", Lire(p, "basepat", "SELECT num, num_patient, num_medecin, date_preleve FROM bio_data WHERE num > 1"))
             Assert.Equal("2|1.05|g/l", Lire(p, "basepat", "SELECT num_var, valeur, unite FROM BioLigneExamen WHERE id_exam = 2"))
             Assert.Equal("1|2|15", Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data"))
@@ -108,9 +70,7 @@ Public Class ResultatsTests
     Public Sub ToutTraiterCreeLePatientInconnuEtClasseChaqueResultat()
         Using p As Programme = Installation()
             Ouvrir(p)
-            Ecran.Cliquer(Ecran.Trouver("Tout traiter"))
-            ' Sous Mono, un premier clic peut rester sans effet : on clique de nouveau.
-            If Not Ecran.Attendre("Fichier resultat ..", 10) Then Ecran.Cliquer(Ecran.Trouver("Tout traiter"))
+            Assert.True(Ecran.CliquerJusqua("Tout traiter", "Fichier resultat .."))
             For message As Integer = 1 To 4
                 If message = 2 Then
                     ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé.
@@ -120,7 +80,7 @@ Public Class ResultatsTests
                 Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
                 Ecran.Cliquer(Ecran.Trouver("Continuer"))
             Next
-            Assert.True(AttendreLecture(p, "basedocu", "SELECT count(*) FROM docu_data", "4"))
+            Assert.True(Ecran.Jusqua(Function() Lire(p, "basedocu", "SELECT count(*) FROM docu_data") = "4"))
             Assert.Equal("3|DURAND|Paul|1950-03-02|100", Lire(p, "basepat", "SELECT num, nom, prenom, date(date_nais), num_medecin FROM patient_data WHERE num > 2"))
             Assert.Equal("2;3;2;2", Lire(p, "basedocu", "SELECT num_patient FROM docu_data ORDER BY num"))
             Assert.Equal("OO|-1;O|-1;O|-1", Lire(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim ORDER BY numMess"))
@@ -131,15 +91,10 @@ Public Class ResultatsTests
     Public Sub ConsulterMontreLeTexteEtLeTableauEtImprime()
         Using p As Programme = Installation()
             Ouvrir(p)
-            Ecran.Cliquer(Ecran.Trouver("Consulter"))
-            ' Sous Mono, un premier clic peut rester sans effet : on clique de nouveau.
-            If Not Ecran.Attendre("Imprimer", 10) Then Ecran.Cliquer(Ecran.Trouver("Consulter"))
+            Assert.True(Ecran.CliquerJusqua("Consulter", "Imprimer"))
             Ecran.Cliquer(Ecran.Trouver("Imprimer"))
             Dim impressions As String = Path.Combine(p.Dossier, "impressions")
-            Dim fin As Date = Now.AddSeconds(20)
-            Do Until Directory.Exists(impressions) AndAlso Directory.GetFiles(impressions, "*.png").Length = 1 Or Now > fin
-                Threading.Thread.Sleep(250)
-            Loop
+            Ecran.Jusqua(Function() Directory.Exists(impressions) AndAlso Directory.GetFiles(impressions, "*.png").Length = 1)
             Assert.Single(Directory.GetFiles(impressions, "*.png"))
             ' Le fichier imprimé est effacé après l'impression.
             Assert.False(File.Exists(Path.Combine(p.Dossier, "imprim.hpm")))
@@ -157,12 +112,9 @@ Public Class ResultatsTests
             File.SetCreationTime(Path.Combine(p.Dossier, "hprim", "resutext02.hpr"), Now.AddDays(-200))
             Ouvrir(p)
             ' Le premier résultat est choisi à l'ouverture : son fichier est gardé en .old.
-            Ecran.Cliquer(Ecran.Trouver("Effacer"))
+            Assert.True(Ecran.CliquerJusqua("Effacer", "Yes"))
             Ecran.Cliquer(Ecran.Trouver("Yes"))
-            Dim fin As Date = Now.AddSeconds(20)
-            Do Until File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")) Or Now > fin
-                Threading.Thread.Sleep(250)
-            Loop
+            Ecran.Jusqua(Function() File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
             Assert.False(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM")))
             ' L'onglet Paramètres de la fenêtre agrandie.
             Ecran.Cliquer(Ecran.Trouver("TALMERA - [Gestion HPRIM - Test T]"), 723, 207)
