@@ -125,6 +125,12 @@ Namespace Global.AxMSCommLib
             End Get
         End Property
 
+        Private Const TIOCMGET As ULong = &H5415UL
+
+        <DllImport("libc", SetLastError:=True)>
+        Private Shared Function ioctl(ByVal fd As Integer, ByVal requete As ULong, ByRef signaux As Integer) As Integer
+        End Function
+
         Private Shared Sub Erreur(ByVal numero As Integer, ByVal texte As String)
             Err.Raise(numero, "MSComm", texte)
         End Sub
@@ -140,9 +146,13 @@ Namespace Global.AxMSCommLib
             ligne.DtrEnable = DTREnable
             If ligne.Handshake = IO.Ports.Handshake.None OrElse ligne.Handshake = IO.Ports.Handshake.XOnXOff Then ligne.RtsEnable = RTSEnable
             ligne.ReadBufferSize = InBufferSize
+            ' A line without modem-control signals (a pty) is not handed to SerialPort: Mono's opens it, sets it, fails on
+            ' the signals and leaves that descriptor open until a GC finalizes it on its own thread.
+            Descripteur = Syscall.open(nom, OpenFlags.O_RDWR Or OpenFlags.O_NOCTTY Or OpenFlags.O_NONBLOCK)
+            Dim signaux As Integer
+            If Descripteur >= 0 AndAlso ioctl(Descripteur, TIOCMGET, signaux) = 0 Then Syscall.close(Descripteur) : Descripteur = -1
             Try
-                ligne.Open()
-                Port = ligne
+                If Descripteur < 0 Then ligne.Open() : Port = ligne
             Catch ex As UnauthorizedAccessException
                 Erreur(8005, "Port already open")
             Catch ex As IOException
