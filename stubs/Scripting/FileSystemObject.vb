@@ -172,12 +172,11 @@ Public Class TextStream
     End Sub
 End Class
 
-''' <summary>What a File and a Folder both give: the name and the time of the last change.</summary>
-Public MustInherit Class FileSystemItem(Of T As FileSystemInfo)
-    Protected ReadOnly m_Info As T
+Public Class File
+    Private ReadOnly m_Info As FileInfo
 
-    Friend Sub New(ByVal Info As T)
-        m_Info = Info
+    Friend Sub New(ByVal Nom As String)
+        m_Info = New FileInfo(Nom)
     End Sub
 
     Public ReadOnly Property Name() As String
@@ -185,20 +184,6 @@ Public MustInherit Class FileSystemItem(Of T As FileSystemInfo)
             Return m_Info.Name
         End Get
     End Property
-
-    Public ReadOnly Property DateLastModified() As Date
-        Get
-            Return m_Info.LastWriteTime
-        End Get
-    End Property
-End Class
-
-Public Class File
-    Inherits FileSystemItem(Of FileInfo)
-
-    Friend Sub New(ByVal Nom As String)
-        MyBase.New(New FileInfo(Nom))
-    End Sub
 
     ''' <summary>The attribute bits the scripting runtime knows (a plain file is 0).</summary>
     Public ReadOnly Property Attributes() As __MIDL___MIDL_itf_scrrun_0000_0000_0001
@@ -210,6 +195,12 @@ Public Class File
     Public ReadOnly Property DateCreated() As Date
         Get
             Return m_Info.CreationTime
+        End Get
+    End Property
+
+    Public ReadOnly Property DateLastModified() As Date
+        Get
+            Return m_Info.LastWriteTime
         End Get
     End Property
 
@@ -235,11 +226,23 @@ Public Class File
 End Class
 
 Public Class Folder
-    Inherits FileSystemItem(Of DirectoryInfo)
+    Private ReadOnly m_Info As DirectoryInfo
 
     Friend Sub New(ByVal Nom As String)
-        MyBase.New(New DirectoryInfo(Nom))
+        m_Info = New DirectoryInfo(Nom)
     End Sub
+
+    Public ReadOnly Property Name() As String
+        Get
+            Return m_Info.Name
+        End Get
+    End Property
+
+    Public ReadOnly Property DateLastModified() As Date
+        Get
+            Return m_Info.LastWriteTime
+        End Get
+    End Property
 
     ''' <summary>The bytes of every file below the folder.</summary>
     Public ReadOnly Property Size() As Double
