@@ -104,7 +104,7 @@ Friend Module Ecran
         Public Parent As String
     End Class
 
-    ''' <summary>Les fenêtres affichées (toutes, affichées ou non, avec toutes), dans l'ordre de l'arbre (la plus haute en dernier).</summary>
+    ''' <summary>Les fenêtres affichées (ou toutes, avec toutes), dans l'ordre de l'arbre (la plus haute en dernier).</summary>
     Private Function Affichees(Optional ByVal toutes As Boolean = False) As List(Of Fenetre)
         Dim liste As New List(Of Fenetre)
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
