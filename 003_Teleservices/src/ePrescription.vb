@@ -1008,7 +1008,7 @@ fin:
             ' VersionCNDATeltarexEprescription.
             Dim contenu As String = "e-prescription_PR_traces_" & nomEditeur & "_" & nomApplication & "_9.03_"
 
-            For Each filename As String In IO.Directory.EnumerateFiles(My.Application.Info.DirectoryPath & "/TLSI", contenu & "*")
+            For Each filename As String In IO.Directory.EnumerateFiles(My.Application.Info.DirectoryPath & "/TLSI", contenu & "*").OrderBy(Function(f) f, StringComparer.Ordinal)
                 Try
                     Dim name = IO.Path.GetFileName(filename)
                     Dim dateTrace As String = name.Substring(contenu.Length)

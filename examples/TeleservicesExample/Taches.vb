@@ -222,7 +222,7 @@ Public Module Taches
         envoiTracesEPrescription = True
         logEPrescription("", TypePrescription_PRODUITS_SANTE, "imprimer", "PR_OK")
         Dim envoyees As Integer = Directory.GetFiles(dossier, "__e-prescription_PR_traces_*").Length
-        resultat("envoi des traces", envoyees > 0 And anciennes.All(Function(f) Path.GetFileName(f).StartsWith("__")), envoyees & " fichier(s) de traces de la semaine passée envoyé(s) par mail")
+        resultat("envoi des traces", envoyees > 0 And anciennes.All(Function(f) Not File.Exists(f)), envoyees & " fichier(s) de traces de la semaine passée envoyé(s) par mail")
         Dim dujour As String() = Directory.GetFiles(dossier, "e-prescription_PR_traces_*" & Now.ToString("yyyyMMdd") & "*")
         resultat("traces de la semaine", dujour.Length = 1 AndAlso File.ReadAllLines(dujour(0)).Length > 1,
                  If(dujour.Length = 1, File.ReadAllLines(dujour(0)).Length - 1 & " trace(s) dans " & Path.GetFileName(dujour(0)), "aucun fichier"))

@@ -69,6 +69,9 @@ INI
 SEMAINE=$(date -d '8 days ago' +%Y%m%d)
 printf 'DH_ACTION;VER_NORME;VER_TRACE;TYPE_EP;ACTION;NUM_PSAM;FINESS;SPE;NUM_EP;DH_DEMANDE;DH_REQUETE;DH_REPONSE;CODE;DESC;LOGICIEL;VERSION\r\n%s08300000000000;03.00;03.00;PRODUITS_SANTE;transmettre;0991234561;;01;;;;;PR_OK;;TRANSCAM;9.03\r\n' "$SEMAINE" \
   > "$TRAVAIL/app/TLSI/e-prescription_PR_traces_DALNERIA_TRANSCAM_9.03_${SEMAINE}_1_0_0991234561.csv"
+# Today's, begun already: last week's is mailed whichever of the two the folder lists first.
+printf 'DH_ACTION;VER_NORME;VER_TRACE;TYPE_EP;ACTION;NUM_PSAM;FINESS;SPE;NUM_EP;DH_DEMANDE;DH_REQUETE;DH_REPONSE;CODE;DESC;LOGICIEL;VERSION\r\n' \
+  > "$TRAVAIL/app/TLSI/e-prescription_PR_traces_DALNERIA_TRANSCAM_9.03_$(date +%Y%m%d)_1_0_0991234561.csv"
 
 # The public directory extraction: a few doctors and a pharmacy, '|'-separated, 50 columns.
 python3 - "$TRAVAIL" <<'PY'

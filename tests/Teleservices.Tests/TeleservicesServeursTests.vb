@@ -253,10 +253,15 @@ Public Class TeleservicesServeursTests
     <Fact>
     Public Sub LesTracesDeLaSemainePasseeSontEnvoyeesAuServeurSmtpEtMarqueesEnvoyees()
         Dim programme As String = Path.GetDirectoryName(GetType(ePrescription).Assembly.Location)
-        Directory.CreateDirectory(Path.Combine(programme, "TLSI"))
+        ' TLSI on tmpfs, which lists the newest file first: today's file, written last, is met before last week's.
+        Dim memoire As String = Path.Combine("/dev/shm", Path.GetFileName(f.Dossier))
+        Directory.CreateDirectory(memoire)
+        Process.Start("ln", "-s " & memoire & " " & Path.Combine(programme, "TLSI")).WaitForExit()
         Dim semaine As String = Now.AddDays(-8).ToString("yyyyMMdd")
         Dim trace As String = Path.Combine(programme, "TLSI", "e-prescription_PR_traces_" & nomEditeur & "_" & nomApplication & "_9.03_" & semaine & "_1_0_0991234561.csv")
         File.WriteAllText(trace, "DH_ACTION;VER_NORME" & vbCrLf & semaine & "083000;03.00" & vbCrLf)
+        Dim aujourdhui As String = trace.Replace(semaine, Now.ToString("yyyyMMdd"))
+        File.WriteAllText(aujourdhui, "DH_ACTION;VER_NORME" & vbCrLf)
         f.openssl("req -x509 -newkey rsa:2048 -nodes -keyout chiffrement.key -out """ & Path.Combine(programme, "TEST_Chiffrement_PreSerie.pem") & """ -days 2 -subj /CN=traces")
         f.openssl("req -x509 -newkey rsa:2048 -nodes -keyout ca.key -out ca.crt -days 2 -subj /CN=AC")
         ' The revocation list names another certificate, so the encryption certificate passes.
@@ -270,9 +275,11 @@ Public Class TeleservicesServeursTests
         Dim message As String = ServeursTeleservices.messageDe(Sub() logEPrescription("", TypePrescription_PRODUITS_SANTE, "imprimer", "PR_OK"))
         Assert.True(message Is Nothing, message)
         Assert.True(File.Exists(Path.Combine(programme, "TLSI", "__" & Path.GetFileName(trace))))
+        Assert.Contains("imprimer", File.ReadAllText(aujourdhui))
         Dim mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(f.Dossier, "mails")).Single())
         Assert.Contains("traces.test@eprescription.sesam-vitale.fr", mail)
         Assert.Contains("Application/EDI-consent", mail)
+        Process.Start("rm", "-r " & memoire & " " & Path.Combine(programme, "TLSI")).WaitForExit()
     End Sub
 
     <Fact>
