@@ -323,6 +323,7 @@ ERR_BTNI_P_CLICK:
             Else
                 btnRecepP.Enabled = (rsOptions.RecordCount = 0)
                 verrouille_HPRIM = (rsOptions.RecordCount > 0)
+                verrouille_BioServ = (baseHPRIM.OpenRecordset("SELECT num FROM [" & nomTableCode & "] WHERE verrouBioServ = TRUE;").RecordCount > 0)
             End If
         End If
 

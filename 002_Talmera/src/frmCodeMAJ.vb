@@ -66,6 +66,12 @@ Friend Class frmCodeMAJ
 		End If
 	End Sub
 	
+	' Under Mono the maximized screen gets a close box: closing it while it shows counts as Quitter.
+	Private Sub frmCodeMAJ_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+		eventArgs.Cancel = Visible
+		If Visible Then boutonQuitter_Click(eventSender, eventArgs)
+	End Sub
+	
 	Private Sub code_MAJ_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles code_MAJ.KeyPress
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		

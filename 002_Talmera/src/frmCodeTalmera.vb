@@ -56,6 +56,12 @@ ErrGraveTrappee:
         End If
     End Sub
 
+    ' Under Mono the maximized screen gets a close box: closing it while it shows counts as Quitter.
+    Private Sub frmCodeTalmera_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        eventArgs.Cancel = Visible
+        If Visible Then boutonQuitter_Click(eventSender, eventArgs)
+    End Sub
+
     Private Sub code_k_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles code_k.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii <> 8 And (KeyAscii < 48 Or KeyAscii > 57) Then
