@@ -25,8 +25,23 @@ Public Class LicenceTests
         Ecran.Touche("Return")
     End Sub
 
+    ''' <summary>
+    ''' La case de fermeture que Mono donne à l'écran de code agrandi, en haut à droite de la fenêtre principale
+    ''' agrandie : elle vaut Quitter (Oui, puis le message, fermés par Return), et le programme s'arrête.
+    ''' </summary>
+    Private Shared Sub Fermer(ByVal p As Programme, ByVal titre As String)
+        Ecran.Agrandir("TALMERA - [" & titre & "]")
+        Dim messages As Integer = Ecran.Nombre("Talmera")
+        Ecran.Cliquer(Ecran.Trouver("TALMERA - [" & titre & "]"), 1272, 8)
+        Assert.True(Ecran.AttendreNombre("Talmera", messages + 1))
+        Ecran.Touche("Return")
+        Threading.Thread.Sleep(1500)
+        Ecran.Touche("Return")
+        Assert.True(Ecran.AttendreFin(p))
+    End Sub
+
     <Fact>
-    Public Sub LeCodeDeDemarrageRefuseUnCodeVideEtUnCodeFaux()
+    Public Sub LeCodeDeDemarrageRefuseUnCodeVideEtUnCodeFauxEtSaFermetureArreteLeProgramme()
         Using p As Programme = Ecran.Installer()
             p.Lancer("CODE D'ENREGISTREMENT")
             Refus(Ecran.Trouver("Continuer"))
@@ -34,13 +49,18 @@ Public Class LicenceTests
             Refus(Ecran.Trouver("Continuer"))
             Assert.True(Ecran.Attendre("CODE D'ENREGISTREMENT"))
             Assert.False(Ecran.Attendre("Mode d'utilisation", 3))
+            Fermer(p, "CODE D'ENREGISTREMENT")
             Assert.Equal("True", p.Lire("hprim", "SELECT verrouTalmera FROM tableCode WHERE num = 1")(0))
         End Using
     End Sub
 
+    ''' <summary>Fermé, l'écran de mise à jour n'enregistre rien : le code est redemandé au démarrage suivant.</summary>
     <Fact>
-    Public Sub LeCodeDeMiseAJourRefuseUnCodeVideEtArreteLeProgrammeSurUnCodeFaux()
+    Public Sub LeCodeDeMiseAJourResteDemandeApresFermetureRefuseUnCodeVideEtArreteLeProgrammeSurUnCodeFaux()
         Using p As Programme = InstallationHote("4711", "20000")
+            p.Lancer("MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)")
+            Fermer(p, "MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)")
+            Assert.Equal("20000", p.Lire("hprim", "SELECT VersTeltarex FROM tableCode WHERE num = 1")(0))
             p.Lancer("MISE A JOUR DE TALMERA (Version 2.0 -> Version 1.0)")
             Refus(Ecran.Trouver("Continuer"))
             Ecran.Taper("12345")

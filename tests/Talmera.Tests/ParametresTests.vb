@@ -76,17 +76,22 @@ Public Class ParametresTests
         End Using
     End Sub
 
-    ''' <summary>Le déverrouillage HPRIM de l'onglet Codes refuse un code vide et un code faux : la base reste verrouillée.</summary>
+    ''' <summary>
+    ''' Les déverrouillages HPRIM et BIOSERVEUR de l'onglet Codes (leurs cadres montrés par les verrous de la base)
+    ''' refusent un code vide et un code faux : la base reste verrouillée.
+    ''' </summary>
     <Fact>
-    Public Sub LeCodeHprimRefuseUnCodeVideEtUnCodeFaux()
+    Public Sub LesCodesHprimEtBioServeurRefusentUnCodeVideEtUnCodeFaux()
         Using p As Programme = Installation()
             OuvrirParametres(p)
             Ecran.Onglet(3)
-            LicenceTests.Refus(Ecran.Trouver("Valider"))
-            ' Après le refus du code vide, le curseur est dans la case du code.
-            Ecran.Taper("12345")
-            LicenceTests.Refus(Ecran.Trouver("Valider"))
-            Assert.Equal("True", p.Lire("hprim", "SELECT verrouHPRIM FROM tableCode WHERE num = 1")(0))
+            For Each cadre As String In {"Enregistrement pour le mode ""point", "Enregistrement pour le mode ""BIOSERVEUR"}
+                LicenceTests.Refus(Ecran.Trouver("Valider", parent:=cadre))
+                ' Après le refus du code vide, le curseur est dans la case du code.
+                Ecran.Taper("12345")
+                LicenceTests.Refus(Ecran.Trouver("Valider", parent:=cadre))
+            Next
+            Assert.Equal("True|True", p.Lire("hprim", "SELECT verrouHPRIM, verrouBioServ FROM tableCode WHERE num = 1")(0))
         End Using
     End Sub
 
