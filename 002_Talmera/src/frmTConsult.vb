@@ -47,6 +47,7 @@ Friend Class frmTConsult
 
     Private Sub boutonTableau_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonTableau.Click
         fConsult = True
+        If Not frmResult.Visible Then frmResult.Dispose()
         frmResult.Show()
         Me.Close()
     End Sub

@@ -462,7 +462,7 @@ Module hprim
 
     ''' <summary>Les lignes debut à fin du fichier, jointes par CR LF, dans texte et en retour.</summary>
     Public Function AffichePourConsult(ByVal fichier As String, ByVal debut As Integer, ByVal fin As Integer, ByRef texte As Object) As String
-        Dim l() As String = lignesEnvoi(File.ReadAllText(fichier, System.Text.Encoding.Default))
+        Dim l() As String = lignesEnvoi(File.ReadAllText(fichier, System.Text.Encoding.GetEncoding("iso8859-1")))
         Dim k As Integer
         Dim s As New System.Text.StringBuilder
         For k = Math.Max(debut, 1) To Math.Min(fin, l.Length)
@@ -528,6 +528,7 @@ Module hprim
         place = Math.Max(res_donnees(resulSelect).place_dans_fich, 1)
         contenu = videsinothing(res_donnees(resulSelect).contenuFichier)
         contenuFichierTemporaire = contenu
+        cheminFichierTemporaire = res_donnees(resulSelect).nomFichier
         hprim1 = isHPRIM1(contenu)
         infosPatient(contenu, place)
         lectureResultats(contenu, place)
@@ -541,6 +542,7 @@ Module hprim
         recherchePatient()
         If Not mVSMTeltarex.chargerMedecinEtPatient(nomMed, prenomMed, False) Or annulProcedure Then Exit Sub
         pasDansBase = num_patient = 0
+        frmresult.Dispose()
         frmresult.Show()
         frmresult.attente()
         If Not (annulProcedure Or pasDeChoix) And frmresult._SSChoixSauve_1.Checked Then

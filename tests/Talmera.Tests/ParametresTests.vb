@@ -299,6 +299,30 @@ Friend Module Ecran
         Threading.Thread.Sleep(300)
     End Sub
 
+    ''' <summary>Le texte du presse-papiers (CLIPBOARD en UTF-8), demandé à son propriétaire par une fenêtre du test ; "" sans réponse.</summary>
+    Public Function PressePapiers() As String
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim w As IntPtr = XCreateSimpleWindow(d, XDefaultRootWindow(d), 0, 0, 1, 1, 0, IntPtr.Zero, IntPtr.Zero)
+        Dim propriete As IntPtr = XInternAtom(d, "TALMERA_TEST", 0)
+        XConvertSelection(d, XInternAtom(d, "CLIPBOARD", 0), XInternAtom(d, "UTF8_STRING", 0), propriete, w, IntPtr.Zero)
+        XFlush(d)
+        Dim evenement(191) As Byte
+        Dim texte As String = ""
+        If Jusqua(Function() XCheckTypedWindowEvent(d, w, 31, evenement) <> 0, 5) Then
+            Dim type, n, reste, p As IntPtr
+            Dim format As Integer
+            If XGetWindowProperty(d, w, propriete, IntPtr.Zero, New IntPtr(1000000), 1, IntPtr.Zero, type, format, n, reste, p) = 0 And p <> IntPtr.Zero Then
+                Dim octets(n.ToInt32() - 1) As Byte
+                Marshal.Copy(p, octets, 0, octets.Length)
+                texte = Text.Encoding.UTF8.GetString(octets)
+                XFree(p)
+            End If
+        End If
+        XDestroyWindow(d, w)
+        XCloseDisplay(d)
+        Return texte
+    End Function
+
     Private Sub Appuyer(ByVal d As IntPtr, ByVal keysym As String, ByVal majuscule As Boolean)
         Dim shift As UInteger = XKeysymToKeycode(d, XStringToKeysym("Shift_L"))
         Dim code As UInteger = XKeysymToKeycode(d, XStringToKeysym(keysym))
@@ -320,6 +344,12 @@ Friend Module Ecran
     Private Declare Function XFlush Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
     Private Declare Ansi Function XStringToKeysym Lib "libX11.so.6" (ByVal s As String) As IntPtr
     Private Declare Function XKeysymToKeycode Lib "libX11.so.6" (ByVal d As IntPtr, ByVal k As IntPtr) As Byte
+    Private Declare Ansi Function XInternAtom Lib "libX11.so.6" (ByVal d As IntPtr, ByVal nom As String, ByVal existant As Integer) As IntPtr
+    Private Declare Function XCreateSimpleWindow Lib "libX11.so.6" (ByVal d As IntPtr, ByVal parent As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal largeur As UInteger, ByVal hauteur As UInteger, ByVal bord As UInteger, ByVal couleurBord As IntPtr, ByVal fond As IntPtr) As IntPtr
+    Private Declare Function XDestroyWindow Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr) As Integer
+    Private Declare Function XConvertSelection Lib "libX11.so.6" (ByVal d As IntPtr, ByVal selection As IntPtr, ByVal cible As IntPtr, ByVal propriete As IntPtr, ByVal demandeur As IntPtr, ByVal temps As IntPtr) As Integer
+    Private Declare Function XCheckTypedWindowEvent Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal type As Integer, ByVal evenement As Byte()) As Integer
+    Private Declare Function XGetWindowProperty Lib "libX11.so.6" (ByVal d As IntPtr, ByVal w As IntPtr, ByVal propriete As IntPtr, ByVal debut As IntPtr, ByVal longueur As IntPtr, ByVal effacer As Integer, ByVal typeVoulu As IntPtr, ByRef type As IntPtr, ByRef format As Integer, ByRef n As IntPtr, ByRef reste As IntPtr, ByRef valeur As IntPtr) As Integer
     Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal code As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer
     Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal ecran As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delai As IntPtr) As Integer
     Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal d As IntPtr, ByVal bouton As UInteger, ByVal presse As Integer, ByVal delai As IntPtr) As Integer

@@ -2,7 +2,7 @@
 ''' Les résultats HPRIM reçus (frmHPRIM2), du menu du programme lancé : la liste, le traitement d'un
 ''' résultat et de tous (dossier du patient, correspondances, écrans des inconnus), la consultation
 ''' et l'impression, l'effacement, la purge et les options. Fichiers de Data/hprim : RESUTEXT01.HPM,
-''' deux messages (MARTIN Marie, connue, Glycémie connue et CRP inconnue ; DURAND Paul, inconnu),
+''' deux messages (MARTIN Marie, connue, texte accentué, Glycémie connue et CRP inconnue ; DURAND Paul, inconnu),
 ''' resutext02.hpr en texte seul, RESUTEXT04.hpr tronqué.
 ''' </summary>
 Public Class ResultatsTests
@@ -33,6 +33,12 @@ Public Class ResultatsTests
     ''' <summary>Les lignes que rend la requête, séparées par ;.</summary>
     Private Shared Function Lire(ByVal p As Programme, ByVal base As String, ByVal sql As String) As String
         Return String.Join(";", p.Lire(base, sql))
+    End Function
+
+    ''' <summary>Le texte de la vue texte qui vient de s'ouvrir (choisi en entier), copié par Ctrl+C.</summary>
+    Private Shared Function VueTexte() As String
+        Ecran.Touche("ctrl+c")
+        Return Ecran.PressePapiers()
     End Function
 
     <Fact>
@@ -67,6 +73,17 @@ Public Class ResultatsTests
     End Sub
 
     <Fact>
+    Public Sub LaVueTexteDuTraitementMontreLeMessageTraite()
+        Using p As Programme = Installation()
+            Ouvrir(p)
+            Assert.True(Ecran.CliquerJusqua("Traiter", "Vue Texte"))
+            ' Le fichier du message traité, non le dernier fichier lu pour la liste (RESUTEXT04, sans accents).
+            Assert.True(Ecran.CliquerJusqua("Vue Texte", "Tableau"))
+            Assert.StartsWith("Glycémie à jeun", VueTexte())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ToutTraiterCreeLePatientInconnuEtClasseChaqueResultat()
         Using p As Programme = Installation()
             Ouvrir(p)
@@ -92,6 +109,8 @@ Public Class ResultatsTests
         Using p As Programme = Installation()
             Ouvrir(p)
             Assert.True(Ecran.CliquerJusqua("Consulter", "Imprimer"))
+            ' Le texte libre du message, lu en ISO-8859-1.
+            Assert.StartsWith("Glycémie à jeun : 1,05 g/l (5780 µmol/l)" & vbCrLf & "CRP : 12 mg/l", VueTexte())
             Ecran.Cliquer(Ecran.Trouver("Imprimer"))
             Dim impressions As String = Path.Combine(p.Dossier, "impressions")
             Ecran.Jusqua(Function() Directory.Exists(impressions) AndAlso Directory.GetFiles(impressions, "*.png").Length = 1)
@@ -102,6 +121,18 @@ Public Class ResultatsTests
             Assert.True(Ecran.Attendre("1 / 2"))
             Ecran.Cliquer(Ecran.Trouver("Suiv >>"))
             Assert.True(Ecran.Attendre("2 / 2"))
+            ' Le tableau et la vue texte se ferment ; la consultation suivante montre son patient, puis Traiter l'écran de traitement.
+            Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
+            Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
+            Ecran.Touche("Down")
+            Assert.True(Ecran.CliquerJusqua("Consulter", "Tableau"))
+            Ecran.Cliquer(Ecran.Trouver("Tableau"))
+            Assert.True(Ecran.Attendre("Prescription du 11/12/2026 pour DURAND Paul, né(e) le 02/03/1950"))
+            Assert.True(Ecran.Attendre("1 / 1"))
+            Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
+            Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
+            Ecran.Touche("Up")
+            Assert.True(Ecran.CliquerJusqua("Traiter", "Continuer"))
         End Using
     End Sub
 
