@@ -85,7 +85,7 @@ Partial Friend Class frmHPRIM2
 				Dim extensionAfficher As String = "." & videsinull(tableHPRIM.Fields("extension")).ToUpper
 
 				If cheminFichierTemporaire.Length = 0 Then
-					cheminFichierTemporaire = tableHPRIM.Fields("numMess").Value & "." & extensionAfficher
+					cheminFichierTemporaire = tableHPRIM.Fields("numMess").Value & "." & tableHPRIM.Fields(nomExtension).Value
 				End If
 
 				If Path.GetExtension(cheminFichierTemporaire).Length = 0 Then

@@ -1484,10 +1484,10 @@ error_segment:
     Public Sub retour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
         If Me.MdiParent Is Nothing Then
             bascommun.tampon(0) = "ok"
-            ' The form is hidden rather than closed, so the caller can read tampon, which holds
-            ' "ok" and the class-encoded number.
+            ' tampon gives the caller "ok" and the class-encoded number. Close ends ShowDialog as Hide
+            ' does; under Mono a dialog ended by Hide leaves the other forms disabled.
             bascommun.tampon(1) = bascommun.calcul_num_var_ext(bascommun.num_classe_var, n_data)
-            Me.Hide()
+            Me.Close()
         End If
 
         If flg_HPRIM Then

@@ -490,7 +490,10 @@ Module hprim
                 Exit Sub
             End If
             nom = videsinothing(.nomFichier)
-            Select Case UCase(Path.GetExtension(nom))
+            ' Traité, le fichier reçu est gardé en .old ; une ligne de la base listée en .old se lit dans le fichier que la liste a écrit.
+            If Not File.Exists(nom) And File.Exists(nom & ".old") Then nom = nom & ".old"
+            If Not File.Exists(nom) And Right(nom, 4) = ".old" Then nom = Left(nom, Len(nom) - 4)
+            Select Case UCase(Path.GetExtension(IIf(Right(nom, 4) = ".old", Path.GetFileNameWithoutExtension(nom), nom)))
                 Case ".TXT", ".HPM", ".HPB", ".HPR", ""
                     If videsinothing(.contenuFichier) <> "" And Not Directory.Exists(nom) Then
                         contenuFichierTemporaire = .contenuFichier
@@ -612,6 +615,7 @@ Module hprim
                 tb.Initialize()
                 tb.IdExType = numVar
                 tb.Etat = "E"
+                tb.num_var_ext = calcul_num_var_ext(4, numVar)
                 tb.variable.codeVariable = resultats(k).codeAnalyse
                 tb.variable.libelleVariable = resultats(k).libelleAnalyse
                 Dim v As type_valeur = resultats(k).valeurs(u)
@@ -631,6 +635,10 @@ Module hprim
         bio.Fields("nom").Value = Left("Résultat " & laboHPRIM, 255)
         bio.Fields("date_preleve").Value = IIf(IsDate(datePreleve), VB6.Format(datePreleve, "dd/mm/yyyy"), date_jour)
         If pasStruct Then bio.Fields("bio_com").Value = messageCourant()
+        ' Chaque valeur reçue ("E") va dans les valeurs suivies du patient, comme à l'import CDA.
+        For Each tb As type_biologie In frm.ts
+            enr_variable(tb.num_var_ext, calcul_num_doc_ext(13, sauveResultatsBase), 0, CDate(bio.Fields("date_preleve").Value), tb.variable.uniteVariable(tb.indexParcoursLie).valeurVariable)
+        Next
         frm.sauvegardeComposition(bio, sauveResultatsBase, True)
         basbase.update_enr(bio, Nothing)
         frm.Dispose()
@@ -708,6 +716,8 @@ Module hprim
             rs.Update()
         End If
         rs.Close()
+        ' Classé, le message n'est plus proposé (prop2) : la liste des résultats traités le montre.
+        If nomChamp = nomChampMessTraites Then majEtatMessage(numMess, place, nomChampProp, etat)
     End Sub
 
     ''' <summary>

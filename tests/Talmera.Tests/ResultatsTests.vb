@@ -60,6 +60,8 @@ Public Class ResultatsTests
             Assert.True(Ecran.Jusqua(Function() Lire(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim") = "ON|0"))
             Assert.Equal("2|2|100|10/12/2026", Lire(p, "basepat", "SELECT num, num_patient, num_medecin, date_preleve FROM bio_data WHERE num > 1"))
             Assert.Equal("2|1.05|g/l", Lire(p, "basepat", "SELECT num_var, valeur, unite FROM BioLigneExamen WHERE id_exam = 2"))
+            ' La valeur reçue est aussi dans les valeurs suivies : variable 402 (biologie, n° 2), examen 1302.
+            Assert.Equal("2|402|1302|2026-12-10|1.05", Lire(p, "basevar", "SELECT num_patient, num_var, num_origine, date(date), valeur FROM var_data"))
             Assert.Equal("1|2|15", Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data"))
             Assert.StartsWith("P001" & vbCrLf & "MARTIN", File.ReadAllText(Path.Combine(p.Dossier, "basedoc", "1.txt")))
             Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
@@ -78,12 +80,34 @@ Public Class ResultatsTests
                     Ecran.Cliquer(Ecran.Trouver("Créer"))
                 End If
                 Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
-                Ecran.Cliquer(Ecran.Trouver("Continuer"))
+                If message = 1 Then
+                    ' Classé aussi en base : CRP, inconnue, devient une variable (frmdefvar1), puis le traitement reprend.
+                    Ecran.Cliquer(Ecran.Trouver("Base de données"))
+                    Ecran.Cliquer(Ecran.Trouver("Continuer"))
+                    Ecran.Cliquer(Ecran.Trouver("Créer une nouvelle variable"))
+                    Assert.True(Ecran.CliquerJusqua("Valider", "Création des variables "))
+                    Ecran.Cliquer(Ecran.Trouver("Enregistrer", parent:="Création des variables"))
+                    Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Création des variables"))
+                Else
+                    Ecran.Cliquer(Ecran.Trouver("Continuer"))
+                End If
             Next
             Assert.True(Ecran.Jusqua(Function() Lire(p, "basedocu", "SELECT count(*) FROM docu_data") = "4"))
             Assert.Equal("3|DURAND|Paul|1950-03-02|100", Lire(p, "basepat", "SELECT num, nom, prenom, date(date_nais), num_medecin FROM patient_data WHERE num > 2"))
             Assert.Equal("2;3;2;2", Lire(p, "basedocu", "SELECT num_patient FROM docu_data ORDER BY num"))
-            Assert.Equal("OO|-1;O|-1;O|-1", Lire(p, "hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim ORDER BY numMess"))
+            Assert.Equal("3|CRP|mg/l", Lire(p, "basecom", "SELECT num, nom, unite FROM bio_base WHERE num > 2"))
+            ' Traités, les messages vont à la liste des résultats traités, d'où ils se consultent encore.
+            Assert.Equal("OO|OO|-1;O|O|-1;O|O|-1", Lire(p, "hprim", "SELECT messTraites2, prop2, CAST(traite AS INTEGER) FROM hprim ORDER BY numMess"))
+            ' La liste, rendue à sa taille par le traitement, est agrandie d'un double clic sur son titre.
+            If Ecran.Nombre("TALMERA - [Gestion HPRIM - Test T]") = 0 Then Ecran.Cliquer(Ecran.Trouver("Gestion HPRIM - Test T"), 100, 8, 2)
+            Ecran.Cliquer(Ecran.Trouver("Résultats déjà traités"))
+            Assert.True(Ecran.Attendre("4 résultat(s) traité(s)."))
+            ' Le premier de la liste, choisi, se consulte.
+            Ecran.Cliquer(Ecran.Trouver("Liste des Résultats"), 60, 50)
+            Assert.True(Ecran.CliquerJusqua("Consulter", "Imprimer"))
+            ' Les fenêtres répondent encore : du résultat à la liste, puis au menu.
+            Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
+            Assert.True(Ecran.CliquerJusqua("Retour", "Mode d'utilisation"))
         End Using
     End Sub
 
