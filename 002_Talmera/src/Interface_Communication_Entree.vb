@@ -151,6 +151,8 @@ Public Class Interface_Communication_Entree
                     rs.Close()
                 End If
             End If
+            ' frm_pb_medecin marks pasMedDansBase(resulSelect) once a doctor is picked: size it as the VSM path does.
+            ReDim Preserve pasMedDansBase(nbTotalMess)
             mVSMTeltarex.chargerMedecinEtPatient(identMedecin, prenommed, False)
         Catch ex As Exception
 

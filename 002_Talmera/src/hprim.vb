@@ -390,20 +390,22 @@ Module hprim
 
     ''' <summary>
     ''' Médecin d'après la table des correspondances (nom_med_labo, forme "nom.prénom") : renseigne
-    ''' num_medecin (0 sans correspondance) et rend "nom prénom" du médecin trouvé.
+    ''' num_medecin quand une correspondance est trouvée (sinon il garde le médecin déjà posé) et
+    ''' rend "nom prénom" du médecin trouvé.
     ''' </summary>
     Public Function getNomMedecinHPRIM_Teltarex(ByVal nomLaboMedecin As String) As String
         Dim qd As DAO.QueryDef
         Dim rs As DAO.Recordset
+        Dim trouve As Boolean
         getNomMedecinHPRIM_Teltarex = ""
-        num_medecin = 0
         qd = baseHPRIM.CreateQueryDef("", "PARAMETERS pNom Text ( 255 ); SELECT num_med_teltarex FROM [" & NomTableMedCorresp & "] WHERE nom_med_labo = pNom;")
         qd.Parameters("pNom").Value = nomLaboMedecin
         rs = qd.OpenRecordset()
-        If Not rs.EOF Then num_medecin = Val(videsinull(rs.Fields("num_med_teltarex")))
+        trouve = Not rs.EOF
+        If trouve Then num_medecin = Val(videsinull(rs.Fields("num_med_teltarex")))
         rs.Close()
         qd.Close()
-        If num_medecin > 0 Then
+        If trouve And num_medecin > 0 Then
             rs = base_com.OpenRecordset("SELECT nom, prenom FROM medecin_base WHERE num = " & CStr(num_medecin) & ";")
             If Not rs.EOF Then getNomMedecinHPRIM_Teltarex = videsinull(rs.Fields("nom")) & " " & videsinull(rs.Fields("prenom"))
             rs.Close()

@@ -55,7 +55,8 @@ Public Class CourrierTests
 
     ''' <summary>
     ''' Dépose les messages dans la boîte puis relève comme le bouton RecepAPI ; répond aux fenêtres qui s'ouvrent :
-    ''' patient inconnu (créé), volet de synthèse (intégré), message d'erreur (fermé, son texte gardé dans vues).
+    ''' patient inconnu (créé), médecin inconnu (le premier de la liste), volet de synthèse (intégré), message d'erreur
+    ''' (fermé, son texte gardé dans vues).
     ''' </summary>
     Private Sub Relever(ByVal ParamArray messages() As String)
         For Each m As String In messages
@@ -72,11 +73,16 @@ Public Class CourrierTests
                                                If Not f.Visible Or TypeOf f Is MDIPrincipal Then Continue For
                                                ' L'écran du patient inconnu se répond une fois son message posé (patient "XXX" à l'ouverture).
                                                If TypeOf f Is frm_pb_patient AndAlso CType(f, frm_pb_patient).label_info.Text.Contains("XXX") Then Continue For
+                                               If TypeOf f Is frm_pb_medecin AndAlso CType(f, frm_pb_medecin).label_info.Text.Contains("XXX") Then Continue For
                                                vues.Add(f.GetType().Name & ":" & f.Text)
                                                If TypeOf f Is frm_pb_patient Then
                                                    vues.Add(CType(f, frm_pb_patient).label_info.Text)
                                                    CType(f, frm_pb_patient)._SSChoix_0.PerformClick()
                                                    CType(f, frm_pb_patient).bouton_continuer.PerformClick()
+                                               ElseIf TypeOf f Is frm_pb_medecin Then
+                                                   ' "Ce médecin utilise Teltarex, c'est en fait :" le premier de la liste.
+                                                   vues.Add(CType(f, frm_pb_medecin).label_info.Text)
+                                                   CType(f, frm_pb_medecin).bouton_continuer.PerformClick()
                                                ElseIf TypeOf f Is VSM Then
                                                    CType(f, VSM).btIntegrer.PerformClick()
                                                Else
@@ -119,6 +125,32 @@ Public Class CourrierTests
                      Assert.Single(installation.Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
         Assert.Contains("$58$", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
         Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(installation.Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+    End Sub
+
+    ''' <summary>
+    ''' Sans prescripteur, le compte rendu va au médecin de la boîte (100) sans rien demander ; dans une boîte sans médecin,
+    ''' un prescripteur inconnu se demande, et le médecin choisi le reçoit.
+    ''' </summary>
+    <Fact>
+    Public Sub UnCompteRenduSansPrescripteurVaAuMedecinDeLaBoiteEtUnPrescripteurInconnuSeDemande()
+        CreerPatiente()
+        Dim cda As String = File.ReadAllText(Path.Combine(donnees, "mail", "mssante", Boite, "2-cda.eml"))
+        Dim prescripteur As String = Text.RegularExpressions.Regex.Match(cda, "<participant typeCode=""REF"">.*?</participant>", Text.RegularExpressions.RegexOptions.Singleline).Value
+        Dim sansPrescripteur As String = Path.Combine(installation.Dossier, "sans-prescripteur.eml")
+        File.WriteAllText(sansPrescripteur, cda.Replace(prescripteur, ""))
+        Relever(sansPrescripteur)
+        Assert.Empty(vues)
+        Assert.Equal({"100"}, installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2"))
+
+        Dim ini As String = Path.Combine(installation.Dossier, "Talmera.ini")
+        File.WriteAllText(ini, File.ReadAllText(ini).Replace(Boite & ":1:100", Boite & ":1:"))
+        Dim inconnu As String = Path.Combine(installation.Dossier, "prescripteur-inconnu.eml")
+        File.WriteAllText(inconnu, cda.Replace("CRBIO-42", "CRBIO-43").Replace(prescripteur, prescripteur.Replace("CARDIO", "INCONNU")))
+        ' La liste de l'écran, que frmNomMed remplit au démarrage.
+        nb_medecins = 1 : ReDim medecins(1) : medecins(1).nom_med = "CARDIO" : medecins(1).prenom_med = "Felix"
+        Relever(inconnu)
+        Assert.Equal({"frm_pb_medecin:Identification du médecin impossible", "Le médecin INCONNU.Felix n'est pas répertorié comme médecin utilisant Teltarex..."}, vues)
+        Assert.Equal({"100", "100"}, installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2"))
     End Sub
 
     <Fact>
