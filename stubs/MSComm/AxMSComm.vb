@@ -131,6 +131,12 @@ Namespace Global.AxMSCommLib
         Private Shared Function ioctl(ByVal fd As Integer, ByVal requete As ULong, ByRef signaux As Integer) As Integer
         End Function
 
+        Private Const TCIFLUSH As Integer = 0
+
+        <DllImport("libc", SetLastError:=True)>
+        Private Shared Function tcflush(ByVal fd As Integer, ByVal file As Integer) As Integer
+        End Function
+
         Private Shared Sub Erreur(ByVal numero As Integer, ByVal texte As String)
             Err.Raise(numero, "MSComm", texte)
         End Sub
@@ -159,6 +165,8 @@ Namespace Global.AxMSCommLib
                 Descripteur = Syscall.open(nom, OpenFlags.O_RDWR Or OpenFlags.O_NOCTTY Or OpenFlags.O_NONBLOCK)
                 If Descripteur < 0 Then Erreur(8002, "Invalid port number")
             End Try
+            ' Like the control, opening empties the input queue: a pty keeps what was left unread.
+            If Port IsNot Nothing Then Port.DiscardInBuffer() Else tcflush(Descripteur, TCIFLUSH)
             Recus.Clear()
             Nouveaux = 0
             Veille.Enabled = True

@@ -77,4 +77,37 @@ Public Class MSCommTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub LOuvertureVideCeQuUneOuverturePrecedenteALaisseSurLaLigne()
+        Dim dossier = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dossier)
+        Dim socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & dossier & "/ligneA pty,raw,echo=0,link=" & dossier & "/ligneB") With {.UseShellExecute = False})
+        Try
+            Attendre(Function() File.Exists(dossier & "/ligneA") AndAlso File.Exists(dossier & "/ligneB"))
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_1", dossier & "/ligneA")
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_2", dossier & "/ligneB")
+            Using modem As New AxMSComm() With {.CommPort = 1}, labo As New AxMSComm() With {.CommPort = 2}
+                modem.PortOpen = True
+                labo.PortOpen = True
+                ' La recherche du modem ferme la ligne sans lire toutes les réponses à ses AT.
+                labo.Output = "OK" & vbCrLf & "OK" & vbCrLf
+                Threading.Thread.Sleep(500)
+                modem.PortOpen = False
+                Threading.Thread.Sleep(200)
+                modem.PortOpen = True
+                labo.Output = "RING" & vbCrLf
+                Dim recu = ""
+                Attendre(Function()
+                             recu &= CStr(modem.Input)
+                             Return recu.Length >= 6
+                         End Function)
+                Assert.Equal("RING" & vbCrLf, recu)
+            End Using
+        Finally
+            socat.Kill()
+            socat.WaitForExit()
+            Directory.Delete(dossier, True)
+        End Try
+    End Sub
+
 End Class
