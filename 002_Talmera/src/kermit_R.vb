@@ -345,7 +345,7 @@ Module kermit_R
                         rs.Fields(nomContenu).Value = chaine_recue_R
                         rs.Fields(nomDate).Value = Now
                         rs.Fields(nomExtension).Value = "hpm"
-                        rs.Fields(nomChampMessTraites).Value = "N"
+                        rs.Fields(nomChampMessTraites).Value = StrDup(Math.Max(NbMessDansEnvoi(chaine_recue_R), 1), "N")
                         rs.Fields(nomChampProp).Value = ""
                         rs.Fields(nomChampConsulte).Value = ""
                         rs.Fields(nomChampPatConnu).Value = ""
@@ -538,6 +538,8 @@ err_traitement_donnees_recues:
         time_paquet = 10
         qctl_paquet = "#"
         premier_tour = True
+        ' Rien d'un fichier coupé par un appel perdu ne passe dans le suivant.
+        chaine_recue_R = ""
 
     End Sub
     Public Sub envoi_erreur_fatale_R(ByRef com As AxMSCommLib.AxMSComm, ByRef no_msg As Short)

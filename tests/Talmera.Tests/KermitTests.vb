@@ -15,27 +15,15 @@ Public Class KermitTests
         Assert.Equal(",6", calculCheckSum(2, "+!FRESUTEXT"))
     End Sub
 
+    ' Le Send-Init de C-Kermit (séquence 0), contrôle compris.
+    Private Const SendInit As String = "9 S~/ @-#Y3~^>J)0___N""U1AH"
+
     <Fact>
     Public Sub UnPaquetAbimeEstRedemandePuisAccepteEtUnPaquetRepeteNEstPrisQuUneFois()
-        Dim dossier As String = Path.Combine(Path.GetTempPath(), "kermit-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dossier)
-        Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,link=" & dossier & "/ligne,rawer pty,link=" & dossier & "/labo,rawer") With {.UseShellExecute = False})
-        Dim ligne As New AxMSComm With {.CommPort = 8}
-        Dim labo As New AxMSComm With {.CommPort = 9}
-        Try
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_8", dossier & "/ligne")
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_9", dossier & "/labo")
-            Dim fin As Date = Now.AddSeconds(10)
-            Do Until File.Exists(dossier & "/labo") Or Now > fin
-                Threading.Thread.Sleep(100)
-            Loop
-            ligne.PortOpen = True
-            labo.PortOpen = True
-
+        SurLaLigne(Sub(ligne, labo, dossier)
             ' La réponse au Send-Init (Y, séquence 0) fixe le contrôle sur un caractère et refuse les
             ' répétitions. Le paquet S lui-même passe par l'écran de réception (de bout en bout : ModemTests).
             init_variables_R()
-            chaine_recue_R = ""
             envoi_ack(ligne)
             Dim r As String = Lire(labo)
             Assert.Equal("Y", Mid(r, 4, 1))
@@ -68,6 +56,76 @@ Public Class KermitTests
             ' Un paquet qui saute un numéro (5 après 2) est refusé.
             Assert.Equal("N", Mid(Recevoir(ligne, labo, "U%D#JGlycémie à jeun normale.#M#J****LAB****#M#JRES|GS"), 4, 1))
             Assert.Equal(attendu, chaine_recue_R)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnAppelCoupeAuMilieuDUnFichierNeLaisseRienDansLeFichierDeLAppelSuivant()
+        SurLaLigne(Sub(ligne, labo, dossier)
+            nom_rep_R = dossier
+            insert_base_hprim = False
+            ' Le premier appel est coupé après un paquet de données.
+            init_variables_R()
+            Recevoir(ligne, labo, SendInit)
+            Recevoir(ligne, labo, "+!FRESUTEXT6")
+            Assert.Equal("Y", Mid(Recevoir(ligne, labo, Paquet(2, "D", "PAT001#M#JDUP")), 4, 1))
+            ' L'appel suivant repart de l'ouverture de la connexion et envoie son fichier en entier.
+            init_variables_R()
+            Assert.Equal("Y", Mid(Recevoir(ligne, labo, SendInit), 4, 1))
+            Recevoir(ligne, labo, "+!FRESUTEXT6")
+            Recevoir(ligne, labo, Paquet(2, "D", "PAT002#M#JDURAND#M#J"))
+            Assert.Equal("Y", Mid(Recevoir(ligne, labo, Paquet(3, "Z", "")), 4, 1))
+            Assert.Equal("PAT002" & vbCrLf & "DURAND" & vbCrLf, File.ReadAllText(Path.Combine(dossier, nom_fichier_R)))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnEnvoiDeDeuxMessagesEntreDansLaTableAvecUnEtatNonTraiteParMessage()
+        Using p As New Programme()
+            init_work(p.Dossier)
+            baseHPRIM = Teleservices.BaseUtil.zzzWork.OpenDatabase(Path.Combine(p.Dossier, "hprim.mdb"))
+            ' Les noms de la table que le choix du médecin pose (frmNomMed).
+            nomTableHPRIM = "hprim" : nomContenu = "contenu" : nomDate = "dateEnvoi" : nomExtension = "extension"
+            nomChampMessTraites = "messTraites2" : nomChampProp = "prop2" : nomChampConsulte = "consulte2" : nomChampPatConnu = "pat_connu2"
+            insert_base_hprim = True
+            SurLaLigne(Sub(ligne, labo, dossier)
+                nom_rep_R = dossier
+                init_variables_R()
+                Recevoir(ligne, labo, SendInit)
+                Recevoir(ligne, labo, "+!FRESUTEXT6")
+                Recevoir(ligne, labo, Paquet(2, "D", "PAT001#M#J****FIN****#M#JPAT002#M#J****FIN****#M#J****FINFICHIER****#M#J"))
+                Recevoir(ligne, labo, Paquet(3, "Z", ""))
+            End Sub)
+            insert_base_hprim = False
+            baseHPRIM.Close()
+            Assert.Equal({"NN|hpm"}, p.Lire("hprim", "SELECT messTraites2, extension FROM hprim").ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Une ligne de pty (port 8) reliée au laboratoire (port 9), ouvertes pour l'essai puis fermées, dans le
+    ''' dossier de l'essai.
+    ''' </summary>
+    Private Shared Sub SurLaLigne(ByVal essai As Action(Of AxMSComm, AxMSComm, String))
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "kermit-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dossier)
+        Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,link=" & dossier & "/ligne,rawer pty,link=" & dossier & "/labo,rawer") With {.UseShellExecute = False})
+        Dim ligne As New AxMSComm With {.CommPort = 8}
+        Dim labo As New AxMSComm With {.CommPort = 9}
+        ' L'écran de réception, que le récepteur tient à jour, s'ouvre dans la fenêtre principale : elle est
+        ' ici sans son démarrage (le choix du médecin).
+        Dim mdi As MDIPrincipal = Talmera.My.MyProject.Forms.MDIPrincipal
+        RemoveHandler mdi.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), mdi, "MDIPrincipal_Load"), EventHandler)
+        Try
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_8", dossier & "/ligne")
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_9", dossier & "/labo")
+            Dim fin As Date = Now.AddSeconds(10)
+            Do Until File.Exists(dossier & "/labo") Or Now > fin
+                Threading.Thread.Sleep(100)
+            Loop
+            ligne.PortOpen = True
+            labo.PortOpen = True
+            essai(ligne, labo, dossier)
         Finally
             Environment.SetEnvironmentVariable("MSCOMM_PORT_8", Nothing)
             Environment.SetEnvironmentVariable("MSCOMM_PORT_9", Nothing)
@@ -77,6 +135,12 @@ Public Class KermitTests
             Directory.Delete(dossier, True)
         End Try
     End Sub
+
+    ''' <summary>Un paquet (de LEN au contrôle sur un caractère), ses données déjà citées.</summary>
+    Private Shared Function Paquet(ByVal sequence As Integer, ByVal type As String, ByVal donnees As String) As String
+        Dim p As String = Chr(32 + 3 + donnees.Length) & Chr(32 + sequence) & type & donnees
+        Return p & calculCheckSum(1, p)
+    End Function
 
     ''' <summary>
     ''' Le paquet (de LEN au contrôle) arrive au récepteur comme frmKermit_R2 le découpe ; rend la réponse
