@@ -37,6 +37,8 @@ Partial Friend Class frmHPRIM2
 
             'extension du fichier temporaire
             Dim ExtensionFichiers As String = IO.Path.GetExtension(monResultat.cheminFichier).ToUpper()
+            ' Un fichier sans extension (RESUTEXT reçu par modem) n'est pas un dossier : il a le type lu dans son contenu.
+            If ExtensionFichiers = "" And IO.File.Exists(monResultat.cheminFichier) Then ExtensionFichiers = "." & UCase(monResultat.nomExtension)
             ' A directory leaves lesMess* unchanged, so it keeps the values of the previous file.
             Select Case ExtensionFichiers
                 Case "", "."

@@ -423,9 +423,11 @@ Module hprim
         ReDim liste_fichiers(0)
         nb_fichiers = 0
         If Directory.Exists(dossier) Then
-            ' Windows compare les noms sans la casse (Option Compare Text : Like aussi).
+            ' Windows compare les noms sans la casse (Option Compare Text : Like aussi), et un « .* » final
+            ' y prend aussi un nom sans extension (RESUTEXT reçu par modem).
+            Dim motif As String = Path.GetFileName(masque.Replace("\", "/"))
             fichiers = Array.FindAll(Directory.GetFiles(dossier, "*", IIf(sousDossiers, SearchOption.AllDirectories, SearchOption.TopDirectoryOnly)),
-                                     Function(f) Path.GetFileName(f) Like Path.GetFileName(masque.Replace("\", "/")))
+                                     Function(f) Path.GetFileName(f) Like motif Or (motif.EndsWith(".*") And Path.GetFileName(f) Like Left(motif, motif.Length - 2)))
             Array.Sort(fichiers, StringComparer.OrdinalIgnoreCase)
             ReDim liste_fichiers(fichiers.Length)
             For Each f As String In fichiers

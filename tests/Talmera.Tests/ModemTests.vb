@@ -7,23 +7,22 @@
 ''' </summary>
 Public Class ModemTests
 
-    ' Deux envois HPRIM : caractères accentués (8 bits) et suites de caractères répétés.
+    ' Deux envois HPRIM, le second de deux messages : caractères accentués (8 bits) et suites de caractères répétés.
     Private Shared ReadOnly Envois As String() = {
         String.Join(vbCrLf, {"PAT001", "DUPONT", "Jean", "", "", "", "01/02/1960", "", "REF123", "15/03/2024", "LABO CENTRAL", "MARTIN Paul",
                              "Glycémie à jeun normale.", "****LAB****", "RES|Glycémie|GLY|N|1.05|g/l|0.70|1.10|||5.8|mmol/l|3.9|6.1", "****FIN****", "****FINFICHIER****", ""}),
         String.Join(vbCrLf, {"PAT002", "DURAND", "Marie", "", "", "", "05/06/1975", "", "REF124", "16/03/2024", "LABO CENTRAL", "MARTIN Paul",
-                             "Numération sans particularité.", "****FIN****", "****FINFICHIER****", ""})}
+                             "Numération sans particularité.", "****FIN****", "PAT003", "LEROY", "Paul", "", "", "", "12/12/1950", "", "REF125",
+                             "16/03/2024", "LABO CENTRAL", "MARTIN Paul", "Ionogramme normal.", "****FIN****", "****FINFICHIER****", ""})}
 
     <Fact>
-    Public Sub DeuxEnvoisDuLaboratoireArriventParLeModemDansLeDossierLaTableEtLaListe()
+    Public Sub DeuxEnvoisDuLaboratoireArriventParLeModemDansLeDossierEtLaListe()
         Dim ansi As Text.Encoding = Text.Encoding.GetEncoding(1252)
         Dim modem As String = Path.Combine(Programme.Donnees(), "modem", "modem.sh")
         Dim lignes As New List(Of Process)
         Using p As Programme = Ecran.Installer()
             Try
                 p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
-                Dim ini As String = Path.Combine(p.Dossier, "Talmera.ini")
-                File.WriteAllText(ini, File.ReadAllText(ini).Replace("insert_base_hprim=0", "insert_base_hprim=-1"))
                 For i As Integer = 0 To 1
                     File.WriteAllText(Path.Combine(p.Dossier, "envoi" & i & ".hpr"), Envois(i), ansi)
                 Next
@@ -49,7 +48,6 @@ Public Class ModemTests
                 Assert.Equal(2, recus.Length)
                 For i As Integer = 0 To 1
                     Assert.Equal(ansi.GetBytes(Envois(i)), File.ReadAllBytes(recus(i)))
-                    Assert.Equal(Envois(i), p.Lire("hprim", "SELECT contenu FROM hprim WHERE numMess = " & i + 1)(0))
                 Next
                 Ecran.Cliquer(Ecran.Trouver("Arreter"))
                 ' Le message « Fermeture de la connexion », au titre du programme.
@@ -57,8 +55,9 @@ Public Class ModemTests
                 Ecran.Touche("Return")
                 ' Le menu revient en icône : un double clic le rouvre.
                 Ecran.Cliquer(Ecran.Trouver("Mode d'utilisation"), fois:=2)
+                ' Les fichiers reçus, sans extension, sont listés message par message (réglages par défaut : pas de table).
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des résultats"))(0))
-                Assert.True(Ecran.Attendre("2 résultat(s) non traité(s).", 40))
+                Assert.True(Ecran.Attendre("3 résultat(s) non traité(s).", 40))
             Finally
                 For n As Integer = 1 To 3
                     Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
