@@ -25,13 +25,7 @@ Public Class MSCommTests
 
     <Fact>
     Public Sub PasseDesOctetsDansLesDeuxSensSurUnePaireDePty()
-        Dim dossier = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dossier)
-        Dim socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & dossier & "/ligneA pty,raw,echo=0,link=" & dossier & "/ligneB") With {.UseShellExecute = False})
-        Try
-            Attendre(Function() File.Exists(dossier & "/ligneA") AndAlso File.Exists(dossier & "/ligneB"))
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_1", dossier & "/ligneA")
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_2", dossier & "/ligneB")
+        SurUnePaireDePty(Sub(dossier)
             Environment.SetEnvironmentVariable("MSCOMM_PORT_3", dossier & "/absente")
             Using modem As New AxMSComm(), labo As New AxMSComm()
                 Dim recu = ""
@@ -70,26 +64,16 @@ Public Class MSCommTests
                 Assert.Equal(8002, NumeroErreur(Sub() modem.PortOpen = True))
                 Assert.Equal(380, NumeroErreur(Sub() modem.Settings = "9600,X,8,1"))
             End Using
-        Finally
-            socat.Kill()
-            socat.WaitForExit()
-            Directory.Delete(dossier, True)
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub LOuvertureVideCeQuUneOuverturePrecedenteALaisseSurLaLigne()
-        Dim dossier = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(dossier)
-        Dim socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & dossier & "/ligneA pty,raw,echo=0,link=" & dossier & "/ligneB") With {.UseShellExecute = False})
-        Try
-            Attendre(Function() File.Exists(dossier & "/ligneA") AndAlso File.Exists(dossier & "/ligneB"))
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_1", dossier & "/ligneA")
-            Environment.SetEnvironmentVariable("MSCOMM_PORT_2", dossier & "/ligneB")
+        SurUnePaireDePty(Sub(dossier)
             Using modem As New AxMSComm() With {.CommPort = 1}, labo As New AxMSComm() With {.CommPort = 2}
                 modem.PortOpen = True
                 labo.PortOpen = True
-                ' La recherche du modem ferme la ligne sans lire toutes les réponses à ses AT.
+                ' The modem probe closes the line without reading every answer to its AT commands.
                 labo.Output = "OK" & vbCrLf & "OK" & vbCrLf
                 Threading.Thread.Sleep(500)
                 modem.PortOpen = False
@@ -103,6 +87,21 @@ Public Class MSCommTests
                          End Function)
                 Assert.Equal("RING" & vbCrLf, recu)
             End Using
+        End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A socat pty pair in a folder of its own: ligneA is port 1, ligneB port 2.
+    ''' </summary>
+    Private Shared Sub SurUnePaireDePty(ByVal essai As Action(Of String))
+        Dim dossier = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dossier)
+        Dim socat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & dossier & "/ligneA pty,raw,echo=0,link=" & dossier & "/ligneB") With {.UseShellExecute = False})
+        Try
+            Attendre(Function() File.Exists(dossier & "/ligneA") AndAlso File.Exists(dossier & "/ligneB"))
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_1", dossier & "/ligneA")
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_2", dossier & "/ligneB")
+            essai(dossier)
         Finally
             socat.Kill()
             socat.WaitForExit()
