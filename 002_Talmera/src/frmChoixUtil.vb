@@ -217,6 +217,8 @@ Friend Class frmChoixUtil
     ''' failure.
     ''' </summary>
     Private Sub btnRecepAPI_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnRecepAPI.Click
+        ' Mono keeps the mouse on the clicked control until Click returns: the screens the reception opens get it back.
+        eventSender.Capture = False
         Me.receptionMsSante()
         Me.receptionApicrypt()
     End Sub
@@ -349,7 +351,7 @@ err_activate:
     End Sub
 
     Private Sub Image4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Image4.Click
-        Call btnRecepAPI_Click(btnRecepAPI, New System.EventArgs())
+        Call btnRecepAPI_Click(eventSender, New System.EventArgs())
     End Sub
 
     Private Sub Image5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Image5.Click

@@ -48,6 +48,9 @@ Friend Class frmNomMed
         Call AddToINI("Cabinet", "DernierConnecté", medecin_courant, chemin & "\Talmera.ini")
 
         frmChoixUtil.Show()
+        ' FormClosing cancels every close the user asks for, this one too: hidden, the choice screen no longer
+        ' comes back in front of the menu when another screen is hidden.
+        Me.Hide()
         Me.Close()
     End Sub
 

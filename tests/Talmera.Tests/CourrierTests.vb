@@ -55,8 +55,7 @@ Public Class CourrierTests
 
     ''' <summary>
     ''' Dépose les messages dans la boîte puis relève comme le bouton RecepAPI ; répond aux fenêtres qui s'ouvrent :
-    ''' patient inconnu (créé), médecin inconnu (le premier de la liste), volet de synthèse (intégré), message d'erreur
-    ''' (fermé, son texte gardé dans vues).
+    ''' patient inconnu (créé), volet de synthèse (intégré), message d'erreur (fermé, son texte gardé dans vues).
     ''' </summary>
     Private Sub Relever(ByVal ParamArray messages() As String)
         For Each m As String In messages
@@ -73,16 +72,11 @@ Public Class CourrierTests
                                                If Not f.Visible Or TypeOf f Is MDIPrincipal Then Continue For
                                                ' L'écran du patient inconnu se répond une fois son message posé (patient "XXX" à l'ouverture).
                                                If TypeOf f Is frm_pb_patient AndAlso CType(f, frm_pb_patient).label_info.Text.Contains("XXX") Then Continue For
-                                               If TypeOf f Is frm_pb_medecin AndAlso CType(f, frm_pb_medecin).label_info.Text.Contains("XXX") Then Continue For
                                                vues.Add(f.GetType().Name & ":" & f.Text)
                                                If TypeOf f Is frm_pb_patient Then
                                                    vues.Add(CType(f, frm_pb_patient).label_info.Text)
                                                    CType(f, frm_pb_patient)._SSChoix_0.PerformClick()
                                                    CType(f, frm_pb_patient).bouton_continuer.PerformClick()
-                                               ElseIf TypeOf f Is frm_pb_medecin Then
-                                                   ' "Ce médecin utilise Teltarex, c'est en fait :" le premier de la liste.
-                                                   vues.Add(CType(f, frm_pb_medecin).label_info.Text)
-                                                   CType(f, frm_pb_medecin).bouton_continuer.PerformClick()
                                                ElseIf TypeOf f Is VSM Then
                                                    CType(f, VSM).btIntegrer.PerformClick()
                                                Else
@@ -129,7 +123,7 @@ Public Class CourrierTests
 
     ''' <summary>
     ''' Sans prescripteur, le compte rendu va au médecin de la boîte (100) sans rien demander ; dans une boîte sans médecin,
-    ''' un prescripteur inconnu se demande, et le médecin choisi le reçoit.
+    ''' un prescripteur inconnu se demande, et le médecin choisi à la souris dans le programme lancé le reçoit.
     ''' </summary>
     <Fact>
     Public Sub UnCompteRenduSansPrescripteurVaAuMedecinDeLaBoiteEtUnPrescripteurInconnuSeDemande()
@@ -144,13 +138,19 @@ Public Class CourrierTests
 
         Dim ini As String = Path.Combine(installation.Dossier, "Talmera.ini")
         File.WriteAllText(ini, File.ReadAllText(ini).Replace(Boite & ":1:100", Boite & ":1:"))
-        Dim inconnu As String = Path.Combine(installation.Dossier, "prescripteur-inconnu.eml")
-        File.WriteAllText(inconnu, cda.Replace("CRBIO-42", "CRBIO-43").Replace(prescripteur, prescripteur.Replace("CARDIO", "INCONNU")))
-        ' La liste de l'écran, que frmNomMed remplit au démarrage.
-        nb_medecins = 1 : ReDim medecins(1) : medecins(1).nom_med = "CARDIO" : medecins(1).prenom_med = "Felix"
-        Relever(inconnu)
-        Assert.Equal({"frm_pb_medecin:Identification du médecin impossible", "Le médecin INCONNU.Felix n'est pas répertorié comme médecin utilisant Teltarex..."}, vues)
+        File.WriteAllText(Path.Combine(boites, Boite, "prescripteur-inconnu.eml"), cda.Replace("CRBIO-42", "CRBIO-43").Replace(prescripteur, prescripteur.Replace("CARDIO", "INCONNU")))
+        ' Du programme lancé, à la souris : la tuile de relève, puis Continuer sur le premier médecin de la liste.
+        Environment.SetEnvironmentVariable("LANG", "fr_FR.UTF-8")
+        installation.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'CARDIO', prenom = 'Felix', cabinet = 'Cabinet des Lilas' WHERE num = 1")
+        installation.Lancer("CARDIO Felix")
+        Ecran.Menu()
+        Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception ApiCrypt"))(0))
+        Assert.True(Ecran.Attendre("Le médecin INCONNU.Felix n'est pas répertorié comme médecin utilisant Teltarex...", 60))
+        Ecran.Cliquer(Ecran.Trouver("Continuer"))
+        Assert.True(Ecran.Jusqua(Function() installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2").Count = 2))
         Assert.Equal({"100", "100"}, installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2"))
+        ' Le choix du médecin, fait au démarrage, ne revient pas devant le menu.
+        Assert.Equal(0, Ecran.Nombre("NOM D'UTILISATEUR :"))
     End Sub
 
     <Fact>

@@ -20,6 +20,8 @@ Public Class DemarrageTests
             p.Lancer("MARTIN Paul")
             ' Sans gestionnaire de fenêtres, le focus clavier peut être ailleurs : on clique sur OK.
             Assert.True(Ecran.CliquerJusqua("OK", "Mode d'utilisation", "TALMERA"))
+            ' Le choix fait, son écran ne reste pas derrière le menu.
+            Assert.True(Ecran.Jusqua(Function() Ecran.Nombre("NOM D'UTILISATEUR :") = 0))
             Assert.Contains("DernierConnecté=MARTIN Paul", File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini"), Text.Encoding.GetEncoding(1252)))
         End Using
     End Sub
