@@ -14,6 +14,16 @@ Public Class MSCommTests
         Loop
     End Sub
 
+    ''' <summary>What the line gives until n characters have come (10 seconds at most).</summary>
+    Private Shared Function Lire(ByVal ligne As AxMSComm, ByVal n As Integer) As String
+        Dim recu = ""
+        Attendre(Function()
+                     recu &= CStr(ligne.Input)
+                     Return recu.Length >= n
+                 End Function)
+        Return recu
+    End Function
+
     Private Shared Function NumeroErreur(ByVal action As Action) As Integer
         Try
             action()
@@ -51,12 +61,7 @@ Public Class MSCommTests
                 Assert.Equal("RING" & vbCrLf & "é" & Chr(1) & Chr(255), recu)
 
                 labo.Output = "ATA" & vbCrLf
-                Dim reponse = ""
-                Attendre(Function()
-                             reponse &= CStr(modem.Input)
-                             Return reponse.Length >= 5
-                         End Function)
-                Assert.Equal("ATA" & vbCrLf, reponse)
+                Assert.Equal("ATA" & vbCrLf, Lire(modem, 5))
 
                 modem.PortOpen = False
                 Assert.Equal(8018, NumeroErreur(Sub() modem.Output = "AT"))
@@ -80,12 +85,7 @@ Public Class MSCommTests
                 Threading.Thread.Sleep(200)
                 modem.PortOpen = True
                 labo.Output = "RING" & vbCrLf
-                Dim recu = ""
-                Attendre(Function()
-                             recu &= CStr(modem.Input)
-                             Return recu.Length >= 6
-                         End Function)
-                Assert.Equal("RING" & vbCrLf, recu)
+                Assert.Equal("RING" & vbCrLf, Lire(modem, 6))
             End Using
         End Sub)
     End Sub
