@@ -107,7 +107,7 @@ Partial Friend Class frmHPRIM2
 				If extensionAfficher <> ".TXT" And extensionAfficher <> ".HPM" And extensionAfficher <> ".HPB" And extensionAfficher <> ".HPR" Then
 					nbTotalMess = nbTotalMess + 1
 					resulSelect = resulSelect + 1
-					ReDim liste_nb_mess(nbTotalMess)
+					ReDim Preserve liste_nb_mess(nbTotalMess)
 					liste_nb_mess(nbTotalMess) = 1
 					ReDim Preserve liste_str_mess(nombre_total_de_messages).finResult(0)
 					ReDim Preserve liste_str_mess(nombre_total_de_messages).debutCodage(0)
@@ -146,7 +146,7 @@ Partial Friend Class frmHPRIM2
 					If impossDecrypt = True Then
 						nbTotalMess = nbTotalMess + 1
 						resulSelect = resulSelect + 1
-						ReDim liste_nb_mess(nbTotalMess)
+						ReDim Preserve liste_nb_mess(nbTotalMess)
 						liste_nb_mess(nbTotalMess) = 1
 						ReDim Preserve liste_str_mess(nombre_total_de_messages).finResult(0)
 						ReDim Preserve liste_str_mess(nombre_total_de_messages).debutCodage(0)
@@ -258,7 +258,7 @@ Partial Friend Class frmHPRIM2
 							' flag string hides the messages beyond it.
 							If Mid(lesMessTraites, compteurGlobal, 1) = "O" And Mid(lesMessProp, compteurGlobal, 1) = "O" Then
 								nbTotalMess = nbTotalMess + 1
-								ReDim liste_nb_mess(nbTotalMess)
+								ReDim Preserve liste_nb_mess(nbTotalMess)
 								liste_nb_mess(nbTotalMess) = leNbMessDansEnvoi
 								ReDim Preserve messB(nbTotalMess)
 								' Under Option Compare Text this late-bound comparison ignores

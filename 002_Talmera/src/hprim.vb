@@ -271,7 +271,7 @@ Module hprim
             Exit Sub
         End If
         leNbMessDansEnvoi = NbMessDansEnvoi(s)
-        If numMess >= 0 Then File.WriteAllText(Path.Combine(CurDir(), numMess & "." & CStr(extension)), s, System.Text.Encoding.Default)
+        If numMess >= 0 Then File.WriteAllText(Path.Combine(CurDir(), numMess & "." & CStr(extension)), s, System.Text.Encoding.GetEncoding("iso8859-1"))
     End Sub
 
     ''' <summary>

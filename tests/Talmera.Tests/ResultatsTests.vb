@@ -122,6 +122,7 @@ Public Class ResultatsTests
             ' Le premier de la liste, choisi, se consulte.
             Ecran.Cliquer(Ecran.Trouver("Liste des Résultats"), 60, 50)
             Assert.True(Ecran.CliquerJusqua("Consulter", "Imprimer"))
+            Assert.StartsWith("Glycémie à jeun", VueTexte())
             ' Les fenêtres répondent encore : du résultat à la liste, puis au menu.
             Ecran.Cliquer(Ecran.Trouver("Retour", parent:="Résultats"))
             Assert.True(Ecran.CliquerJusqua("Retour", "Mode d'utilisation"))
