@@ -40,6 +40,7 @@ Friend Class frmTConsult
             End If
             If mode_traitement = True Then
                 Me.Visible = False
+                frmResult.Activate()
             End If
         End If
         Me.Close()
@@ -49,6 +50,7 @@ Friend Class frmTConsult
         fConsult = True
         If Not frmResult.Visible Then frmResult.Dispose()
         frmResult.Show()
+        frmResult.Activate()
         Me.Close()
     End Sub
 

@@ -550,8 +550,10 @@ Module hprim
         If Not mVSMTeltarex.chargerMedecinEtPatient(nomMed, prenomMed, False) Or annulProcedure Then Exit Sub
         pasDansBase = num_patient = 0
         frmresult.Dispose()
+        mode_traitement = True
         frmresult.Show()
         frmresult.attente()
+        mode_traitement = False
         If Not (annulProcedure Or pasDeChoix) And frmresult._SSChoixSauve_1.Checked Then
             sauveResultatsBase()
             frmpause.Hide()

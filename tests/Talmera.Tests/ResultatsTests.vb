@@ -82,6 +82,11 @@ Public Class ResultatsTests
             ' Le fichier du message traité, non le dernier fichier lu pour la liste (RESUTEXT04, sans accents).
             Assert.True(Ecran.CliquerJusqua("Vue Texte", "Tableau"))
             Assert.StartsWith("Glycémie à jeun", VueTexte())
+            ' Retour rend l'écran du traitement, qui attend encore : Continuer y classe le résultat.
+            Ecran.Cliquer(Ecran.Trouver("Retour"))
+            Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
+            Ecran.Cliquer(Ecran.Trouver("Continuer"))
+            Assert.True(Ecran.Jusqua(Function() Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data") = "1|2|15"))
         End Using
     End Sub
 
