@@ -78,10 +78,11 @@ Public Class LicenceTests
         Using p As Programme = InstallationHote("démo", "10000")
             p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0 WHERE num = 1")
             p.Lancer("TALMERA")
-            ' Le message du mode démonstration est fermé par Return ; le programme s'arrête avant le choix du médecin.
+            ' Le message du mode démonstration est fermé par son bouton OK (sans gestionnaire de fenêtres, le focus
+            ' clavier peut être ailleurs) ; le programme s'arrête avant le choix du médecin.
             For i As Integer = 1 To 15
                 Assert.False(Ecran.Attendre("NOM D'UTILISATEUR :", 2))
-                Ecran.Touche("Return")
+                If Ecran.Nombre("OK") > 0 Then Ecran.Cliquer(Ecran.Trouver("OK"))
                 If Ecran.AttendreFin(p, 2) Then Exit For
             Next
             Assert.True(Ecran.AttendreFin(p, 1))
