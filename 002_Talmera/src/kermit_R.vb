@@ -351,6 +351,8 @@ Module kermit_R
                         rs.Fields(nomChampPatConnu).Value = ""
                         rs.Update()
                         rs.Close()
+                        ' Listed from the table alone: the file is kept as .old.
+                        IO.File.Move(nom_rep_R & "\" & nom_fichier_R, nom_rep_R & "\" & nom_fichier_R & ".old")
                     End If
                 End If
 

@@ -95,6 +95,8 @@ Public Class KermitTests
                 Recevoir(ligne, labo, "+!FRESUTEXT6")
                 Recevoir(ligne, labo, Paquet(2, "D", "PAT001#M#J****FIN****#M#JPAT002#M#J****FIN****#M#J****FINFICHIER****#M#J"))
                 Recevoir(ligne, labo, Paquet(3, "Z", ""))
+                ' Listé de la table seule : le fichier reçu est gardé en .old.
+                Assert.Equal({nom_fichier_R & ".old"}, Directory.GetFiles(dossier, "RESUTEXT*").Select(Function(f) Path.GetFileName(f)).ToArray())
             End Sub)
             insert_base_hprim = False
             baseHPRIM.Close()
