@@ -23,6 +23,9 @@ Friend Class MDIPrincipal
     ''' The array has slots 0 to 3, but only 0 to 2 are filled and used.
     ''' </summary>
     Public boutonmenu(3) As Object
+    ''' <summary>The child in front at the last pause of the message loop, and whether it was maximized.</summary>
+    Private enfantDevant As Form
+    Private enfantAgrandi As Boolean
 	Public Sub Interrogation()
         ' Gestion des erreurs
         On Error GoTo Erreur
@@ -82,6 +85,7 @@ boutonMenu_MouseUp_Error:
 	
 	Private Sub MDIPrincipal_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
+        AddHandler Application.Idle, AddressOf MDIPrincipal_Idle
         boutonmenu(0) = _boutonMenu_0
         boutonmenu(1) = _boutonMenu_1
         boutonmenu(2) = _boutonMenu_2
@@ -173,6 +177,29 @@ MDIPrincipal_Load_Error:
     Private Sub MDIPrincipal_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
         ' A window restored to Normal is forced back to Maximized. Minimized is left as it is.
         If Me.WindowState = System.Windows.Forms.FormWindowState.Normal Then Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+    End Sub
+
+    ''' <summary>
+    ''' On Windows, while the child in front is maximized, the child that comes to the front is maximized too. Under
+    ''' Mono, a child shown again, or left in front when the maximized one hides or closes, keeps its own size, and its
+    ''' window can stay behind the others. So at each pause of the message loop, a child that has come to the front
+    ''' since the last one takes the state of the one before, and is raised and activated.
+    ''' </summary>
+    Private Sub MDIPrincipal_Idle(ByVal sender As Object, ByVal e As EventArgs)
+        Dim f As Form = ActiveMdiChild
+        If f Is Nothing Or f Is enfantDevant Then Exit Sub
+        If enfantAgrandi Then f.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        ' Mono moves a child made visible to the front of its list, but not its window: sent back and raised again, both follow.
+        f.SendToBack()
+        f.BringToFront()
+        f.Activate()
+        enfantDevant = f
+        enfantAgrandi = f.WindowState = System.Windows.Forms.FormWindowState.Maximized
+    End Sub
+
+    ''' <summary>A child activated since the last pause is looked at again at the next one (Mono may have resized another).</summary>
+    Private Sub MDIPrincipal_MdiChildActivate(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MdiChildActivate
+        enfantDevant = Nothing
     End Sub
 
     Private Sub Ti_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Ti.Tick
