@@ -149,8 +149,10 @@ Public Class CourrierTests
         Ecran.Cliquer(Ecran.Trouver("Continuer"))
         Assert.True(Ecran.Jusqua(Function() installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2").Count = 2))
         Assert.Equal({"100", "100"}, installation.Lire("basepat", "SELECT num_medecin FROM bio_data WHERE num_patient = 2"))
-        ' Le choix du médecin, fait au démarrage, ne revient pas devant le menu.
+        ' Le choix du médecin, fait au démarrage, ne revient pas devant le menu, qui revient agrandi et devant.
         Assert.Equal(0, Ecran.Nombre("NOM D'UTILISATEUR :"))
+        Assert.True(Ecran.Attendre("TALMERA - [Mode d'utilisation]"))
+        Assert.True(Ecran.Jusqua(Function() Ecran.Devant("Mode d'utilisation")))
     End Sub
 
     <Fact>

@@ -234,6 +234,28 @@ Friend Module Ecran
         Return v.OrderBy(Function(t) t.Item1).ThenBy(Function(t) t.Item2).Select(Function(t) t.Item3).ToList()
     End Function
 
+    ''' <summary>Vrai quand la fenêtre de ce nom est affichée au-dessus de ses sœurs affichées (une fenêtre fille MDI devant les autres).</summary>
+    Public Function Devant(ByVal nom As String) As Boolean
+        Dim w As IntPtr = Trouver(nom)
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim racine, pere, enfants As IntPtr
+        Dim n As UInteger
+        XQueryTree(d, w, racine, pere, enfants, n)
+        If enfants <> IntPtr.Zero Then XFree(enfants)
+        XQueryTree(d, pere, racine, pere, enfants, n)
+        ' XQueryTree rend les sœurs de bas en haut : la dernière affichée est devant.
+        Dim haut As IntPtr = IntPtr.Zero
+        Dim attributs(255) As Byte
+        For i As Integer = 0 To CInt(n) - 1
+            Dim e As IntPtr = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
+            XGetWindowAttributes(d, e, attributs)
+            If BitConverter.ToInt32(attributs, 92) = 2 Then haut = e
+        Next
+        XFree(enfants)
+        XCloseDisplay(d)
+        Return haut = w
+    End Function
+
     ''' <summary>Un clic (fois clics : double clic…) au point (x, y) de w, son centre par défaut.</summary>
     Public Sub Cliquer(ByVal w As IntPtr, Optional ByVal x As Integer = -1, Optional ByVal y As Integer = -1, Optional ByVal fois As Integer = 1)
         Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)

@@ -71,6 +71,13 @@ Public Class ResultatsTests
             Assert.Equal("1|2|15", Lire(p, "basedocu", "SELECT num, num_patient, classe FROM docu_data"))
             Assert.StartsWith("P001" & vbCrLf & "MARTIN", File.ReadAllText(Path.Combine(p.Dossier, "basedoc", "1.txt")))
             Assert.True(File.Exists(Path.Combine(p.Dossier, "hprim", "RESUTEXT01.HPM.old")))
+            ' Le traitement fini, la liste revient agrandie et devant ; Retour y rend le menu, agrandi et devant, qui répond.
+            Assert.True(Ecran.Attendre("TALMERA - [Gestion HPRIM - Test T]"))
+            Assert.True(Ecran.Jusqua(Function() Ecran.Devant("Gestion HPRIM - Test T")))
+            Assert.True(Ecran.CliquerJusqua("Retour", "TALMERA - [Mode d'utilisation]"))
+            Assert.True(Ecran.Jusqua(Function() Ecran.Devant("Mode d'utilisation")))
+            Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des r", True))(0))
+            Assert.True(Ecran.Attendre("TALMERA - [Gestion HPRIM - Test T]"))
         End Using
     End Sub
 
@@ -120,8 +127,8 @@ Public Class ResultatsTests
             Assert.Equal("3|CRP|mg/l", Lire(p, "basecom", "SELECT num, nom, unite FROM bio_base WHERE num > 2"))
             ' Traités, les messages vont à la liste des résultats traités, d'où ils se consultent encore.
             Assert.Equal("OO|OO|-1;O|O|-1;O|O|-1", Lire(p, "hprim", "SELECT messTraites2, prop2, CAST(traite AS INTEGER) FROM hprim ORDER BY numMess"))
-            ' La liste, rendue à sa taille par le traitement, est agrandie d'un double clic sur son titre.
-            If Ecran.Nombre("TALMERA - [Gestion HPRIM - Test T]") = 0 Then Ecran.Cliquer(Ecran.Trouver("Gestion HPRIM - Test T"), 100, 8, 2)
+            ' Le traitement fini, la liste revient agrandie.
+            Assert.True(Ecran.Attendre("TALMERA - [Gestion HPRIM - Test T]"))
             Ecran.Cliquer(Ecran.Trouver("Résultats déjà traités"))
             Assert.True(Ecran.Attendre("4 résultat(s) traité(s)."))
             ' Le premier de la liste, choisi, se consulte.
