@@ -213,47 +213,36 @@ Friend Module Ecran
         Return Jusqua(Function() Not Directory.GetDirectories("/proc").Any(Function(d) File.Exists(Path.Combine(d, "cwd", Path.GetFileName(p.Dossier)))), secondes)
     End Function
 
+    ''' <summary>Les enfants du parent de w (w compris) dans l'ordre où X les empile, de bas en haut : (y, x, affichée, fenêtre).</summary>
+    Private Function Soeurs(ByVal w As IntPtr) As List(Of Tuple(Of Integer, Integer, Boolean, IntPtr))
+        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+        Dim racine, pere, enfants As IntPtr
+        Dim n As UInteger
+        XQueryTree(d, w, racine, pere, enfants, n)
+        If enfants <> IntPtr.Zero Then XFree(enfants)
+        XQueryTree(d, pere, racine, pere, enfants, n)
+        Dim v As New List(Of Tuple(Of Integer, Integer, Boolean, IntPtr))
+        Dim attributs(255) As Byte
+        For i As Integer = 0 To CInt(n) - 1
+            Dim e As IntPtr = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
+            XGetWindowAttributes(d, e, attributs)
+            v.Add(Tuple.Create(BitConverter.ToInt32(attributs, 4), BitConverter.ToInt32(attributs, 0), BitConverter.ToInt32(attributs, 92) = 2, e))
+        Next
+        XFree(enfants)
+        XCloseDisplay(d)
+        Return v
+    End Function
+
     ''' <summary>Les autres enfants du parent de w, de haut en bas puis de gauche à droite (les contrôles sans texte
     ''' à côté de l'étiquette w).</summary>
     Public Function Voisines(ByVal w As IntPtr) As List(Of IntPtr)
-        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Dim racine, pere, enfants As IntPtr
-        Dim n As UInteger
-        XQueryTree(d, w, racine, pere, enfants, n)
-        If enfants <> IntPtr.Zero Then XFree(enfants)
-        XQueryTree(d, pere, racine, pere, enfants, n)
-        Dim v As New List(Of Tuple(Of Integer, Integer, IntPtr))
-        Dim attributs(255) As Byte
-        For i As Integer = 0 To CInt(n) - 1
-            Dim e As IntPtr = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
-            XGetWindowAttributes(d, e, attributs)
-            If e <> w Then v.Add(Tuple.Create(BitConverter.ToInt32(attributs, 4), BitConverter.ToInt32(attributs, 0), e))
-        Next
-        XFree(enfants)
-        XCloseDisplay(d)
-        Return v.OrderBy(Function(t) t.Item1).ThenBy(Function(t) t.Item2).Select(Function(t) t.Item3).ToList()
+        Return Soeurs(w).Where(Function(t) t.Item4 <> w).OrderBy(Function(t) t.Item1).ThenBy(Function(t) t.Item2).Select(Function(t) t.Item4).ToList()
     End Function
 
-    ''' <summary>Vrai quand la fenêtre de ce nom est affichée au-dessus de ses sœurs affichées (une fenêtre fille MDI devant les autres).</summary>
+    ''' <summary>Vrai quand la fenêtre de ce nom est la plus haute de ses sœurs affichées (une fenêtre fille MDI devant les autres).</summary>
     Public Function Devant(ByVal nom As String) As Boolean
         Dim w As IntPtr = Trouver(nom)
-        Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
-        Dim racine, pere, enfants As IntPtr
-        Dim n As UInteger
-        XQueryTree(d, w, racine, pere, enfants, n)
-        If enfants <> IntPtr.Zero Then XFree(enfants)
-        XQueryTree(d, pere, racine, pere, enfants, n)
-        ' XQueryTree rend les sœurs de bas en haut : la dernière affichée est devant.
-        Dim haut As IntPtr = IntPtr.Zero
-        Dim attributs(255) As Byte
-        For i As Integer = 0 To CInt(n) - 1
-            Dim e As IntPtr = Marshal.ReadIntPtr(enfants, i * IntPtr.Size)
-            XGetWindowAttributes(d, e, attributs)
-            If BitConverter.ToInt32(attributs, 92) = 2 Then haut = e
-        Next
-        XFree(enfants)
-        XCloseDisplay(d)
-        Return haut = w
+        Return Soeurs(w).Last(Function(t) t.Item3).Item4 = w
     End Function
 
     ''' <summary>Un clic (fois clics : double clic…) au point (x, y) de w, son centre par défaut.</summary>
