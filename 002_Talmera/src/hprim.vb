@@ -587,6 +587,8 @@ Module hprim
         rs.Fields(nomContenu).Value = contenu
         rs.Fields(nomDate).Value = File.GetLastWriteTime(fichier)
         rs.Fields(nomExtension).Value = LCase(Mid(Path.GetExtension(fichier), 2))
+        ' Un fichier sans extension (RESUTEXT reçu par modem) garde le type lu dans son contenu.
+        If Path.GetExtension(fichier) = "" Then rs.Fields(nomExtension).Value = res_donnees(resulSelect).extension
         rs.Fields(nomChampMessTraites).Value = etats
         rs.Fields(nomChampProp).Value = etats
         rs.Fields(nomChampConsulte).Value = etats

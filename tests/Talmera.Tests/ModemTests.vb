@@ -23,6 +23,9 @@ Public Class ModemTests
         Using p As Programme = Ecran.Installer()
             Try
                 p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
+                p.Executer("basecom", "UPDATE medecin_base SET nom = 'MARTIN', prenom = 'Paul' WHERE num = 100")
+                p.Executer("basepat", "INSERT INTO patient_data (num, nom, nom_naissance, prenom, date_nais, annule) VALUES " &
+                    "(2, 'DURAND', 'DURAND', 'Marie', '1975-06-05 00:00:00', 0), (3, 'LEROY', 'LEROY', 'Paul', '1950-12-12 00:00:00', 0)")
                 For i As Integer = 0 To 1
                     File.WriteAllText(Path.Combine(p.Dossier, "envoi" & i & ".hpr"), Envois(i), ansi)
                 Next
@@ -53,11 +56,28 @@ Public Class ModemTests
                 ' Le message « Fermeture de la connexion », au titre du programme.
                 Assert.True(Ecran.AttendreNombre("Talmera", 1))
                 Ecran.Touche("Return")
-                ' Le menu revient en icône : un double clic le rouvre.
-                Ecran.Cliquer(Ecran.Trouver("Mode d'utilisation"), fois:=2)
+                ' Le menu revient agrandi, devant.
+                Assert.True(Ecran.Attendre("TALMERA - [Mode d'utilisation]"))
+                Assert.True(Ecran.Jusqua(Function() Ecran.Devant("Mode d'utilisation")))
                 ' Les fichiers reçus, sans extension, sont listés message par message (réglages par défaut : pas de table).
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des résultats"))(0))
                 Assert.True(Ecran.Attendre("3 résultat(s) non traité(s).", 40))
+                ' Le premier message du second envoi (DURAND Marie) est traité : l'envoi passe dans la table.
+                Ecran.Cliquer(Ecran.Trouver("Liste des Résultats"), 60, 50)
+                Ecran.Touche("Down")
+                Assert.True(Ecran.CliquerJusqua("Traiter", "Fichier resultat .."))
+                Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
+                Ecran.Cliquer(Ecran.Trouver("Continuer"))
+                Assert.True(Ecran.Jusqua(Function() String.Join(";", p.Lire("hprim", "SELECT extension, messTraites2 FROM hprim")) = "hpm|ON"))
+                ' Rouverte, la liste tient encore le second message (LEROY Paul, de la table) et le premier envoi.
+                Assert.True(Ecran.CliquerJusqua("Retour", "TALMERA - [Mode d'utilisation]"))
+                Ecran.Jusqua(Function() Ecran.Devant("Mode d'utilisation"))
+                Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Consultation des résultats"))(0))
+                Assert.True(Ecran.Attendre("2 résultat(s) non traité(s).", 40))
+                Assert.True(Ecran.CliquerJusqua("Traiter", "Prescription du 16/03/2024 pour LEROY Paul, né(e) le 12/12/1950"))
+                Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
+                Ecran.Cliquer(Ecran.Trouver("Continuer"))
+                Assert.True(Ecran.Jusqua(Function() String.Join(";", p.Lire("hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim")) = "OO|-1"))
             Finally
                 For n As Integer = 1 To 3
                     Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
