@@ -82,6 +82,7 @@ namespace DMPLibrary.SoapService {
         public event PatientGetDemographics_PRPA_IN201307UV02CompletedEventHandler PatientGetDemographics_PRPA_IN201307UV02Completed;
 
         /// <remarks/>
+        [System.Web.Services.Protocols.SoapHeaderAttribute("vihf", Direction=System.Web.Services.Protocols.SoapHeaderDirection.InOut)]
         [System.Web.Services.Protocols.SoapDocumentMethodAttribute("urn:hl7-org:v3:PRPA_IN201314UV02", Use=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle=System.Web.Services.Protocols.SoapParameterStyle.Bare)]
         [return: System.Xml.Serialization.XmlElementAttribute("PRPA_IN201314UV02_Response", Namespace="asip:ci-sis:gdp:2010")]
         public PRPA_IN201314UV02_ResponseType PatientRevise_PRPA_IN201314UV02([System.Xml.Serialization.XmlElementAttribute(Namespace="urn:hl7-org:v3")] PRPA_IN201314UV02 PRPA_IN201314UV02) {
