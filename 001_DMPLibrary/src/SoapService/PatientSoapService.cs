@@ -41,6 +41,7 @@ namespace DMPLibrary.SoapService
             SoapUnknownHeader[] headers = createHeader("urn:hl7-org:v3:PRPA_IN201307UV02", vihf, signatureCertificate, signVIHF, useCPS);
             service.defineVihf(headers);
 
+#if DEBUG
             System.Xml.Serialization.XmlSerializer securitySerializer = new System.Xml.Serialization.XmlSerializer(typeof(PRPA_IN201307UV02));
             // The path is relative, so the file lands in the current directory and is overwritten
             // on each call.
@@ -48,6 +49,7 @@ namespace DMPLibrary.SoapService
             {
                 securitySerializer.Serialize(sw, hl7creationMessage);                
             }
+#endif
 
             return service.PatientGetDemographics_PRPA_IN201307UV02(hl7creationMessage);
         }
