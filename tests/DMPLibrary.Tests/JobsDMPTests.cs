@@ -226,6 +226,8 @@ namespace DMPLibrary.Tests
             // A certificate under other authorities is refused.
             X509Certificate2 autre = new X509Certificate2(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "certificat.p12"), "");
             Assert.False(SoapServiceBase.ValidateServerCertificate(null, autre, null, System.Net.Security.SslPolicyErrors.None));
+            // The server's own certificate is refused when it was issued for another host name.
+            Assert.False(SoapServiceBase.ValidateServerCertificate(null, serveurDMP, null, System.Net.Security.SslPolicyErrors.RemoteCertificateNameMismatch));
         }
     }
 }

@@ -61,11 +61,14 @@ namespace DMPLibrary.SoapService
         }
 
         /// <summary>
-        /// The result depends only on the raw server certificate; the chain and policy errors
-        /// passed in are not used.
+        /// The result depends on the raw server certificate and on its name matching the host;
+        /// the chain passed in and other policy errors are not used.
         /// </summary>
         public static bool ValidateServerCertificate(object sender, X509Certificate certificate, X509Chain chain, System.Net.Security.SslPolicyErrors sslPolicyErrors)
         {
+            if ((sslPolicyErrors & System.Net.Security.SslPolicyErrors.RemoteCertificateNameMismatch) != 0)
+                return false;
+
             List<X509Certificate2> certs = new List<X509Certificate2>();
             certs.Add(SoapServiceBase.certificatACElementaire);
             certs.Add(SoapServiceBase.certificatACElementaireOrganisation);            
