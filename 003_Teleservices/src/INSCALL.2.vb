@@ -1,4 +1,4 @@
-' More of the root copy of the INSi services (INSCALL.vb, IDIRService.vb, Reference.2.2.vb: the copy
+' More of the root copy of the INSi services (INSCALL.vb, IDIRService.vb, Reference.ContratICIR.vb: the copy
 ' whose headers ServiceCommon builds): the messages of IDIRService and ICIRService, their bodies and
 ' known types, and the two clients. Beneficiaire1, Requete and NotUnderstoodType are taken from the
 ' ServiceICIR, ServiceIDIR and ServiceIDR copies, which stay out of the build.

@@ -1,4 +1,5 @@
-' The root copy of the attending-doctor service (Reference.2-.6 and type_*.vb, the copy whose
+' The root copy of the attending-doctor service (the other Reference.*MT.vb pieces,
+' Reference.AdressageEtFautes.vb, Reference.EnumerationsContratDMT.vb and type_*.vb, the copy whose
 ' headers ServiceCommon builds) lacked these: the BAM context graph, IdentiteStringRef and the
 ' request body are taken from the ServiceIMT copy, whose files holding them also hold a second set
 ' of those headers and stay out of the build; the reply body and the CPS types are built from
