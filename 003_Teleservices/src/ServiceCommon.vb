@@ -360,7 +360,7 @@ Public Module ServiceCommon
     ''' for.
     ''' </summary>
     Public Function common_service_initialization(ByRef endPoint As ServiceEndpoint, useVitale As Boolean,
-                                                  ByVal identifiant_Type As String, ByVal code_s3pecialite As String,
+                                                  ByVal identifiant_Type As String, ByVal code_specialite As String,
                                                   ByVal cps_id As String, ByVal vitale_id As String, ByVal compteur As Integer,
                                                   g_cps As String, g_resVitale As String) As Boolean
 
