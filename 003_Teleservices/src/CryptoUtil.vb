@@ -283,10 +283,10 @@ Module CryptoUtil
                 Using csEncrypt As CryptoStream = New CryptoStream(msEncrypt, decryptor, CryptoStreamMode.Write)
                     Dim decal As Integer = (blockSize - (data.Length Mod blockSize))
 
-                    Dim newLision(data.Length + decal - 1) As Byte
+                    Dim paddedData(data.Length + decal - 1) As Byte
 
-                    data.CopyTo(newLision, 0)
-                    csEncrypt.Write(newLision, 0, newLision.Length)
+                    data.CopyTo(paddedData, 0)
+                    csEncrypt.Write(paddedData, 0, paddedData.Length)
                 End Using
                 DecryptBytes = msEncrypt.ToArray
             End Using
