@@ -50,76 +50,76 @@ Public Module mVSM
         creerStructureDonneesVSM_IxraNix.antecedantsFamiliaux = New List(Of CDAReader.clUnePathologie)
         creerStructureDonneesVSM_IxraNix.antecedantsMedicaux = New List(Of CDAReader.clUnePathologie)
         ' les antécédants médicaux
-        Dim monAA As clUnePathologie
+        Dim maPathologie As clUnePathologie
         ' Category 6 holds medical history; each row points to its label and code through
         ' iddictionnaire.
-        Dim mrtAA As Recordset = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 6 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
-            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        Dim mrtDonneePatient As Recordset = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 6 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
+            Dim mrtDictionnaire As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtDonneePatient.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
             ' A row whose dictionary entry is missing is skipped, and so is an entry with an empty
             ' label.
-            If Not mrt3.EOF Then
-                monAA = New clUnePathologie
-                monAA.codePatho = mrt3.Fields("code").Value
-                monAA.nomPatho = mrt3.Fields("libelle").Value
-                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsMedicaux.Add(monAA)
+            If Not mrtDictionnaire.EOF Then
+                maPathologie = New clUnePathologie
+                maPathologie.codePatho = mrtDictionnaire.Fields("code").Value
+                maPathologie.nomPatho = mrtDictionnaire.Fields("libelle").Value
+                If maPathologie.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsMedicaux.Add(maPathologie)
             End If
             ' The lookup recordset is closed on each pass so only one stays open per row.
-            mrt3.Close()
-            mrt3 = Nothing
-            mrtAA.MoveNext()
+            mrtDictionnaire.Close()
+            mrtDictionnaire = Nothing
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
         ' les antécédants chirurgicaux
-        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 7 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
-            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-            If Not mrt3.EOF Then
-                monAA = New clUnePathologie
-                monAA.codePatho = mrt3.Fields("code").Value
-                monAA.nomPatho = mrt3.Fields("libelle").Value
-                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsChirurgicaux.Add(monAA)
+        mrtDonneePatient = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 7 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
+            Dim mrtDictionnaire As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtDonneePatient.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrtDictionnaire.EOF Then
+                maPathologie = New clUnePathologie
+                maPathologie.codePatho = mrtDictionnaire.Fields("code").Value
+                maPathologie.nomPatho = mrtDictionnaire.Fields("libelle").Value
+                If maPathologie.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsChirurgicaux.Add(maPathologie)
             End If
-            mrt3.Close()
-            mrt3 = Nothing
-            mrtAA.MoveNext()
+            mrtDictionnaire.Close()
+            mrtDictionnaire = Nothing
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
         ' les allergies
-        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 5 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
-            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-            If Not mrt3.EOF Then
+        mrtDonneePatient = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 5 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
+            Dim mrtDictionnaire As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtDonneePatient.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrtDictionnaire.EOF Then
                 Dim monAllergie As New clUneAllergie
                 ' For allergies the dictionary code goes to codeCis and the label to agent.
-                monAllergie.codeCis = mrt3.Fields("code").Value
-                monAllergie.agent = mrt3.Fields("libelle").Value
+                monAllergie.codeCis = mrtDictionnaire.Fields("code").Value
+                monAllergie.agent = mrtDictionnaire.Fields("libelle").Value
                 If monAllergie.agent.Length > 0 Then creerStructureDonneesVSM_IxraNix.allergies.Add(monAllergie)
             End If
-            mrt3.Close()
-            mrt3 = Nothing
-            mrtAA.MoveNext()
+            mrtDictionnaire.Close()
+            mrtDictionnaire = Nothing
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
         ' les antécédants familiaux
-        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 8 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
-            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-            If Not mrt3.EOF Then
-                monAA = New clUnePathologie
-                monAA.codePatho = mrt3.Fields("code").Value
-                monAA.nomPatho = mrt3.Fields("libelle").Value
-                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsFamiliaux.Add(monAA)
+        mrtDonneePatient = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 8 and idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
+            Dim mrtDictionnaire As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtDonneePatient.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrtDictionnaire.EOF Then
+                maPathologie = New clUnePathologie
+                maPathologie.codePatho = mrtDictionnaire.Fields("code").Value
+                maPathologie.nomPatho = mrtDictionnaire.Fields("libelle").Value
+                If maPathologie.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.antecedantsFamiliaux.Add(maPathologie)
             End If
-            mrt3.Close()
-            mrt3 = Nothing
-            mrtAA.MoveNext()
+            mrtDictionnaire.Close()
+            mrtDictionnaire = Nothing
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
 
         ' toutes les informations qui sont des colonnes sont isolees
         Dim mrtPatient As Recordset = mydb.OpenRecordset("Select * from patient where identifiant = " & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
@@ -141,21 +141,21 @@ Public Module mVSM
 
         End While
         ' les pathologies dans la lignee Diagnostic
-        mrtAA = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 1 And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
-            Dim mrt3 As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtAA.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-            If Not mrt3.EOF Then
-                monAA = New clUnePathologie
-                monAA.codePatho = mrt3.Fields("code").Value
-                monAA.nomPatho = mrt3.Fields("libelle").Value
-                If monAA.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.pathologies.Add(monAA)
+        mrtDonneePatient = mydb.OpenRecordset("Select * from S_DonneePatient where idcategorie = 1 And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
+            Dim mrtDictionnaire As Recordset = mydb.OpenRecordset("Select * from S_Dictionnaire where id = " & mrtDonneePatient.Fields("iddictionnaire").Value, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+            If Not mrtDictionnaire.EOF Then
+                maPathologie = New clUnePathologie
+                maPathologie.codePatho = mrtDictionnaire.Fields("code").Value
+                maPathologie.nomPatho = mrtDictionnaire.Fields("libelle").Value
+                If maPathologie.nomPatho.Length > 0 Then creerStructureDonneesVSM_IxraNix.pathologies.Add(maPathologie)
             End If
-            mrt3.Close()
-            mrt3 = Nothing
-            mrtAA.MoveNext()
+            mrtDictionnaire.Close()
+            mrtDictionnaire = Nothing
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
 
         ' les facteurs de risques de modes de vie 
         historique = Reduc(mrtPatient.Fields("antefa").Value)
@@ -184,24 +184,24 @@ Public Module mVSM
         End While
 
         ' traitement courant
-        mrtAA = mydb.OpenRecordset("Select * from S_LigneOrdo where tlc = true And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
-        While Not mrtAA.EOF
+        mrtDonneePatient = mydb.OpenRecordset("Select * from S_LigneOrdo where tlc = true And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
+        While Not mrtDonneePatient.EOF
             Dim monTLD As New clTraitementAuLongCours
-            monTLD.medicament = mrtAA.Fields("libelle").Value
-            monTLD.code = mrtAA.Fields("code").Value
-            monTLD.posologie = mrtAA.Fields("posologie").Value
-            monTLD.dateDebut = mrtAA.Fields("datedebut").Value
-            monTLD.dateFin = mrtAA.Fields("datefin").Value
-            monTLD.period = zerosinull(mrtAA.Fields("duree"))
+            monTLD.medicament = mrtDonneePatient.Fields("libelle").Value
+            monTLD.code = mrtDonneePatient.Fields("code").Value
+            monTLD.posologie = mrtDonneePatient.Fields("posologie").Value
+            monTLD.dateDebut = mrtDonneePatient.Fields("datedebut").Value
+            monTLD.dateFin = mrtDonneePatient.Fields("datefin").Value
+            monTLD.period = zerosinull(mrtDonneePatient.Fields("duree"))
             monTLD.periodUnit = "J"  ' pas modele par la LearLine donc pas saisit dans IxraNix ==> Jour par défaut
-            monTLD.quantite = zerosinull(mrtAA.Fields("nombreUP"))
+            monTLD.quantite = zerosinull(mrtDonneePatient.Fields("nombreUP"))
             ' The route is filled from the presentation column.
-            monTLD.route = videsinull(mrtAA.Fields("presentation").Value)
+            monTLD.route = videsinull(mrtDonneePatient.Fields("presentation").Value)
             creerStructureDonneesVSM_IxraNix.traitementAuLongCours.Add(monTLD)
-            mrtAA.MoveNext()
+            mrtDonneePatient.MoveNext()
         End While
-        mrtAA.Close()
-        mrtAA = Nothing
+        mrtDonneePatient.Close()
+        mrtDonneePatient = Nothing
         ' The patient recordset stays open until here because ante5, antefa and antetrans are read
         ' at different points above.
         mrtPatient.Close()
