@@ -279,16 +279,16 @@ Module CryptoUtil
         Dim DecryptBytes As Byte() = Nothing
         Dim Decryptstring As String = ""
         Try
-            Using msEncrypt As MemoryStream = New MemoryStream
-                Using csEncrypt As CryptoStream = New CryptoStream(msEncrypt, decryptor, CryptoStreamMode.Write)
+            Using msDecrypt As MemoryStream = New MemoryStream
+                Using csDecrypt As CryptoStream = New CryptoStream(msDecrypt, decryptor, CryptoStreamMode.Write)
                     Dim decal As Integer = (blockSize - (data.Length Mod blockSize))
 
                     Dim paddedData(data.Length + decal - 1) As Byte
 
                     data.CopyTo(paddedData, 0)
-                    csEncrypt.Write(paddedData, 0, paddedData.Length)
+                    csDecrypt.Write(paddedData, 0, paddedData.Length)
                 End Using
-                DecryptBytes = msEncrypt.ToArray
+                DecryptBytes = msDecrypt.ToArray
             End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
