@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Public Class TextBoxPourLectureQrCode
 	Inherits System.Windows.Forms.TextBox
 
-	Private Shared img2 As Image = Nothing
+	Private Shared imgLectQrCode As Image = Nothing
 
 	Public Sub New()
 		MyBase.New()
@@ -14,8 +14,8 @@ Public Class TextBoxPourLectureQrCode
 		MyClass.ForeColor = Color.White
 		MyClass.BackColor = Color.Transparent
 
-		If img2 Is Nothing Then
-			If IO.File.Exists(Application.StartupPath & "\images\lectQrCode.PNG") Then img2 = Image.FromFile(Application.StartupPath & "\images\lectQrCode.PNG")
+		If imgLectQrCode Is Nothing Then
+			If IO.File.Exists(Application.StartupPath & "\images\lectQrCode.PNG") Then imgLectQrCode = Image.FromFile(Application.StartupPath & "\images\lectQrCode.PNG")
 		End If
 	End Sub
 
@@ -30,8 +30,8 @@ Public Class TextBoxPourLectureQrCode
 		If e.Msg = WM_PAINT Then
 			Using g As Graphics = Graphics.FromHwnd(MyClass.Handle)
 
-				If img2 IsNot Nothing Then
-					g.DrawImage(img2, 0, 0, Me.Width, Me.Height)
+				If imgLectQrCode IsNot Nothing Then
+					g.DrawImage(imgLectQrCode, 0, 0, Me.Width, Me.Height)
 				End If
 
 			End Using
