@@ -104,13 +104,13 @@ Public Class frmLectQrCode
                 ' The text starts with "{", so a key is never at index 0. The > 0 test therefore
                 ' only rejects "not found".
                 If pos > 0 Then
-                    Dim str1 As String
+                    Dim valeur As String
                     Dim str As String
                     ' +4 skips `"V"` and the colon, so reading starts at the version number.
                     str = decodeCodeB.Substring(pos + 4)
-                    str1 = lireNombre(str)
+                    valeur = lireNombre(str)
                     Dim version As Double
-                    version = CDbl(str1)
+                    version = CDbl(valeur)
                     ' Only version 2 is accepted. Any other version shows a message, is logged and
                     ' returns without calling back.
                     If version <> 2 Then
@@ -125,16 +125,16 @@ Public Class frmLectQrCode
                 Dim posN As Integer
                 posN = decodeCodeB.IndexOf("""N""")
                 If posN > 0 Then
-                    Dim str1 As String
+                    Dim valeur As String
                     Dim str As String
                     ' +5 skips `"N"`, the colon and the opening quote, so reading starts at the
                     ' first character of the value.
                     str = decodeCodeB.Substring(posN + 5)
-                    str1 = lireChaine(str)
+                    valeur = lireChaine(str)
                     ' A short name only warns. Reading still goes on to the identifier.
-                    If str1.Length < 90 Then
+                    If valeur.Length < 90 Then
                         Dim message As String
-                        message = "Les données du code 2D ne sont pas exploitables : nom du patient doit etre au minimum de 90 caractères (ici : " & CStr(str1.Length) & " )"
+                        message = "Les données du code 2D ne sont pas exploitables : nom du patient doit etre au minimum de 90 caractères (ici : " & CStr(valeur.Length) & " )"
                         MsgBox(message)
                         ePrescription.logEPrescription(message, "", "lire", "PR_L_CTR")
                     End If
@@ -143,13 +143,13 @@ Public Class frmLectQrCode
                 ' The search starts at posN, so a "P" key placed before the name is not picked up.
                 posP = decodeCodeB.IndexOf("""P""", posN)
                 If posP > 0 Then
-                    Dim str1 As String
+                    Dim valeur As String
                     Dim str As String
                     str = decodeCodeB.Substring(posP + 5)
-                    str1 = lireChaine(str)
-                    If str1.Length < 90 Then
+                    valeur = lireChaine(str)
+                    If valeur.Length < 90 Then
                         Dim message As String
-                        message = "Les données du code 2D ne sont pas exploitables : prénom du patient doit etre au minimum de 90 caractères (ici : " & CStr(str1.Length) & " )"
+                        message = "Les données du code 2D ne sont pas exploitables : prénom du patient doit etre au minimum de 90 caractères (ici : " & CStr(valeur.Length) & " )"
                         MsgBox(message)
                         ePrescription.logEPrescription(message, "", "lire", "PR_L_CTR")
                     End If
