@@ -177,10 +177,10 @@ Module SMTPUtil
         Smtpport = GetPrivateProfileint(pcode, "Smtpport", 25, iniFile)
 
         Dim authentificationSMTP As System.Net.NetworkCredential = Nothing
-        Dim res2 As Integer
+        Dim Smtplogin As Integer
         Dim login, password As String
-        res2 = GetPrivateProfileint(pcode, "Smtplogin", 0, iniFile)
-        If res2 = 1 Then
+        Smtplogin = GetPrivateProfileint(pcode, "Smtplogin", 0, iniFile)
+        If Smtplogin = 1 Then
             lu = GetPrivateProfileString(pcode, "Smtpuser", "", scp, 255, iniFile)
             login = Left$(scp, lu)
             lu = GetPrivateProfileString(pcode, "Smtppassword", "", scp, 255, iniFile)
