@@ -759,8 +759,7 @@ fin:
         value = BitConverter.ToString(Buffer, 0).Replace("-", String.Empty)
 
         Dim imageDimensions As String = GetWidthAndHeight(image.Width, image.Height, image.HorizontalResolution, image.VerticalResolution)
-        Dim rtf As String = "{\pict\pngblip" & imageDimensions & " " & value & "}"
-        Return rtf
+        Return "{\pict\pngblip" & imageDimensions & " " & value & "}"
     End Function
 
     'we need to convert our object to wmfbits so we can put it into our RTF.
