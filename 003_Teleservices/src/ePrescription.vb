@@ -1960,8 +1960,8 @@ fin:
                 If nombreLigneFichierAnnuaire = 1 Then
                     Continue Do
                 End If
-                lineDecode = lineDecode.Replace(Chr(13), "")
-                lineDecode = lineDecode.Replace(Chr(10), "")
+                lineDecode = lineDecode.Replace(vbCr, "")
+                lineDecode = lineDecode.Replace(vbLf, "")
 
 
                 Dim caractereSeparation As Char
@@ -2048,8 +2048,8 @@ fin:
             If nombreLigneFichierAnnuaire = 1 Then
                 Continue Do
             End If
-            lineDecode = lineDecode.Replace(Chr(13), "")
-            lineDecode = lineDecode.Replace(Chr(10), "")
+            lineDecode = lineDecode.Replace(vbCr, "")
+            lineDecode = lineDecode.Replace(vbLf, "")
 
             Dim caractereSeparation As Char
             ' The agreement file uses ';' and its own column layout; otherwise it is '|' with the

@@ -116,7 +116,7 @@ Public Module fonctionsCommunes
                 Case vbString
                     t1 = t
                     If idModif >= 40 Then
-                        i = InStr(t1, Chr(0))
+                        i = InStr(t1, vbNullChar)
                         If i > 0 Then
                             t1 = Left(t1, i - 1)
                         End If
