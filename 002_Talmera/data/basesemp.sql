@@ -1,6 +1,6 @@
 -- Schema of basesemp.mdb, the drug base, an SQLite file opened through the DAO stand-in (stubs/DAO); see
 -- hprim.sql for the conventions. Only the tables and columns the drug look-ups of the VSM (shared medical
--- summary) screen read (VidalOrdonnanceIntegre.13.vb): drug classes and products (t4b), allergy classes (t00),
+-- summary) screen read (VidalOrdonnanceIntegre.Libelles.vb): drug classes and products (t4b), allergy classes (t00),
 -- substances (t27, t54), class labels (t56), routes (t15), SEMP classes (t14), dose units (PosoUnite), CIM-10 pathologies (t4n).
 -- fCache<n> hides a line for the doctors num <n>00 to <n>99. The drug data itself is the publisher's and
 -- does not ship: the tables start empty.
