@@ -39,7 +39,7 @@ Partial Module BBasFrmOrdonnance
                     .DateFin = CDate("31/12/2099")
                     ' Attribue une Date de debut et de fin pour chaque poso, le prix etc...
 
-                    DateCour = CDate(Ordonnance.DatePrescription).ToOADate
+                    DateCour = Ordonnance.DatePrescription.ToOADate
                     ' The steps follow one another. Each starts the day after the previous one
                     ' ends. Example: steps of 10 and 5 days prescribed on day D give D to D+9,
                     ' then D+10 to D+14. A step with no duration (0) ends on 31/12/2099 and does

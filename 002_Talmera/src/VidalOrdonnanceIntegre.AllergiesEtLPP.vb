@@ -71,7 +71,7 @@ Partial Class VidalOrdonnanceIntegre
                 'si la version words ou les substance ne sont plus commencé par la lettre (ou plusieurs) 
                 'recherchée ALORS SORTIE de la recherche
                 If .Text <> SRecherche Then Exit For
-                .Items.Add(New ListBoxItem(CType(CType(rRecordset.Fields("f1").Value(), String), String), CType(rRecordset.Fields("f0").Value(), Integer)))
+                .Items.Add(New ListBoxItem(CType(rRecordset.Fields("f1").Value(), String), CType(rRecordset.Fields("f0").Value(), Integer)))
                 rRecordset.MoveNext()
             Next i
         End With

@@ -218,7 +218,7 @@ Partial Class VidalOrdonnanceIntegre
         Do Until r1.EOF
             ' ItemData carries the product num, which callers read back from the selected item.
             i = eventSender.Items.Add(New VB6.ListBoxItem(CStr(r1.Fields("f2").Value), CInt(r1.Fields("num").Value)))
-            VB6.SetItemData(eventSender, CInt(i), CInt(r1.Fields("num").Value))
+            VB6.SetItemData(eventSender, i, CInt(r1.Fields("num").Value))
             r1.MoveNext()
             j = j + 1
             ' Short search strings of 3 characters or less stop after 31 items, because j is
@@ -241,7 +241,7 @@ Partial Class VidalOrdonnanceIntegre
 
         For kl = 0 To r1.RecordCount - 1
             i = eventSender.Items.Add(New VB6.ListBoxItem(CStr(r1.Fields("f2").Value), CInt(r1.Fields("num").Value)))
-            VB6.SetItemData(eventSender, CInt(i), CInt(r1.Fields("num").Value))
+            VB6.SetItemData(eventSender, i, CInt(r1.Fields("num").Value))
             r1.MoveNext()
         Next kl
 
@@ -258,7 +258,7 @@ Partial Class VidalOrdonnanceIntegre
         r1 = rRechercheVoie(s)
         For kl = 0 To r1.RecordCount - 1
             i = eventSender.Items.Add(New VB6.ListBoxItem(CStr(r1.Fields("f1").Value), CInt(r1.Fields("f0").Value)))
-            VB6.SetItemData(eventSender, CInt(i), CInt(r1.Fields("f0").Value))
+            VB6.SetItemData(eventSender, i, CInt(r1.Fields("f0").Value))
             r1.MoveNext()
         Next kl
 

@@ -391,7 +391,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 
             ' This runs only while the LPP label is still Nothing. The pricing branch sets it to
             ' "" before anything else.
-            If CStr(Medicament.LibellePrixLppr) Is Nothing Then
+            If Medicament.LibellePrixLppr Is Nothing Then
                 Medicament.CodeSempUv = CStr(Med.Fields("fk").Value)
                 FlgLppr = False
                 If Medicament.CodeSempUv IsNot Nothing Then

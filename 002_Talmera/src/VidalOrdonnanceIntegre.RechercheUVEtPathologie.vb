@@ -264,7 +264,7 @@ TestVideAlpha:
 					liste.add(Alpha(i))
 				Else
 					e = liste.Items.Add(Alpha(i))
-					VB6.SetItemData(liste, e, CInt(Cle(i)))
+					VB6.SetItemData(liste, e, Cle(i))
 				End If
 				
 				If FlgNewRecherche Then
