@@ -117,7 +117,7 @@ Partial Module BBasFrmOrdonnance
                 For i = 1 To k
                     t = Extr(m, 0)
                     ' The first character is skipped, the second is the criterion type used by
-                    ' test and the rest is the value. For characters after the first of 2123, type
+                    ' marque_critere_rmo and the rest is the value. For characters after the first of 2123, type
                     ' 2 compares clasthe02 with 123.
                     tp(1, 0) = CInt(Val(Mid$(t, 2, 1)))
                     tp(1, 1) = CInt(Val(Mid$(t, 3)))
@@ -140,7 +140,7 @@ Partial Module BBasFrmOrdonnance
                     tp(1, 0) = CInt(Val(Mid$(t, 2, 1)))
                     tp(1, 1) = CInt(Val(Mid$(t, 3)))
 
-                    ' test writes -1 and the drug position into each matched entry, and the array
+                    ' marque_critere_rmo writes -1 and the drug position into each matched entry, and the array
                     ' is shared despite ByVal, so the first criterion is kept in tp(3) and
                     ' restored before every pair.
                     tp(3, 0) = tp(1, 0)
@@ -206,7 +206,7 @@ Partial Module BBasFrmOrdonnance
     ''' and appends the drug name; the first name opens with a separator line, later ones are joined
     ''' with " &lt;=&gt; ".
     ''' </summary>
-    Sub test(ByRef txt_deb As String, ByRef nb_t_bis As Integer, ByRef pt As Short, ByVal nb_t As Integer, ByVal t(,) As Integer)
+    Sub marque_critere_rmo(ByRef txt_deb As String, ByRef nb_t_bis As Integer, ByRef pt As Short, ByVal nb_t As Integer, ByVal t(,) As Integer)
         Dim i As Integer
         Dim bp As Boolean
         bp = False
@@ -252,7 +252,7 @@ Partial Module BBasFrmOrdonnance
         nb_t_bis = nb_t
         'Recherche du traitement sur tous les meds du traitement
         For i = 1 To OrdonnanceEnCours.NbMedicament
-            test(txt_deb, nb_t_bis, i, nb_t, t)
+            marque_critere_rmo(txt_deb, nb_t_bis, i, nb_t, t)
             If nb_t_bis = 0 Then Exit For
         Next i
         ' Each criterion must have been marked by a drug; an unmarked entry here means the count
