@@ -315,7 +315,7 @@ Partial Module BBasFrmOrdonnance
     Function CalculInteractionEntreMedicament(ByRef Ordonnance As TypeOrdonnance, ByRef iMedicament As Short) As Short
 
         Dim txt As String
-        Dim i_Renamed, jm, j, k, ij, tmp, nb_interaction As Short
+        Dim i, jm, j, k, ij, tmp, nb_interaction As Short
         Dim Rst As DAO.Recordset
         Dim flg_intpremier As Boolean
 
@@ -341,20 +341,20 @@ Partial Module BBasFrmOrdonnance
                                     'Toutes les combinaisons de médicaments
 
                                     k = CShort(Ordonnance.Medicament(j).ClasseInteraction(jm).NumClasse)
-                                    i_Renamed = CShort(Ordonnance.Medicament(iMedicament).ClasseInteraction(ij).NumClasse)
+                                    i = CShort(Ordonnance.Medicament(iMedicament).ClasseInteraction(ij).NumClasse)
 
                                     ' Each class pair is looked up with the smaller number in
                                     ' t10.f0 and the larger in t10.f1.
-                                    If k > i_Renamed Then
+                                    If k > i Then
                                         tmp = k
-                                        k = i_Renamed
-                                        i_Renamed = tmp
+                                        k = i
+                                        i = tmp
                                     End If
                                     txt = "( (  t10"
                                     txt = txt & " left join t45 on t10.f6=t45.f0 )"
                                     txt = txt & " left join t1g on t10.f2=t1g.f0 )"
-                                    If k > i_Renamed Then StopDev("")
-                                    Rst = SQL.SqlSelect(db_med, txt, "t10.f0 = " & CStr(k) & " AND t10.f1 =" & CStr(i_Renamed), "", "", "", "", 0, False)
+                                    If k > i Then StopDev("")
+                                    Rst = SQL.SqlSelect(db_med, txt, "t10.f0 = " & CStr(k) & " AND t10.f1 =" & CStr(i), "", "", "", "", 0, False)
 
                                     If Rst.RecordCount > 1 Then StopDev("")
 
