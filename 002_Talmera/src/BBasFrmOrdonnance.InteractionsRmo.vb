@@ -394,9 +394,9 @@ Partial Module BBasFrmOrdonnance
 
                                         ' Both drugs get the count but only iMedicament receives
                                         ' the text.
-                                        Ordonnance.Medicament(j).Interaction_Renamed(0) = Ordonnance.Medicament(j).Interaction_Renamed(0) + 1
-                                        Ordonnance.Medicament(iMedicament).Interaction_Renamed(0) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(0) + 1
-                                        Ordonnance.Medicament(iMedicament).LibelleInteraction(0) = Ordonnance.Medicament(iMedicament).LibelleInteraction(0) + txt
+                                        Ordonnance.Medicament(j).Interaction_Renamed(IdInteractionEntreMedicament) = Ordonnance.Medicament(j).Interaction_Renamed(IdInteractionEntreMedicament) + 1
+                                        Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdInteractionEntreMedicament) + 1
+                                        Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) + txt
 
                                     End If
                                     Rst.Close()
@@ -409,7 +409,7 @@ Partial Module BBasFrmOrdonnance
                     ' Reached only for drugs that passed the filters, so False here means at least
                     ' one interaction was written; the abstract reference closes that block.
                     If flg_intpremier = False Then
-                        Ordonnance.Medicament(iMedicament).LibelleInteraction(0) = Ordonnance.Medicament(iMedicament).LibelleInteraction(0) & "      Détails dans les Abstracts (" & Ordonnance.Medicament(iMedicament).CodeSpecialiteGlobalPourAbstract & " - " & Ordonnance.Medicament(j).CodeSpecialiteGlobalPourAbstract & " - " & CStr(0) & ")" & vbCrLf & vbCrLf
+                        Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) & "      Détails dans les Abstracts (" & Ordonnance.Medicament(iMedicament).CodeSpecialiteGlobalPourAbstract & " - " & Ordonnance.Medicament(j).CodeSpecialiteGlobalPourAbstract & " - " & CStr(IdInteractionEntreMedicament) & ")" & vbCrLf & vbCrLf
                     End If
                 End If
 

@@ -509,8 +509,8 @@ DeCompTableauProduit_Error:
       nbVigilance = nbVigilance + 1
     End If
 
-    Medicament.Interaction_Renamed(8) = nbVigilance
-    Medicament.LibelleInteraction(8) = libelle
+    Medicament.Interaction_Renamed(IdParticulariteMedicament) = nbVigilance
+    Medicament.LibelleInteraction(IdParticulariteMedicament) = libelle
 
     Return nbVigilance
 
@@ -519,8 +519,8 @@ DeCompTableauProduit_Error:
 
   Sub afficheMedicaments(ByRef Ordonnance As TypeOrdonnance)
     For i As Short = 0 To Ordonnance.NbMedicament - 1
-      Console.WriteLine(Ordonnance.Medicament(i).Interaction_Renamed(0))
-      Console.WriteLine(Ordonnance.Medicament(i).LibelleInteraction(0))
+      Console.WriteLine(Ordonnance.Medicament(i).Interaction_Renamed(IdInteractionEntreMedicament))
+      Console.WriteLine(Ordonnance.Medicament(i).LibelleInteraction(IdInteractionEntreMedicament))
     Next
 
 
@@ -556,7 +556,7 @@ DeCompTableauProduit_Error:
 
       Return 33023
 
-    ElseIf Medicament.Interaction_Renamed(6) Then
+    ElseIf Medicament.Interaction_Renamed(IdInteractionPosologie) Then
       Return 255
 
     Else
@@ -572,19 +572,19 @@ DeCompTableauProduit_Error:
     alerte = False
     ' Slots 5, 6 and 8 are left out here; slot 6 only gives the second colour when no other slot
     ' is set.
-    alerte = alerte Or Medicament.Interaction_Renamed(0)
-    alerte = alerte Or Medicament.Interaction_Renamed(1)
-    alerte = alerte Or Medicament.Interaction_Renamed(2)
-    alerte = alerte Or Medicament.Interaction_Renamed(3)
-    alerte = alerte Or Medicament.Interaction_Renamed(4)
-    alerte = alerte Or Medicament.Interaction_Renamed(7)
-    alerte = alerte Or Medicament.Interaction_Renamed(10)
-    alerte = alerte Or Medicament.Interaction_Renamed(9)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionEntreMedicament)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionInterdit)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionPatho)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionPhysio)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionTerrain)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdRedondanceSubstance)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdInteractionPhysicoChimique)
+    alerte = alerte Or Medicament.Interaction_Renamed(IdParticulariteAllergie)
 
     If alerte Then
       Return 255
 
-    ElseIf Medicament.Interaction_Renamed(6) Then
+    ElseIf Medicament.Interaction_Renamed(IdInteractionPosologie) Then
       Return 33023
 
     Else

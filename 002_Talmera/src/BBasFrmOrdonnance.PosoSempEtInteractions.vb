@@ -349,8 +349,8 @@ Partial Module BBasFrmOrdonnance
         End If
         ' Slot 1 is the "INTERDITS" section of LibelleInteraction. The count replaces what the
         ' slot held, while the text is appended to the existing text.
-        Medicament.Interaction_Renamed(1) = CalculInteractionInterdit
-        Medicament.LibelleInteraction(1) = Medicament.LibelleInteraction(1) & libelle
+        Medicament.Interaction_Renamed(IdInteractionInterdit) = CalculInteractionInterdit
+        Medicament.LibelleInteraction(IdInteractionInterdit) = Medicament.LibelleInteraction(IdInteractionInterdit) & libelle
         
     End Function
     
@@ -444,8 +444,8 @@ Partial Module BBasFrmOrdonnance
         With OrdonnanceTraitement
             ' ReDim without Preserve clears the totals. Indices 0 to 11 give 12 slots, one per
             ' section id handled by LibelleInteraction.
-            ReDim .Interaction_Renamed(11)
-            ReDim .LibelleInteraction(11)
+            ReDim .Interaction_Renamed(IdDerniereInteraction)
+            ReDim .LibelleInteraction(IdDerniereInteraction)
             
             '21/01/2004
             'bloc transposé de fullCalculInteractionOrdo
@@ -472,8 +472,8 @@ Partial Module BBasFrmOrdonnance
             For n = 0 To .NbMedicament - 1
                 ' Cleared on every run, so counts and texts from an earlier calculation do not
                 ' carry over.
-                ReDim .Medicament(n).Interaction_Renamed(11) '14/01/2004
-                ReDim .Medicament(n).LibelleInteraction(11) '14/01/2004
+                ReDim .Medicament(n).Interaction_Renamed(IdDerniereInteraction) '14/01/2004
+                ReDim .Medicament(n).LibelleInteraction(IdDerniereInteraction) '14/01/2004
             Next
             
             For n = 0 To .NbMedicament - 1

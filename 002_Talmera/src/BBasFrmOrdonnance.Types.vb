@@ -445,8 +445,8 @@ Partial Module BBasFrmOrdonnance
 		''' </summary>
 		Sub Initialize()
             ReDim k(20, 20)
-            ReDim Interaction_Renamed(11)
-            ReDim LibelleInteraction(11)
+            ReDim Interaction_Renamed(IdDerniereInteraction)
+            ReDim LibelleInteraction(IdDerniereInteraction)
             ReDim PosologieSemp(0)
             ligneAjoutee = False
         End Sub
@@ -511,7 +511,7 @@ Partial Module BBasFrmOrdonnance
 		''' Nothing by this call.
 		''' </summary>
 		Sub Initialize()
-            ReDim LibelleInteraction(11)
+            ReDim LibelleInteraction(IdDerniereInteraction)
         End Sub
 	End Structure
 	

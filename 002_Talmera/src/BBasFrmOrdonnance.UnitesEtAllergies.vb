@@ -361,9 +361,9 @@ Partial Module BBasFrmOrdonnance
         Next NiveauPat
         ' The footer is added only when at least one match was found.
         If libelle <> "" Then libelle = libelle & "      Détails dans les Abstracts (" & Medicament _
-        .CodeSpecialiteGlobalPourAbstract & " - 0 - " & 9 & ")" & vbCrLf & vbCrLf
-        Medicament.Interaction_Renamed(9) = CalculInteractionAllergie
-        Medicament.LibelleInteraction(9) = libelle
+        .CodeSpecialiteGlobalPourAbstract & " - 0 - " & IdParticulariteAllergie & ")" & vbCrLf & vbCrLf
+        Medicament.Interaction_Renamed(IdParticulariteAllergie) = CalculInteractionAllergie
+        Medicament.LibelleInteraction(IdParticulariteAllergie) = libelle
     End Function
 
     ''' <summary>

@@ -237,11 +237,11 @@ Partial Friend Class VidalOrdonnanceIntegre
 			Next 
 		Next 
 		' The Abstracts reference is added only when at least one interaction was found.
-		If (libelle <> "") Then libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(2) & ")" & vbCrLf & vbCrLf
+		If (libelle <> "") Then libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(IdInteractionPatho) & ")" & vbCrLf & vbCrLf
 
 		' Slot 2 holds the patho result, and the return value is the same count.
-		Medicament.Interaction_Renamed(2) = iresult
-		Medicament.LibelleInteraction(2) = libelle
+		Medicament.Interaction_Renamed(IdInteractionPatho) = iresult
+		Medicament.LibelleInteraction(IdInteractionPatho) = libelle
 		CalculInteractionPatho = iresult
 	End Function
 

@@ -218,9 +218,9 @@ Partial Friend Class VidalOrdonnanceIntegre
         If libelle <> "" Then
             libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - "
             If FlgEnceinte Then
-                libelle = libelle & 13
+                libelle = libelle & IdInteractionPhysioGrossesse
             Else
-                libelle = libelle & 3
+                libelle = libelle & IdInteractionPhysio
             End If
             libelle = libelle & ")" & vbCrLf & vbCrLf
         End If
@@ -430,7 +430,7 @@ Partial Friend Class VidalOrdonnanceIntegre
         ' when no flag is set.
         libelle = "Médicament: " & Medicament.LibelleTraitement & "   ( Date Maj: " & Medicament.DateMaj & " )" & vbCrLf & MiseEnFormeChaine(libelle, 3) & vbCrLf
         ' The abstract reference for posology always ends with 6.
-        libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & 6 & ")" & "   ( Date Maj: " & Medicament.DateMaj & " )" & vbCrLf & vbCrLf
+        libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & IdInteractionPosologie & ")" & "   ( Date Maj: " & Medicament.DateMaj & " )" & vbCrLf & vbCrLf
         Medicament.Interaction_Renamed(vidalEnumInteractionSelectionnee.Posologie_Semp) = CalculInteractionPosologie
         Medicament.LibelleInteraction(vidalEnumInteractionSelectionnee.Posologie_Semp) = libelle
 

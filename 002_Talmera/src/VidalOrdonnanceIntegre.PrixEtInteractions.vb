@@ -156,12 +156,12 @@ Partial Class VidalOrdonnanceIntegre
         ' The abstract reference is added once, and only if at least one interaction was written.
         ' The 10 matches the slot below.
         If libelle <> "" Then
-            libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(10) & ")" & vbCrLf & vbCrLf
+            libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(IdInteractionPhysicoChimique) & ")" & vbCrLf & vbCrLf
         End If
         ' Slot 10 holds the physico-chemical count and text, slot 11 the food ones and slot 7 the
         ' same-substance ones.
-        Medicament.Interaction_Renamed(10) = CalculInteractionPhysicoChimique
-        Medicament.LibelleInteraction(10) = libelle
+        Medicament.Interaction_Renamed(IdInteractionPhysicoChimique) = CalculInteractionPhysicoChimique
+        Medicament.LibelleInteraction(IdInteractionPhysicoChimique) = libelle
     End Function
     Public Function CalculInteractionSubstances(ByRef Ordonnance As BBasFrmOrdonnance.TypeOrdonnance, ByRef iMedicament As Short, ByRef FlgComparaisonSuivantSeulement As Boolean) As Short _
     Implements Vidal_interface.CalculInteractionSubstances
@@ -207,16 +207,16 @@ Partial Class VidalOrdonnanceIntegre
                                     ' sharing two classes count twice. The counts in slot 7 build
                                     ' up across calls and are never reset here.
                                     CalculInteractionSubstances = CalculInteractionSubstances + 1
-                                    Ordonnance.Medicament(iMedicament).Interaction_Renamed(7) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(7) + 1
+                                    Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdRedondanceSubstance) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdRedondanceSubstance) + 1
                                     ' Both drugs' counters go up, but the text is only added to
                                     ' iMedicament.
-                                    Ordonnance.Medicament(i).Interaction_Renamed(7) = Ordonnance.Medicament(i).Interaction_Renamed(7) + 1
+                                    Ordonnance.Medicament(i).Interaction_Renamed(IdRedondanceSubstance) = Ordonnance.Medicament(i).Interaction_Renamed(IdRedondanceSubstance) + 1
                                     Libelle = Ordonnance.Medicament(iMedicament).LibelleTraitement
                                     Libelle = Libelle & " <==> "
                                     Libelle = Libelle & Ordonnance.Medicament(i).LibelleTraitement
                                     Libelle = Libelle & "   ( Substance Active : " & Ordonnance.Medicament(iMedicament).SubstanceActive(iClasseI).LibelleClasse & " )"
                                     Libelle = Libelle & "   ( Date Maj: " & (Ordonnance.Medicament(i).DateMaj) & " )"
-                                    Ordonnance.Medicament(iMedicament).LibelleInteraction(7) = Ordonnance.Medicament(iMedicament).LibelleInteraction(7) & Libelle & vbCrLf
+                                    Ordonnance.Medicament(iMedicament).LibelleInteraction(IdRedondanceSubstance) = Ordonnance.Medicament(iMedicament).LibelleInteraction(IdRedondanceSubstance) & Libelle & vbCrLf
                                 End If
 
                             Next iClasseJ
@@ -278,10 +278,10 @@ Partial Class VidalOrdonnanceIntegre
         Next s
 
         If libelle <> "" Then
-            libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(11) & ")" & vbCrLf & vbCrLf
+            libelle = libelle & "      Détails dans les Abstracts (" & Medicament.CodeSpecialiteGlobalPourAbstract & " - 0 - " & CStr(IdInteractionAlimentaire) & ")" & vbCrLf & vbCrLf
         End If
-        Medicament.Interaction_Renamed(11) = CalculInteractionAlimentaire
-        Medicament.LibelleInteraction(11) = libelle
+        Medicament.Interaction_Renamed(IdInteractionAlimentaire) = CalculInteractionAlimentaire
+        Medicament.LibelleInteraction(IdInteractionAlimentaire) = libelle
     End Function
 
     Public Function getBaseInfosMed(ByRef medicament As BBasFrmOrdonnance.TypeMedicament, ByVal n As Integer, ByVal FlgPassageMedEnVersion8 As Boolean) As Boolean Implements Vidal_interface.getBaseInfosMed
