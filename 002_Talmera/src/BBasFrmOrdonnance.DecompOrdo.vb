@@ -185,17 +185,17 @@ L1:
         ' The parameter hides the module field IdTypeMed. A count of 0 or 1 takes the singular
         ' label.
         Select Case IdTypeMed
-            Case 0S
+            Case IdTypeMedNonDefini
                 LibelleTypeResultat = "TypeMed Non Défini"
-            Case 3S
+            Case IdTypeMedDci
                 LibelleTypeResultat = "D.C."
-            Case 2S
+            Case IdTypeMedSpecialite
                 If nb > 1 Then
                     LibelleTypeResultat = "Produits"
                 Else
                     LibelleTypeResultat = "Produit"
                 End If
-            Case 1S
+            Case IdTypeMedUv
                 If nb > 1 Then
                     LibelleTypeResultat = "Unites de vente"
                 Else

@@ -382,19 +382,19 @@ Partial Module BBasFrmOrdonnance
         ' when no amenorrhoea or breastfeeding weeks are given.
         FlgCalculGrossesse = Val(patient.age) > 15 And Val(patient.age) < 40 And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5)
         Select Case IdInteraction
-            Case 6 '31/01/2008
+            Case IdInteractionPosologie '31/01/2008
                 LibelleInteraction = "   ***   POSOLOGIE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 0
+            Case IdInteractionEntreMedicament
                 LibelleInteraction = "   ***   INTERACTIONS ENTRE MEDICAMENTS   ***" & vbCrLf
                 LibelleInteraction = LibelleInteraction & "Référence des informations : " & _
                     "http://ansm.sante.fr/Dossiers/Interactions-medicamenteuses/Interactions-medicamenteuses" '13/02/2006
-            Case 7 '01/02/2008
+            Case IdRedondanceSubstance '01/02/2008
                 LibelleInteraction = "   ***   REDONDANCE DE SUBSTANCE ACTIVE   ***   ( Référence des informations: Base SEMP-Vidal )"
-            Case 1
+            Case IdInteractionInterdit
                 LibelleInteraction = "   ***   INTERDITS   ***"
-            Case 2
+            Case IdInteractionPatho
                 LibelleInteraction = "   ***   INTERACTIONS AVEC LES PATHOLOGIES DU PATIENT   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 3
+            Case IdInteractionPhysio
                 LibelleInteraction = "   ***   INTERACTIONS AVEC LES VALEURS PHYSIOLOGIQUES OU BIOLOGIQUES DU PATIENT   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
                 LibelleInteraction = LibelleInteraction & "   "
                 LibelleInteraction = LibelleInteraction & "Sexe = " & LibelleSexe(patient.sexe)
@@ -412,13 +412,13 @@ Partial Module BBasFrmOrdonnance
                     LibelleInteraction = LibelleInteraction & "   -   Femme en age d'allaiter"
                 End If
                 If patient.ClairanceCreatinine > 0 Then LibelleInteraction = LibelleInteraction & "   -   Clairance de la Créatinine =  = " & patient.ClairanceCreatinine & " ml/min"
-            Case 9
+            Case IdParticulariteAllergie
                 LibelleInteraction = "   ***   ALLERGIE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 8
+            Case IdParticulariteMedicament
                 LibelleInteraction = "   ***   PARTICULARITE MEDICAMENT   ***   ( Référence des informations: Base SEMP-Vidal )"
-            Case 10
+            Case IdInteractionPhysicoChimique
                 LibelleInteraction = "   ***   INTERACTIONS PHYSICO-CHIMIQUE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 11
+            Case IdInteractionAlimentaire
                 LibelleInteraction = "   ***   INTERACTIONS ALIMENTAIRE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
             ' Ids 4, 5 and any id above 11 get an empty header.
             Case Else

@@ -325,7 +325,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 
         Demande = SQL.SelChampAvecNum(bascommun.db_med, "t54", "f0", NumSubstance, False, False)
 
-        If idTypeMedLoc = 3 Then
+        If idTypeMedLoc = IdTypeMedDci Then
             'DCI
             rs = rRechercheMedicamentParSubstance(Demande, 1)
 
@@ -336,7 +336,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 rs.MoveNext()
             Next
 
-        ElseIf idTypeMedLoc = 2 Then
+        ElseIf idTypeMedLoc = IdTypeMedSpecialite Then
             'UV
             rs = rRechercheMedicamentParSubstance(Demande, 0)
             nbenr = nbenr + rs.RecordCount
@@ -354,7 +354,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 rs.MoveNext()
             Next
 
-        ElseIf idTypeMedLoc = 1 Or idTypeMedLoc = 4 Then
+        ElseIf idTypeMedLoc = IdTypeMedUv Or idTypeMedLoc = IdTypeMedLPP Then
             'Attention Type 4, V3 à gérer à part
 
             'UV + prd
@@ -430,7 +430,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 
         'liste des médicaments ou UV correspondants à la substance
         nbenr = 0
-        If idTypeMedLoc = 3 Then
+        If idTypeMedLoc = IdTypeMedDci Then
             'DCI
             'PARAMETRE 1 POUR LE TYPE "DCI"
             rs = rRechercheMedicamentParIntentionTherapeutique(NumIntentionTherapeutique, 1)
@@ -445,7 +445,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 End If
                 rs.MoveNext()
             Next
-        ElseIf idTypeMedLoc = 2 Then
+        ElseIf idTypeMedLoc = IdTypeMedSpecialite Then
             'UV uniquement - reattribution NumSubstance
             'PARAMETRE 0 POUR LE TYPE "UV UNIQUEMENT"
             rs = rRechercheMedicamentParIntentionTherapeutique(NumIntentionTherapeutique, 0)
@@ -469,7 +469,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 End If
                 rs.MoveNext()
             Next
-        ElseIf idTypeMedLoc = 1 Or idTypeMedLoc = 4 Then
+        ElseIf idTypeMedLoc = IdTypeMedUv Or idTypeMedLoc = IdTypeMedLPP Then
             'les UV puis les produits
             rs = rRechercheUVParIntentionTherapeutique(NumIntentionTherapeutique, FlgTriPrix)
             NumDernierProduitInsere = 0

@@ -408,7 +408,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                     Medicament.CodeRef13 = videsinull(Med.Fields("f4")) ' le 031112   "" si vide
                     LibInfosLppr = getInfosLPP(Medicament.CodeRegroupement, Medicament.prix, Medicament.PrixBase, ChaineLibExtraite)
                     ' This test uses IdTypeMed, not the IdType parameter.
-                    If IdTypeMed = 4 Then
+                    If IdTypeMed = IdTypeMedLPP Then
                         Medicament.LibelleMed = LibInfosLppr ' 22/10/2012
                         Medicament.LibellePublicMed = LibInfosLppr ' 22/10/2012
                     End If

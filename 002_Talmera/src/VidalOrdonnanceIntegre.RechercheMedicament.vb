@@ -21,14 +21,14 @@ Partial Class VidalOrdonnanceIntegre
 		liste.Items.Clear()
 		iCpt = 0
 
-		If idTypeMedLoc = 3 Then
+		If idTypeMedLoc = IdTypeMedDci Then
 			rec = rRechercheMedicamentParClasse(classe, 1)
 			iCpt = iCpt + rec.RecordCount
 			For H = 0 To rec.RecordCount - 1
 				liste.Items.Add(New VB6.ListBoxItem(rec.Fields("f2").Value + " ( " + rec.Fields("fa").Value + " )   ( DCI )", CInt(rec.Fields("num").Value)))
 				rec.MoveNext()
 			Next H
-		ElseIf idTypeMedLoc = 2 Then
+		ElseIf idTypeMedLoc = IdTypeMedSpecialite Then
 			rec = rRechercheMedicamentParClasse(classe, 0)
 			iCpt = iCpt + rec.RecordCount
 			For H = 0 To rec.RecordCount - 1
@@ -44,7 +44,7 @@ Partial Class VidalOrdonnanceIntegre
 				liste.Items.Add(New VB6.ListBoxItem(szInfo & (" ( " + rec.Fields("fa").Value + " )"), CInt(rec.Fields("num").Value)))
 				rec.MoveNext()
 			Next H
-		ElseIf idTypeMedLoc = 1 Or idTypeMedLoc = 4 Then
+		ElseIf idTypeMedLoc = IdTypeMedUv Or idTypeMedLoc = IdTypeMedLPP Then
 			rec = rRechercheUVParClasse(classe, triParPrixUCD)
 			iCpt = iCpt + rec.RecordCount
 			For H = 0 To rec.RecordCount - 1
