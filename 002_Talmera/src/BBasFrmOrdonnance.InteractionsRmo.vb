@@ -33,10 +33,10 @@ Partial Module BBasFrmOrdonnance
 
         dejatrouve = CShort(-1)
 
-        If rs.Fields("sexe").Value = 1 And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5) Then
+        If rs.Fields("sexe").Value = 1 And (patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement) Then
             dejatrouve = 0
         End If
-        If rs.Fields("sexe").Value = 2 And (patient.sexe = 1 Or patient.sexe = 4) Then
+        If rs.Fields("sexe").Value = 2 And (patient.sexe = sexe_Masculin Or patient.sexe = SexeMasculin_Avec_Enfant) Then
             dejatrouve = 0
         End If
 

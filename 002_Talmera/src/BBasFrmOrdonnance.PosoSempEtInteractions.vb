@@ -380,7 +380,7 @@ Partial Module BBasFrmOrdonnance
         
         ' Set only for ages strictly between 15 and 40 with sexe code 2, 3 or 5. It is shown only
         ' when no amenorrhoea or breastfeeding weeks are given.
-        FlgCalculGrossesse = Val(patient.age) > 15 And Val(patient.age) < 40 And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5)
+        FlgCalculGrossesse = Val(patient.age) > 15 And Val(patient.age) < 40 And (patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement)
         Select Case IdInteraction
             Case IdInteractionPosologie '31/01/2008
                 LibelleInteraction = "   ***   POSOLOGIE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"

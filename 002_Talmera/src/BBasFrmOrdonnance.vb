@@ -478,12 +478,12 @@ Partial Module BBasFrmOrdonnance
 
                 ' Sex codes 2, 3 and 5 fail a "M" descriptor, and codes 1 and 4 fail a "F"
                 ' descriptor. Any other code, including 0, fails with no message added.
-                If patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5 Then
+                If patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement Then
                     If EppSemp.TypeDescripteur = "M" Then
                         EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & " SEXE NON CONFORME "
                         EppSemp.FlgValideCritere = False
                     End If
-                ElseIf patient.sexe = 1 Or patient.sexe = 4 Then
+                ElseIf patient.sexe = sexe_Masculin Or patient.sexe = SexeMasculin_Avec_Enfant Then
                     If EppSemp.TypeDescripteur = "F" Then
                         EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & " SEXE NON CONFORME "
                         EppSemp.FlgValideCritere = False
@@ -502,14 +502,14 @@ Partial Module BBasFrmOrdonnance
         ' a priori on impose aussi sexe sur les autres cas
         If EppSemp.TypeDescripteur = "M" And EppSemp.Type <> 6 Then
             EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & "Sexe = Masculin   -   "
-            If patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5 Then
+            If patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement Then
                 EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & " SEXE NON CONFORME "
                 EppSemp.FlgValideCritere = False
             End If
         End If
         If EppSemp.TypeDescripteur = "F" And EppSemp.Type <> 6 Then
             EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & "Sexe = Féminin   -   "
-            If patient.sexe = 1 Or patient.sexe = 4 Then
+            If patient.sexe = sexe_Masculin Or patient.sexe = SexeMasculin_Avec_Enfant Then
                 EppSemp.LibelleEppSemp = EppSemp.LibelleEppSemp & " SEXE NON CONFORME "
                 EppSemp.FlgValideCritere = False
             End If
