@@ -391,7 +391,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 
             ' This runs only while the LPP label is still Nothing. The pricing branch sets it to
             ' "" before anything else.
-            If CStr(Medicament.LibellePrixLppr) Is Nothing Then
+            If Medicament.LibellePrixLppr Is Nothing Then
                 Medicament.CodeSempUv = CStr(Med.Fields("fk").Value)
                 FlgLppr = False
                 If Medicament.CodeSempUv IsNot Nothing Then
@@ -408,7 +408,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                     Medicament.CodeRef13 = videsinull(Med.Fields("f4")) ' le 031112   "" si vide
                     LibInfosLppr = getInfosLPP(Medicament.CodeRegroupement, Medicament.prix, Medicament.PrixBase, ChaineLibExtraite)
                     ' This test uses IdTypeMed, not the IdType parameter.
-                    If IdTypeMed = 4 Then
+                    If IdTypeMed = IdTypeMedLPP Then
                         Medicament.LibelleMed = LibInfosLppr ' 22/10/2012
                         Medicament.LibellePublicMed = LibInfosLppr ' 22/10/2012
                     End If

@@ -33,10 +33,10 @@ Partial Module BBasFrmOrdonnance
 
         dejatrouve = CShort(-1)
 
-        If rs.Fields("sexe").Value = 1 And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5) Then
+        If rs.Fields("sexe").Value = 1 And (patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement) Then
             dejatrouve = 0
         End If
-        If rs.Fields("sexe").Value = 2 And (patient.sexe = 1 Or patient.sexe = 4) Then
+        If rs.Fields("sexe").Value = 2 And (patient.sexe = sexe_Masculin Or patient.sexe = SexeMasculin_Avec_Enfant) Then
             dejatrouve = 0
         End If
 
@@ -117,7 +117,7 @@ Partial Module BBasFrmOrdonnance
                 For i = 1 To k
                     t = Extr(m, 0)
                     ' The first character is skipped, the second is the criterion type used by
-                    ' test and the rest is the value. For characters after the first of 2123, type
+                    ' marque_critere_rmo and the rest is the value. For characters after the first of 2123, type
                     ' 2 compares clasthe02 with 123.
                     tp(1, 0) = CInt(Val(Mid$(t, 2, 1)))
                     tp(1, 1) = CInt(Val(Mid$(t, 3)))
@@ -140,7 +140,7 @@ Partial Module BBasFrmOrdonnance
                     tp(1, 0) = CInt(Val(Mid$(t, 2, 1)))
                     tp(1, 1) = CInt(Val(Mid$(t, 3)))
 
-                    ' test writes -1 and the drug position into each matched entry, and the array
+                    ' marque_critere_rmo writes -1 and the drug position into each matched entry, and the array
                     ' is shared despite ByVal, so the first criterion is kept in tp(3) and
                     ' restored before every pair.
                     tp(3, 0) = tp(1, 0)
@@ -206,7 +206,7 @@ Partial Module BBasFrmOrdonnance
     ''' and appends the drug name; the first name opens with a separator line, later ones are joined
     ''' with " &lt;=&gt; ".
     ''' </summary>
-    Sub test(ByRef txt_deb As String, ByRef nb_t_bis As Integer, ByRef pt As Short, ByVal nb_t As Integer, ByVal t(,) As Integer)
+    Sub marque_critere_rmo(ByRef txt_deb As String, ByRef nb_t_bis As Integer, ByRef pt As Short, ByVal nb_t As Integer, ByVal t(,) As Integer)
         Dim i As Integer
         Dim bp As Boolean
         bp = False
@@ -252,7 +252,7 @@ Partial Module BBasFrmOrdonnance
         nb_t_bis = nb_t
         'Recherche du traitement sur tous les meds du traitement
         For i = 1 To OrdonnanceEnCours.NbMedicament
-            test(txt_deb, nb_t_bis, i, nb_t, t)
+            marque_critere_rmo(txt_deb, nb_t_bis, i, nb_t, t)
             If nb_t_bis = 0 Then Exit For
         Next i
         ' Each criterion must have been marked by a drug; an unmarked entry here means the count
@@ -315,7 +315,7 @@ Partial Module BBasFrmOrdonnance
     Function CalculInteractionEntreMedicament(ByRef Ordonnance As TypeOrdonnance, ByRef iMedicament As Short) As Short
 
         Dim txt As String
-        Dim i_Renamed, jm, j, k, ij, tmp, nb_interaction As Short
+        Dim i, jm, j, k, ij, tmp, nb_interaction As Short
         Dim Rst As DAO.Recordset
         Dim flg_intpremier As Boolean
 
@@ -341,20 +341,20 @@ Partial Module BBasFrmOrdonnance
                                     'Toutes les combinaisons de médicaments
 
                                     k = CShort(Ordonnance.Medicament(j).ClasseInteraction(jm).NumClasse)
-                                    i_Renamed = CShort(Ordonnance.Medicament(iMedicament).ClasseInteraction(ij).NumClasse)
+                                    i = CShort(Ordonnance.Medicament(iMedicament).ClasseInteraction(ij).NumClasse)
 
                                     ' Each class pair is looked up with the smaller number in
                                     ' t10.f0 and the larger in t10.f1.
-                                    If k > i_Renamed Then
+                                    If k > i Then
                                         tmp = k
-                                        k = i_Renamed
-                                        i_Renamed = tmp
+                                        k = i
+                                        i = tmp
                                     End If
                                     txt = "( (  t10"
                                     txt = txt & " left join t45 on t10.f6=t45.f0 )"
                                     txt = txt & " left join t1g on t10.f2=t1g.f0 )"
-                                    If k > i_Renamed Then StopDev("")
-                                    Rst = SQL.SqlSelect(db_med, txt, "t10.f0 = " & CStr(k) & " AND t10.f1 =" & CStr(i_Renamed), "", "", "", "", 0, False)
+                                    If k > i Then StopDev("")
+                                    Rst = SQL.SqlSelect(db_med, txt, "t10.f0 = " & CStr(k) & " AND t10.f1 =" & CStr(i), "", "", "", "", 0, False)
 
                                     If Rst.RecordCount > 1 Then StopDev("")
 
@@ -394,9 +394,9 @@ Partial Module BBasFrmOrdonnance
 
                                         ' Both drugs get the count but only iMedicament receives
                                         ' the text.
-                                        Ordonnance.Medicament(j).Interaction_Renamed(0) = Ordonnance.Medicament(j).Interaction_Renamed(0) + 1
-                                        Ordonnance.Medicament(iMedicament).Interaction_Renamed(0) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(0) + 1
-                                        Ordonnance.Medicament(iMedicament).LibelleInteraction(0) = Ordonnance.Medicament(iMedicament).LibelleInteraction(0) + txt
+                                        Ordonnance.Medicament(j).Interaction_Renamed(IdInteractionEntreMedicament) = Ordonnance.Medicament(j).Interaction_Renamed(IdInteractionEntreMedicament) + 1
+                                        Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).Interaction_Renamed(IdInteractionEntreMedicament) + 1
+                                        Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) + txt
 
                                     End If
                                     Rst.Close()
@@ -409,7 +409,7 @@ Partial Module BBasFrmOrdonnance
                     ' Reached only for drugs that passed the filters, so False here means at least
                     ' one interaction was written; the abstract reference closes that block.
                     If flg_intpremier = False Then
-                        Ordonnance.Medicament(iMedicament).LibelleInteraction(0) = Ordonnance.Medicament(iMedicament).LibelleInteraction(0) & "      Détails dans les Abstracts (" & Ordonnance.Medicament(iMedicament).CodeSpecialiteGlobalPourAbstract & " - " & Ordonnance.Medicament(j).CodeSpecialiteGlobalPourAbstract & " - " & CStr(0) & ")" & vbCrLf & vbCrLf
+                        Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) = Ordonnance.Medicament(iMedicament).LibelleInteraction(IdInteractionEntreMedicament) & "      Détails dans les Abstracts (" & Ordonnance.Medicament(iMedicament).CodeSpecialiteGlobalPourAbstract & " - " & Ordonnance.Medicament(j).CodeSpecialiteGlobalPourAbstract & " - " & CStr(IdInteractionEntreMedicament) & ")" & vbCrLf & vbCrLf
                     End If
                 End If
 

@@ -349,8 +349,8 @@ Partial Module BBasFrmOrdonnance
         End If
         ' Slot 1 is the "INTERDITS" section of LibelleInteraction. The count replaces what the
         ' slot held, while the text is appended to the existing text.
-        Medicament.Interaction_Renamed(1) = CalculInteractionInterdit
-        Medicament.LibelleInteraction(1) = Medicament.LibelleInteraction(1) & libelle
+        Medicament.Interaction_Renamed(IdInteractionInterdit) = CalculInteractionInterdit
+        Medicament.LibelleInteraction(IdInteractionInterdit) = Medicament.LibelleInteraction(IdInteractionInterdit) & libelle
         
     End Function
     
@@ -380,21 +380,21 @@ Partial Module BBasFrmOrdonnance
         
         ' Set only for ages strictly between 15 and 40 with sexe code 2, 3 or 5. It is shown only
         ' when no amenorrhoea or breastfeeding weeks are given.
-        FlgCalculGrossesse = Val(patient.age) > 15 And Val(patient.age) < 40 And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5)
+        FlgCalculGrossesse = Val(patient.age) > 15 And Val(patient.age) < 40 And (patient.sexe = sexe_Feminin Or patient.sexe = SexeAvecGrossesse Or patient.sexe = SexeAvecGrossesseOuAllaitement)
         Select Case IdInteraction
-            Case 6 '31/01/2008
+            Case IdInteractionPosologie '31/01/2008
                 LibelleInteraction = "   ***   POSOLOGIE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 0
+            Case IdInteractionEntreMedicament
                 LibelleInteraction = "   ***   INTERACTIONS ENTRE MEDICAMENTS   ***" & vbCrLf
                 LibelleInteraction = LibelleInteraction & "Référence des informations : " & _
                     "http://ansm.sante.fr/Dossiers/Interactions-medicamenteuses/Interactions-medicamenteuses" '13/02/2006
-            Case 7 '01/02/2008
+            Case IdRedondanceSubstance '01/02/2008
                 LibelleInteraction = "   ***   REDONDANCE DE SUBSTANCE ACTIVE   ***   ( Référence des informations: Base SEMP-Vidal )"
-            Case 1
+            Case IdInteractionInterdit
                 LibelleInteraction = "   ***   INTERDITS   ***"
-            Case 2
+            Case IdInteractionPatho
                 LibelleInteraction = "   ***   INTERACTIONS AVEC LES PATHOLOGIES DU PATIENT   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 3
+            Case IdInteractionPhysio
                 LibelleInteraction = "   ***   INTERACTIONS AVEC LES VALEURS PHYSIOLOGIQUES OU BIOLOGIQUES DU PATIENT   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
                 LibelleInteraction = LibelleInteraction & "   "
                 LibelleInteraction = LibelleInteraction & "Sexe = " & LibelleSexe(patient.sexe)
@@ -412,13 +412,13 @@ Partial Module BBasFrmOrdonnance
                     LibelleInteraction = LibelleInteraction & "   -   Femme en age d'allaiter"
                 End If
                 If patient.ClairanceCreatinine > 0 Then LibelleInteraction = LibelleInteraction & "   -   Clairance de la Créatinine =  = " & patient.ClairanceCreatinine & " ml/min"
-            Case 9
+            Case IdParticulariteAllergie
                 LibelleInteraction = "   ***   ALLERGIE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 8
+            Case IdParticulariteMedicament
                 LibelleInteraction = "   ***   PARTICULARITE MEDICAMENT   ***   ( Référence des informations: Base SEMP-Vidal )"
-            Case 10
+            Case IdInteractionPhysicoChimique
                 LibelleInteraction = "   ***   INTERACTIONS PHYSICO-CHIMIQUE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
-            Case 11
+            Case IdInteractionAlimentaire
                 LibelleInteraction = "   ***   INTERACTIONS ALIMENTAIRE   ***   ( Référence des Informations: Résumé de Caractéristique Produit: Base SEMP-Vidal )"
             ' Ids 4, 5 and any id above 11 get an empty header.
             Case Else
@@ -444,8 +444,8 @@ Partial Module BBasFrmOrdonnance
         With OrdonnanceTraitement
             ' ReDim without Preserve clears the totals. Indices 0 to 11 give 12 slots, one per
             ' section id handled by LibelleInteraction.
-            ReDim .Interaction_Renamed(11)
-            ReDim .LibelleInteraction(11)
+            ReDim .Interaction_Renamed(IdDerniereInteraction)
+            ReDim .LibelleInteraction(IdDerniereInteraction)
             
             '21/01/2004
             'bloc transposé de fullCalculInteractionOrdo
@@ -472,8 +472,8 @@ Partial Module BBasFrmOrdonnance
             For n = 0 To .NbMedicament - 1
                 ' Cleared on every run, so counts and texts from an earlier calculation do not
                 ' carry over.
-                ReDim .Medicament(n).Interaction_Renamed(11) '14/01/2004
-                ReDim .Medicament(n).LibelleInteraction(11) '14/01/2004
+                ReDim .Medicament(n).Interaction_Renamed(IdDerniereInteraction) '14/01/2004
+                ReDim .Medicament(n).LibelleInteraction(IdDerniereInteraction) '14/01/2004
             Next
             
             For n = 0 To .NbMedicament - 1
