@@ -35,7 +35,7 @@ Partial Friend Class frmbio
 
         ' 33 slots per page, so the page is id / 33 truncated. For example, id 40 gives page 1.
         ' nb_page_util only grows here.
-        Dim index_page As Short = CShort(Int(id / 33))
+        Dim index_page As Short = CShort(Int(id / nb_var_page))
         If nb_page_util < index_page Then nb_page_util = index_page
 
     End Sub
@@ -94,7 +94,7 @@ Partial Friend Class frmbio
                     ' 10, chars 11-12 and char 13 on.
                     long_variable = CShort(Val(Mid(r, 1, 2)))
                     ' Same 33-slot paging as maj_var. For example, slot 70 gives page 2.
-                    max_page = CShort(Int(long_variable / 33))
+                    max_page = CShort(Int(long_variable / nb_var_page))
                     If nb_page_util < max_page Then nb_page_util = max_page
 
                     taille_mini = 0
@@ -303,7 +303,7 @@ Partial Friend Class frmbio
 
         ' Only screen positions 0-32 have controls. calcul_index maps the position to its ts
         ' entry, and an entry past the end of ts is not drawn.
-        If index < 33 Then
+        If index < nb_var_page Then
             id = calcul_index(index)
             If id >= ts.Count Then Exit Sub
             Teleservices.CommunBiologie.maj_masque_champ_interne(libelle(index), saisie(index), unite(index), ts.Item(id))

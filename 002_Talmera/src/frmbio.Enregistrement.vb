@@ -148,7 +148,7 @@ Partial Friend Class frmbio
                     bio.Fields("composition").Value = comp("composition")
                 Else
                     bio.Fields("composition").Value = ""
-                    Teleservices.CommunBiologie.sauvegardeBiologie(db_pat, ts, 99, n_data)
+                    Teleservices.CommunBiologie.sauvegardeBiologie(db_pat, ts, nb_var_total, n_data)
                 End If
                 tmp.Close()
             End If
@@ -322,7 +322,7 @@ Partial Friend Class frmbio
         ' If nothing matches, the list is left empty.
         If bio_var.NoMatch Then Exit Sub
 
-        Do While Not (c.Items.Count = CShort(20) And s <> "*" Or bio_var.EOF)
+        Do While Not (c.Items.Count = longcombo_bio And s <> "*" Or bio_var.EOF)
             'Si pas annule
             If bio_var.Fields!annule.Value = False Then
                 Dim nb_result As Integer

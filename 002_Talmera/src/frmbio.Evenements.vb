@@ -311,7 +311,7 @@ Partial Friend Class frmbio
                 j = 0
                 ' One flag per slot (99 in all). Bit j is set when the j-th filled variable has
                 ' more than one unit entry. Bit 0 is never set.
-                Dim ba As New System.Collections.BitArray(99)
+                Dim ba As New System.Collections.BitArray(nb_var_total)
                 Dim bt() As Byte
                 Dim nb_comp, noct As Integer
                 Dim ch1 As String
@@ -336,7 +336,7 @@ Partial Friend Class frmbio
                 nb_comp = Math.Ceiling(j * 1.0 / 8)
                 ' ReDim bt(13) gives 14 bytes, enough for the 13 bytes that 99 bits need in
                 ' CopyTo.
-                ReDim bt(Math.Ceiling(99 / 8))
+                ReDim bt(Math.Ceiling(nb_var_total / 8))
 
                 ba.CopyTo(bt, 0)
                 ReDim Preserve bt(nb_comp - 1)

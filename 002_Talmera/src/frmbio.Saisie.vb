@@ -133,7 +133,7 @@ Partial Friend Class frmbio
 	Private Function calcul_index(ByRef i As Short) As Short
         ' Each page holds 33 fields, so the list index is field + page × 33. For example, field 5
         ' on page 2 gives 71.
-        calcul_index = i + (num_page * 33S)
+        calcul_index = i + (num_page * nb_var_page)
 	End Function
 	
 	
