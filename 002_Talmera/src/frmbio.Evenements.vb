@@ -409,8 +409,8 @@ Partial Friend Class frmbio
         If protection.Checked Then
             message_bio()
         Else
-            ' 74 is Keys.J. It fills in today's date.
-            If KeyCode = 74 Then
+            ' J fills in today's date.
+            If KeyCode = System.Windows.Forms.Keys.J Then
                 date_preleve.Text = date_jour
             End If
             maj_bouton()

@@ -153,12 +153,12 @@ Partial Friend Class frmbio
         idx = calcul_index(Index)
 		
 		Select Case KeyCode
-            ' KeyCode 112 to 119 map to colour codes 0 to 7. For example, 114 gives "2".
-            Case 112, 113, 114, 115, 116, 117, 118, 119 ' touche F1 à F8 : saisie d'une donnee couleur
-                ts(idx).couleur = VB6.Format(KeyCode - 112, "0")
+            ' F1 to F8 map to colour codes 0 to 7. For example, F3 gives "2".
+            Case System.Windows.Forms.Keys.F1 To System.Windows.Forms.Keys.F8 ' touche F1 à F8 : saisie d'une donnee couleur
+                ts(idx).couleur = VB6.Format(KeyCode - System.Windows.Forms.Keys.F1, "0")
                 saisie(Index).ForeColor = System.Drawing.ColorTranslator.FromOle(Teleservices.CommunBiologie.color8(CInt(Val(ts(idx).couleur))))
                 KeyCode = 0
-			Case &H28 ' fleche bas
+			Case System.Windows.Forms.Keys.Down ' fleche bas
 				idxc = ts(idx).iIndex + 1
 				' The arrow keys only move through the choices of numForme 4 lists. iIndex stays
 				' between 1 and nbitem, and each choice takes the colour held in its first
@@ -168,24 +168,24 @@ Partial Friend Class frmbio
 					ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
-            Case &H26 ' fleche haut
+            Case System.Windows.Forms.Keys.Up ' fleche haut
                 idxc = ts(idx).iIndex - 1
                 If idxc >= 1 And ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).numForme = 4 Then
                     ts(idx).iIndex = idxc
                     ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
-            Case 46 ' suppr
+            Case System.Windows.Forms.Keys.Delete ' suppr
                 ' Delete clears the value, the colour and the list position together.
                 ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).valeurVariable = ""
                 ts(idx).couleur = "0" 'couleur blanche
                 ts(idx).iIndex = 0
                 KeyCode = 0
-			Case 13 ' entrée
+			Case System.Windows.Forms.Keys.Return ' entrée
 				' Enter moves to the next field, the same as Tab.
 				System.Windows.Forms.SendKeys.Send("{tab}")
 				KeyCode = 0
-			Case 8 ' retour arrière
+			Case System.Windows.Forms.Keys.Back ' retour arrière
 				' Backspace clears the stored value only when a list choice is set. Otherwise the
 				' key reaches the box as normal.
 				If ts(idx).iIndex > 0 Then
