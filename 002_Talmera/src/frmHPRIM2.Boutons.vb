@@ -3,7 +3,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Friend Class frmHPRIM2
 	Inherits System.Windows.Forms.Form
 
-	Private Sub codeCommun()
+	Private Sub initMessagesEnvoi()
 
 		leNbMessDansEnvoi = liste_nb_mess(resulSelect)
 		tousMessTraites = ""
@@ -24,9 +24,9 @@ Partial Friend Class frmHPRIM2
 
 	End Sub
 
-	Private Sub codeCommun2()
+	Private Sub rechercheDebutCodage()
 
-		' Uses compteurGlobal and leNbMessDansEnvoi set by codeCommun, which must run first.
+		' Uses compteurGlobal and leNbMessDansEnvoi set by initMessagesEnvoi, which must run first.
 		For compteurDC = 1 To leNbMessDansEnvoi * 2
 			If liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC) = liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal) Then Exit For
 		Next compteurDC
