@@ -326,8 +326,8 @@ err_rtn:
                 ' Each source table uses its own num_classe (12, 13, 16, 14) so its entries don't
                 ' collide with another table's in cache_base.
                 i = 12
-                transfert_1(rs_med, rs_loc, i)
-                transfert_2(rs_med, rs_loc, i)
+                transfert_cache_vers_source(rs_med, rs_loc, i)
+                transfert_source_vers_cache(rs_med, rs_loc, i)
                 rs_med = dm_med.OpenRecordset("version", DAO.RecordsetTypeEnum.dbOpenTable)
                 index_enr(rs_med, "num")
                 ' The stamp goes on the last record in "num" order.
@@ -342,20 +342,20 @@ err_rtn:
                 dm_com = BaseUtil.zzzWork.OpenDatabase(nom_base_com)
                 rs_com = dm_com.OpenRecordset("bio_base", DAO.RecordsetTypeEnum.dbOpenTable)
                 i = 13
-                transfert_1(rs_com, rs_loc, i)
-                transfert_2(rs_com, rs_loc, i)
+                transfert_cache_vers_source(rs_com, rs_loc, i)
+                transfert_source_vers_cache(rs_com, rs_loc, i)
                 '--------image_base ------------
                 dm_com = BaseUtil.zzzWork.OpenDatabase(nom_base_com)
                 rs_com = dm_com.OpenRecordset("image_base", DAO.RecordsetTypeEnum.dbOpenTable)
                 i = 16
-                transfert_1(rs_com, rs_loc, i)
-                transfert_2(rs_com, rs_loc, i)
+                transfert_cache_vers_source(rs_com, rs_loc, i)
+                transfert_source_vers_cache(rs_com, rs_loc, i)
                 '------- para_base ----------
                 dm_com = BaseUtil.zzzWork.OpenDatabase(nom_base_com)
                 rs_com = dm_com.OpenRecordset("para_base", DAO.RecordsetTypeEnum.dbOpenTable)
                 i = 14
-                transfert_1(rs_com, rs_loc, i)
-                transfert_2(rs_com, rs_loc, i)
+                transfert_cache_vers_source(rs_com, rs_loc, i)
+                transfert_source_vers_cache(rs_com, rs_loc, i)
                 rs_loc = dm_loc.OpenRecordset("version", DAO.RecordsetTypeEnum.dbOpenTable)
                 index_enr(rs_loc, "num")
                 rs_loc.MoveLast()
@@ -378,7 +378,7 @@ err_rtn:
     ''' whose flag already matches are left alone. Afterwards the cache holds exactly the rows
     ''' flagged False.
     ''' </summary>
-    Public Sub transfert_2(ByRef tb1 As DAO.Recordset, ByRef tb2 As DAO.Recordset, ByVal num_classe As Integer)
+    Public Sub transfert_source_vers_cache(ByRef tb1 As DAO.Recordset, ByRef tb2 As DAO.Recordset, ByVal num_classe As Integer)
         '----------------
         index_enr(tb1, "num")
         index_enr(tb2, "num_classe-num")
@@ -403,10 +403,10 @@ err_rtn:
     End Sub
     ''' <summary>
     ''' Clears the s_cache flag on every source row that already has an entry for num_classe in the
-    ''' cache table. It must run before transfert_2, which would otherwise delete those cached
+    ''' cache table. It must run before transfert_source_vers_cache, which would otherwise delete those cached
     ''' entries whose source flag is still True.
     ''' </summary>
-    Public Sub transfert_1(ByRef tb1 As DAO.Recordset, ByRef tb2 As DAO.Recordset, ByVal num_classe As Integer)
+    Public Sub transfert_cache_vers_source(ByRef tb1 As DAO.Recordset, ByRef tb2 As DAO.Recordset, ByVal num_classe As Integer)
         '----------------
         index_enr(tb1, "num")
         index_enr(tb2, "num_classe-num")
