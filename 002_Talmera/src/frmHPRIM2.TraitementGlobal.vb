@@ -260,7 +260,7 @@ vbErrorHandler:
         If e.Index = sender.SelectedIndex Then
             e.Graphics.DrawString(sender.Items(e.Index).ToString(), e.Font, Brushes.White, e.Bounds, StringFormat.GenericDefault)
         Else
-            e.Graphics.DrawString(sender.Items(e.Index).ToString(), Me.ftLoc, CType(Me.brLoc, Brush), e.Bounds, StringFormat.GenericDefault)
+            e.Graphics.DrawString(sender.Items(e.Index).ToString(), Me.ftLoc, Me.brLoc, e.Bounds, StringFormat.GenericDefault)
         End If
         e.DrawFocusRectangle()
     End Sub
