@@ -270,7 +270,7 @@ lblerr:
         _SSResulSelect_6.Top = _SSResulSelect_0.Top + ListViewResult.Top + ListViewResult.Height - (_SSResulSelect_0.Top * 2 * 6 / 15)
 
         ' couleur de la fenêtre
-        Me.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
+        Me.BackColor = System.Drawing.ColorTranslator.FromOle(jaune_fond)
 
         ' replacement du label message
         SSPb.Left = lmessage.Left

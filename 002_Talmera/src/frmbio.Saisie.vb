@@ -234,7 +234,7 @@ Partial Friend Class frmbio
 					If (KeyAscii < Asc("0") Or KeyAscii > Asc("9")) And KeyAscii <> 47 And KeyAscii <> 8 Then KeyAscii = 0
 			End Select
 			' Any typed character is dropped while the background has this colour.
-			If System.Drawing.ColorTranslator.ToOle(saisie(Index).BackColor) = &HC0C0C0 Then KeyAscii = 0
+			If System.Drawing.ColorTranslator.ToOle(saisie(Index).BackColor) = GrisClair Then KeyAscii = 0
 		End If
         ' A character set to 0 is marked Handled, so it never reaches the text box.
         eventArgs.KeyChar = Chr(KeyAscii)
@@ -296,21 +296,21 @@ Partial Friend Class frmbio
             ' makes this a prefix match.
             Call rbionom(UCase(s), cvariable)
             If cvariable.Items.Count = 0 Then
-                ' No match leaves the typed text shown in red (OLE 255). A match selects the first
+                ' No match leaves the typed text shown in red. A match selects the first
                 ' entry in black.
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(255)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Rouge)
                 cvariable.Text = s
             ElseIf EffaceAccent(VB6.GetItemString(cvariable, 0)).Replace("[", "").Replace("]", "") Like EffaceAccent(s).Replace("[", "").Replace("]", "") & "*" Then
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(0)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Noir)
                 cvariable.SelectedIndex = 0
             Else
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(255)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Rouge)
                 cvariable.Text = s
             End If
             ' Restores the caret, which is lost when Text or SelectedIndex is changed.
             cvariable.SelectionStart = p
         Else
-            cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(0)
+            cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Noir)
         End If
     End Sub
 
