@@ -327,7 +327,7 @@ Partial Module BasSysteme
     '               : pas (ByRef)  - le déterminant
     ' RETURN        : (Variant) - la valeur arrondie
     ' *************************************************************************
-    Function Arrondi(ByRef Valeur As Object, ByRef pas As Object, Optional ByRef IdArrondi As Short = 0) As Object
+    Function Arrondi(ByRef Valeur As Object, ByRef pas As Object, Optional ByRef IdArrondi As Short = IdArrondiInferieur) As Object
 
         Dim v As Double
 
@@ -339,11 +339,11 @@ Partial Module BasSysteme
             ' going up, and mode 2 adds a whole step first. With pas 5, 8 gives 5, 10 and 10, and
             ' 10 gives 10, 10 and 15.
             Select Case IdArrondi
-                Case 0
+                Case IdArrondiInferieur
                     'rien
-                Case 1
+                Case IdArrondiAuPlusPret
                     v = v + pas / 2
-                Case 2
+                Case IdArrondiSuperieur
                     v = v + pas
             End Select
             Arrondi = Int(v / pas) * pas

@@ -245,11 +245,11 @@ Error_Renamed:
 	Public Function LibelleArrondi(ByRef IdTypeArrondi As Short) As String
 		' 0 rounds down, 1 to nearest, 2 up; other values give "".
 		Select Case IdTypeArrondi
-			Case 0
+			Case IdArrondiInferieur
 				LibelleArrondi = baschaine.TraductionString("inférieur")
-			Case 1
+			Case IdArrondiAuPlusPret
 				LibelleArrondi = baschaine.TraductionString("au plus pret")
-			Case 2
+			Case IdArrondiSuperieur
 				LibelleArrondi = baschaine.TraductionString("supérieur")
 			Case Else
 				LibelleArrondi = ""
