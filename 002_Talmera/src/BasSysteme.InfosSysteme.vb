@@ -144,7 +144,7 @@ Partial Module BasSysteme
 	End Sub
 	
 	
-	Public Function SupprimeBlancOuNull(ByRef s As String, Optional ByRef IdCote As Short = -1) As String
+	Public Function SupprimeBlancOuNull(ByRef s As String, Optional ByRef IdCote As Short = IdGaucheDroite) As String
 		
 		Dim n, c As Short
 		
@@ -155,13 +155,13 @@ Partial Module BasSysteme
 			c = 1
 			n = Len(s)
 			
-			If IdCote = 0 Or IdCote = -1 Then
+			If IdCote = IdGauche Or IdCote = IdGaucheDroite Then
 				For c = 1 To Len(s)
 					If Asc(VB.Mid(s, c)) <> 0 And Asc(VB.Mid(s, c)) <> Asc(" ") Then Exit For
 				Next 
 			End If
 			
-			If IdCote = 1 Or IdCote = -1 Then
+			If IdCote = IdDroite Or IdCote = IdGaucheDroite Then
 				For n = Len(s) To 1 Step -1
 					If Asc(VB.Mid(s, n)) <> 0 And Asc(VB.Mid(s, n)) <> Asc(" ") Then Exit For
 				Next 
