@@ -82,7 +82,7 @@ Partial Module basbase
 err_dup: 
 		num_err = Err.Number ' erreur pendant la duplication
 		description_err = Err.Description
-		warning = warning & s_err_frm(52) & "Erreur pendant la duplication de la base: " & s1 & Chr(13) & Chr(10) & erreur() & Chr(13) & Chr(10)
+		warning = warning & s_err_frm(52) & "Erreur pendant la duplication de la base: " & s1 & vbCrLf & erreur() & vbCrLf
 		' This is the only place a value is returned, so success gives 0.
 		duplic_base = num_err
 		Resume sortie
@@ -137,8 +137,8 @@ err_copy:
 		num_err = Err.Number ' erreur fatale = ceci ne peut PAS arriver
 		description_err = Err.Description
 		' The report names s2, the source being copied.
-		warning = warning & s_err_frm(51) & "Erreur fatale pendant la copie de la base: " & s2 & Chr(13) & Chr(10) & s_tab1 & erreur() & Chr(13) & Chr(10)
-		warning = warning & s_tab1 & "ATTENTION : la nouvelle base n'est pas complete  ! ! ! !" & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+		warning = warning & s_err_frm(51) & "Erreur fatale pendant la copie de la base: " & s2 & vbCrLf & s_tab1 & erreur() & vbCrLf
+		warning = warning & s_tab1 & "ATTENTION : la nouvelle base n'est pas complete  ! ! ! !" & vbCrLf & vbCrLf
 		copy_base = num_err
 		Resume sortie
 sortie: 
@@ -217,13 +217,13 @@ err_aij:
 		
 		' The message is built before any change so that every failure path can report the full
 		' context.
-		MessErreur = MessErreur & "Erreur zzzAjoutePropriete: " & Chr(13) & Chr(10)
-		MessErreur = MessErreur & "   - Base" & db.Name & Chr(13) & Chr(10)
-		MessErreur = MessErreur & "   - NomTable: " & NomTable & Chr(13) & Chr(10)
-		MessErreur = MessErreur & "   - NomPropriete: " & NomPropriete & Chr(13) & Chr(10)
-		MessErreur = MessErreur & "   - TypePropriete: " & CStr(TypePropriete) & Chr(13) & Chr(10)
-		MessErreur = MessErreur & "   - ValeurPropriete: " & CStr(ValeurPropriete) & Chr(13) & Chr(10)
-		MessErreur = MessErreur & Chr(13) & Chr(10)
+		MessErreur = MessErreur & "Erreur zzzAjoutePropriete: " & vbCrLf
+		MessErreur = MessErreur & "   - Base" & db.Name & vbCrLf
+		MessErreur = MessErreur & "   - NomTable: " & NomTable & vbCrLf
+		MessErreur = MessErreur & "   - NomPropriete: " & NomPropriete & vbCrLf
+		MessErreur = MessErreur & "   - TypePropriete: " & CStr(TypePropriete) & vbCrLf
+		MessErreur = MessErreur & "   - ValeurPropriete: " & CStr(ValeurPropriete) & vbCrLf
+		MessErreur = MessErreur & vbCrLf
 		
 		
 		' si la table n'existe pas

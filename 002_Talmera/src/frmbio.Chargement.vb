@@ -12,7 +12,7 @@ Partial Friend Class frmbio
         If bascontrole.date_lostfocus(date_preleve, Nothing, True, Nothing) Then
             If date_preleve.Text <> "" Then
                 ' This only warns. The date stays in the field and saving is not blocked.
-                If CDate(date_preleve.Text) < CDate(baschaine.complete_date_nais(tbpatient.Fields("date_nais").Value)) Then MsgBox("Erreur dans la date de prélévement ! " & Chr(13) & Chr(10) & "La date de naissance du patient est postérieure à la date de prélévement", MsgBoxStyle.Exclamation)
+                If CDate(date_preleve.Text) < CDate(baschaine.complete_date_nais(tbpatient.Fields("date_nais").Value)) Then MsgBox("Erreur dans la date de prélévement ! " & vbCrLf & "La date de naissance du patient est postérieure à la date de prélévement", MsgBoxStyle.Exclamation)
             End If
         End If
 
