@@ -265,7 +265,7 @@ Partial Friend Class frmbio
 	End Sub
 	
 	' Exit button
-	Public Sub retour_ClickE(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
+	Public Sub retour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
 	End Sub
 	
 	'-----------------------------------------------------------------------------
