@@ -27,9 +27,9 @@ Partial Module BasSysteme
         str_sav = ""
         dcond = ""
         ConvSgml = ""
-        If Microsoft.VisualBasic.Left(s, 1) <> "{" Then err_Renamed(s)
+        If Microsoft.VisualBasic.Left(s, 1) <> "{" Then erreur_sgml(s)
         p1 = InStr(s, " ")
-        If p1 = 0 Then err_Renamed(s)
+        If p1 = 0 Then erreur_sgml(s)
         tag = Mid(s, 2, p1 - 2)
         tag2 = tag
         p2 = InStr(1, s, "{/" & tag2 & "}")
@@ -40,7 +40,7 @@ Partial Module BasSysteme
         Select Case tag
             Case "CAS"
                 p1 = InStr(str, "}")
-                If p1 = 0 Then err_Renamed(s)
+                If p1 = 0 Then erreur_sgml(s)
                 ref_cas = Mid(str, p1 + 1)
                 str = Mid(str, 1, p1 - 1)
                 libelle_cas = ""
@@ -148,7 +148,7 @@ Partial Module BasSysteme
         End Select
 
     End Function
-    Public Sub err_Renamed(ByRef s As String)
+    Public Sub erreur_sgml(ByRef s As String)
         Dim v1, v2 As Object
         Dim rep As Object
 
