@@ -133,7 +133,7 @@ Partial Friend Class frmbio
 	Private Function calcul_index(ByRef i As Short) As Short
         ' Each page holds 33 fields, so the list index is field + page × 33. For example, field 5
         ' on page 2 gives 71.
-        calcul_index = i + (num_page * 33S)
+        calcul_index = i + (num_page * nb_var_page)
 	End Function
 	
 	
@@ -153,12 +153,12 @@ Partial Friend Class frmbio
         idx = calcul_index(Index)
 		
 		Select Case KeyCode
-            ' KeyCode 112 to 119 map to colour codes 0 to 7. For example, 114 gives "2".
-            Case 112, 113, 114, 115, 116, 117, 118, 119 ' touche F1 à F8 : saisie d'une donnee couleur
-                ts(idx).couleur = VB6.Format(KeyCode - 112, "0")
+            ' F1 to F8 map to colour codes 0 to 7. For example, F3 gives "2".
+            Case System.Windows.Forms.Keys.F1 To System.Windows.Forms.Keys.F8 ' touche F1 à F8 : saisie d'une donnee couleur
+                ts(idx).couleur = VB6.Format(KeyCode - System.Windows.Forms.Keys.F1, "0")
                 saisie(Index).ForeColor = System.Drawing.ColorTranslator.FromOle(Teleservices.CommunBiologie.color8(CInt(Val(ts(idx).couleur))))
                 KeyCode = 0
-			Case &H28 ' fleche bas
+			Case System.Windows.Forms.Keys.Down ' fleche bas
 				idxc = ts(idx).iIndex + 1
 				' The arrow keys only move through the choices of numForme 4 lists. iIndex stays
 				' between 1 and nbitem, and each choice takes the colour held in its first
@@ -168,24 +168,24 @@ Partial Friend Class frmbio
 					ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
-            Case &H26 ' fleche haut
+            Case System.Windows.Forms.Keys.Up ' fleche haut
                 idxc = ts(idx).iIndex - 1
                 If idxc >= 1 And ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).numForme = 4 Then
                     ts(idx).iIndex = idxc
                     ts(idx).couleur = Strings.Left(ts(idx).Item(idxc), 1)
                 End If
                 KeyCode = 0
-            Case 46 ' suppr
+            Case System.Windows.Forms.Keys.Delete ' suppr
                 ' Delete clears the value, the colour and the list position together.
                 ts(idx).variable.uniteVariable(ts(idx).indexParcoursLie).valeurVariable = ""
                 ts(idx).couleur = "0" 'couleur blanche
                 ts(idx).iIndex = 0
                 KeyCode = 0
-			Case 13 ' entrée
+			Case System.Windows.Forms.Keys.Return ' entrée
 				' Enter moves to the next field, the same as Tab.
 				System.Windows.Forms.SendKeys.Send("{tab}")
 				KeyCode = 0
-			Case 8 ' retour arrière
+			Case System.Windows.Forms.Keys.Back ' retour arrière
 				' Backspace clears the stored value only when a list choice is set. Otherwise the
 				' key reaches the box as normal.
 				If ts(idx).iIndex > 0 Then
@@ -234,7 +234,7 @@ Partial Friend Class frmbio
 					If (KeyAscii < Asc("0") Or KeyAscii > Asc("9")) And KeyAscii <> 47 And KeyAscii <> 8 Then KeyAscii = 0
 			End Select
 			' Any typed character is dropped while the background has this colour.
-			If System.Drawing.ColorTranslator.ToOle(saisie(Index).BackColor) = &HC0C0C0 Then KeyAscii = 0
+			If System.Drawing.ColorTranslator.ToOle(saisie(Index).BackColor) = GrisClair Then KeyAscii = 0
 		End If
         ' A character set to 0 is marked Handled, so it never reaches the text box.
         eventArgs.KeyChar = Chr(KeyAscii)
@@ -265,7 +265,7 @@ Partial Friend Class frmbio
 	End Sub
 	
 	' Exit button
-	Public Sub retour_ClickE(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
+	Public Sub retour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
 	End Sub
 	
 	'-----------------------------------------------------------------------------
@@ -296,21 +296,21 @@ Partial Friend Class frmbio
             ' makes this a prefix match.
             Call rbionom(UCase(s), cvariable)
             If cvariable.Items.Count = 0 Then
-                ' No match leaves the typed text shown in red (OLE 255). A match selects the first
+                ' No match leaves the typed text shown in red. A match selects the first
                 ' entry in black.
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(255)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Rouge)
                 cvariable.Text = s
             ElseIf EffaceAccent(VB6.GetItemString(cvariable, 0)).Replace("[", "").Replace("]", "") Like EffaceAccent(s).Replace("[", "").Replace("]", "") & "*" Then
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(0)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Noir)
                 cvariable.SelectedIndex = 0
             Else
-                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(255)
+                cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Rouge)
                 cvariable.Text = s
             End If
             ' Restores the caret, which is lost when Text or SelectedIndex is changed.
             cvariable.SelectionStart = p
         Else
-            cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(0)
+            cvariable.ForeColor = System.Drawing.ColorTranslator.FromOle(Noir)
         End If
     End Sub
 
