@@ -122,10 +122,6 @@ Module basconstmin
     ''' </summary>
     Public Declare Function SendMessage Lib "USER32.DLL"  Alias "SendMessageA"(ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Integer) As Integer
     Public Declare Function PostMessage Lib "USER32.DLL"  Alias "PostMessageA"(ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-    ''' <summary>
-    ''' Milliseconds since system start as a 32-bit count; held in Integer it turns negative after
-    ''' about 24.8 days and wraps after about 49.7.
-    ''' </summary>
     Public Declare Function GetSystemMetrics Lib "USER32.DLL"  Alias "GetSystemMetrics"(ByVal nIndex As Integer) As Integer
     Public Declare Function GetFocus Lib "USER32.DLL"  Alias "GetFocus"() As Integer
     ''' <summary>

@@ -59,7 +59,6 @@ Friend Class frmInfos
 			AddToINI("Cabinet", "medecin" & CStr(nb_medecins), CStr(nom_util_principal.Text & "," & prenom_util_principal.Text), chemin & "\Talmera.ini")
 		End If
 		
-		' Hides rather than closes, so the form stays loaded for the caller.
 		' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.
 		Me.Close()
 		
