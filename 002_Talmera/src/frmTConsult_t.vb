@@ -10,9 +10,9 @@ Friend Class frmTConsult_t
 	End Sub
 	
 	Public Sub frmTConsult_t_Activate(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        Dim bidon As String
+        Dim texte As String
 		
-        bidon = ""
+        texte = ""
 		On Error GoTo GestError
 		
 		'Si c'est manuel, dans la procédure qui vérifie si le domaine enregistré n'est pas pris
@@ -33,22 +33,22 @@ Friend Class frmTConsult_t
         ' otherwise it runs to the character before the current result end.
         If (compteurGlobal > 1 And liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal - 1) <> liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC - 1)) Or (compteurGlobal = 1 And liste_str_mess(res_donnees(resulSelect).noFichier).finResult(1) > liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(1)) Then
             If compteurGlobal = 1 Then
-                AffichePourConsult(cheminFichierTemporaire, 13, liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC - 1) - 1, bidon)
+                AffichePourConsult(cheminFichierTemporaire, 13, liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC - 1) - 1, texte)
             Else
                 ' Skips 12 characters after the previous result end, as the first report skips the
                 ' first 12; a previous end of 500 gives a start of 513.
-                AffichePourConsult(cheminFichierTemporaire, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal - 1) + 1 + 12, liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC - 1) - 1, bidon)
+                AffichePourConsult(cheminFichierTemporaire, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal - 1) + 1 + 12, liste_str_mess(res_donnees(resulSelect).noFichier).debutCodage(compteurDC - 1) - 1, texte)
             End If
         Else
             If compteurGlobal = 1 Then
-                AffichePourConsult(cheminFichierTemporaire, 13, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal) - 1, bidon)
+                AffichePourConsult(cheminFichierTemporaire, 13, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal) - 1, texte)
             Else
-                AffichePourConsult(cheminFichierTemporaire, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal - 1) + 1 + 12, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal) - 1, bidon)
+                AffichePourConsult(cheminFichierTemporaire, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal - 1) + 1 + 12, liste_str_mess(res_donnees(resulSelect).noFichier).finResult(compteurGlobal) - 1, texte)
             End If
         End If
 		
 		tConsult.Font = VB6.FontChangeName(tConsult.Font, "Courier New")
-		tConsult.Text = bidon
+		tConsult.Text = texte
 		Exit Sub
 		
 GestError: 

@@ -289,9 +289,9 @@ ErreurAllergie:
         ' after the first keeps a leading LF. The Replace below strips it. Trim alone does not,
         ' since it removes spaces only.
         Dim tableau As String() = Str_ant.Split(vbCrLf)
-        Dim dummy As clUnePathologie
+        Dim unePathologie As clUnePathologie
         For index = 0 To tableau.Length - 1
-            dummy = New clUnePathologie
+            unePathologie = New clUnePathologie
             tableau(index) = Trim(tableau(index))
             tableau(index) = tableau(index).Replace(vbLf, "")
 
@@ -301,20 +301,20 @@ ErreurAllergie:
             ' no code.
             Dim temp() As String = tableau(index).Split(SepExtr.Value)
             If temp.Length > 1 Then
-                dummy.codePatho = temp(1)
+                unePathologie.codePatho = temp(1)
                 tableau(index) = temp(0)
             End If
-            dummy.nomPatho = tableau(index)
+            unePathologie.nomPatho = tableau(index)
             ' A label may carry its code in brackets. With code "J45", "Asthme ( J45 )" becomes
             ' "Asthme".
-            Dim codeastext As String = " ( " & dummy.codePatho & " )"
-            If dummy.nomPatho.Contains(codeastext) Then
-                dummy.nomPatho = dummy.nomPatho.Replace(codeastext, "")
+            Dim codeastext As String = " ( " & unePathologie.codePatho & " )"
+            If unePathologie.nomPatho.Contains(codeastext) Then
+                unePathologie.nomPatho = unePathologie.nomPatho.Replace(codeastext, "")
             End If
             ' Blank lines are dropped, including the empty item left after the trailing line
             ' break.
-            If dummy.nomPatho.Length > 0 Then
-                pathologies.antecedantsMedicaux.Add(dummy)
+            If unePathologie.nomPatho.Length > 0 Then
+                pathologies.antecedantsMedicaux.Add(unePathologie)
             End If
         Next
 
@@ -323,22 +323,22 @@ ErreurAllergie:
         Str_ant = reduc(ChampAnt, 0)
         tableau = Str_ant.Split(vbCrLf)
         For index = 0 To tableau.Length - 1
-            dummy = New clUnePathologie
+            unePathologie = New clUnePathologie
             tableau(index) = Trim(tableau(index))
             tableau(index) = tableau(index).Replace(vbLf, "")
 
             Dim temp() As String = tableau(index).Split(SepExtr.Value)
             If temp.Length > 1 Then
-                dummy.codePatho = temp(1)
+                unePathologie.codePatho = temp(1)
                 tableau(index) = temp(0)
             End If
-            dummy.nomPatho = tableau(index)
-            Dim codeastext As String = " ( " & dummy.codePatho & " )"
-            If dummy.nomPatho.Contains(codeastext) Then
-                dummy.nomPatho = dummy.nomPatho.Replace(codeastext, "")
+            unePathologie.nomPatho = tableau(index)
+            Dim codeastext As String = " ( " & unePathologie.codePatho & " )"
+            If unePathologie.nomPatho.Contains(codeastext) Then
+                unePathologie.nomPatho = unePathologie.nomPatho.Replace(codeastext, "")
             End If
-            If dummy.nomPatho.Length > 0 Then
-                pathologies.antecedantsChirurgicaux.Add(dummy)
+            If unePathologie.nomPatho.Length > 0 Then
+                pathologies.antecedantsChirurgicaux.Add(unePathologie)
             End If
         Next
 
@@ -395,22 +395,22 @@ ErreurAllergie:
         Str_ant = reduc(ChampAnt, 0)
         tableau = Str_ant.Split(vbCrLf)
         For index = 0 To tableau.Length - 1
-            dummy = New clUnePathologie
+            unePathologie = New clUnePathologie
             tableau(index) = Trim(tableau(index))
             tableau(index) = tableau(index).Replace(vbLf, "")
 
             Dim temp() As String = tableau(index).Split(SepExtr.Value)
             If temp.Length > 1 Then
-                dummy.codePatho = temp(1)
+                unePathologie.codePatho = temp(1)
                 tableau(index) = temp(0)
             End If
-            dummy.nomPatho = tableau(index)
-            Dim codeastext As String = " ( " & dummy.codePatho & " )"
-            If dummy.nomPatho.Contains(codeastext) Then
-                dummy.nomPatho = dummy.nomPatho.Replace(codeastext, "")
+            unePathologie.nomPatho = tableau(index)
+            Dim codeastext As String = " ( " & unePathologie.codePatho & " )"
+            If unePathologie.nomPatho.Contains(codeastext) Then
+                unePathologie.nomPatho = unePathologie.nomPatho.Replace(codeastext, "")
             End If
-            If dummy.nomPatho.Length > 0 Then
-                pathologies.antecedantsFamiliaux.Add(dummy)
+            If unePathologie.nomPatho.Length > 0 Then
+                pathologies.antecedantsFamiliaux.Add(unePathologie)
             End If
         Next
 
@@ -431,23 +431,23 @@ ErreurAllergie:
 
         With patient
             For i As Integer = 0 To .NbClassePatho - 1
-                dummy = New clUnePathologie
-                dummy.nomPatho = Trim(.ClassePatho(i).LibelleClasse)
-                dummy.nomPatho = dummy.nomPatho.Replace(vbLf, "")
+                unePathologie = New clUnePathologie
+                unePathologie.nomPatho = Trim(.ClassePatho(i).LibelleClasse)
+                unePathologie.nomPatho = unePathologie.nomPatho.Replace(vbLf, "")
                 ' This is the counterpart of the import: a class with NumClasse 0 and a
                 ' DefinitionClasse exports that definition as its code. Any other class is
                 ' converted to CIM-10 from its number.
                 If patient.ClassePatho(i).NumClasse = 0 And patient.ClassePatho(i).DefinitionClasse IsNot Nothing Then
-                    dummy.codePatho = patient.ClassePatho(i).DefinitionClasse
+                    unePathologie.codePatho = patient.ClassePatho(i).DefinitionClasse
                 Else
-                    dummy.codePatho = interface_vidal.getCim10ParId(patient.ClassePatho(i).NumClasse)
+                    unePathologie.codePatho = interface_vidal.getCim10ParId(patient.ClassePatho(i).NumClasse)
                 End If
-                Dim codeastext As String = " ( " & dummy.codePatho & " )"
-                If dummy.nomPatho.Contains(codeastext) Then
-                    dummy.nomPatho = dummy.nomPatho.Replace(codeastext, "")
+                Dim codeastext As String = " ( " & unePathologie.codePatho & " )"
+                If unePathologie.nomPatho.Contains(codeastext) Then
+                    unePathologie.nomPatho = unePathologie.nomPatho.Replace(codeastext, "")
                 End If
-                If dummy.nomPatho.Length > 0 Then
-                    pathologies.pathologies.Add(dummy)
+                If unePathologie.nomPatho.Length > 0 Then
+                    pathologies.pathologies.Add(unePathologie)
                 End If
             Next
         End With
@@ -596,15 +596,15 @@ ErreurAllergie:
 
         Dim rsDocuData As Recordset
         Dim incrementDocuData As Integer
-        Dim dummy As Recordset
+        Dim rsDernierNum As Recordset
 
         ' New prescription numbers continue from the highest existing num. An empty table starts
         ' at 1.
-        dummy = db_docu.OpenRecordset("select * from docu_data order by num DESC")
-        If dummy.EOF = True Then
+        rsDernierNum = db_docu.OpenRecordset("select * from docu_data order by num DESC")
+        If rsDernierNum.EOF = True Then
             incrementDocuData = 0
         Else
-            incrementDocuData = dummy.Fields("num").Value
+            incrementDocuData = rsDernierNum.Fields("num").Value
         End If
         rsDocuData = db_docu.OpenRecordset("docu_data")
         For Each ordonnance As clTraitementAuLongCours In cda.pathologies.traitementAuLongCours
