@@ -429,7 +429,7 @@ cmd_Decode_Err:
         decrypter_fichier = False
         If sNomfichier <> "" Then
             Resu = APICdecrypter2(sNomfichier, m_varChemin_apicrypt & "\", 0)
-            decrypter_fichier = CBool(Resu = 0)
+            decrypter_fichier = Resu = 0
             If decrypter_fichier = False Then
                 Select Case Resu
                     Case kPbErr

@@ -533,9 +533,9 @@ Erreur:
 
         If x = True Then
             ' "-1" and "0" are the values LecIniBool reads back as true and false.
-            EnrIniBool = WritePrivateProfileString(section, entry, CStr("-1"), Fic_util)
+            EnrIniBool = WritePrivateProfileString(section, entry, "-1", Fic_util)
         Else
-            EnrIniBool = WritePrivateProfileString(section, entry, CStr("0"), Fic_util)
+            EnrIniBool = WritePrivateProfileString(section, entry, "0", Fic_util)
         End If
 
     End Function

@@ -158,7 +158,7 @@ ErrorHandler:
 
 
     Function GetStrFromPtrA(ByRef lpszA As Integer) As String
-        Dim dwNullChr As Integer = CInt(0)
+        Dim dwNullChr As Integer = 0
         GetStrFromPtrA = New String(ChrW(dwNullChr), ModuleEnumPorts.lstrlenA(lpszA))
         ModuleEnumPorts.lstrcpyA(GetStrFromPtrA, lpszA)
     End Function

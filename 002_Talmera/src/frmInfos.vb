@@ -56,7 +56,7 @@ Friend Class frmInfos
 			medecins(nb_medecins).nom_med = nom_util_principal.Text
 			medecins(nb_medecins).prenom_med = prenom_util_principal.Text
 			medecins(nb_medecins).pos = 1
-			AddToINI("Cabinet", "medecin" & CStr(nb_medecins), CStr(nom_util_principal.Text & "," & prenom_util_principal.Text), chemin & "\Talmera.ini")
+			AddToINI("Cabinet", "medecin" & CStr(nb_medecins), nom_util_principal.Text & "," & prenom_util_principal.Text, chemin & "\Talmera.ini")
 		End If
 		
 		' Close ends ShowDialog as Hide does; under Mono a dialog ended by Hide leaves the other forms disabled.

@@ -1093,9 +1093,9 @@ ErreurAllergie:
                 bio.Fields("num_patient").Value = num_patient
                 bio.Fields("num_medecin").Value = num_medecin
                 bio.Fields("date").Value = CDate(date_jour)
-                bio.Fields("num_document").Value = CInt(0)
+                bio.Fields("num_document").Value = 0
                 bio.Fields("entete").Value = "¤" + medecin.Fields("nom").Value + "¤" + "¤" + "¤" + "¤" + "¤" + date_jour + "¤"
-                bio.Fields("num_consult").Value = CInt(1)
+                bio.Fields("num_consult").Value = 1
                 bio.Fields("saisie").Value = True
                 bio.Fields("nom").Value = frm.comp("nom")
                 bio.Fields("date_preleve").Value = convertDateCDAToDateStr(CDA.datePrelevement)
