@@ -16,7 +16,7 @@ Module bascommun_frm
         If IsNothing(t) Then by_force = False Else by_force = CBool(t)
 		' Resizing happens only in the normal window state. The margins are 400 twips of height
 		' and 150 of width around the control.
-		If by_force And f.WindowState = 0 Then
+		If by_force And f.WindowState = System.Windows.Forms.FormWindowState.Normal Then
             f.Height = CInt(_TwipsToPixelsY(_PixelsToTwipsY(c.Height) + 400))
             f.Width = CInt(_TwipsToPixelsX(_PixelsToTwipsX(c.Width) + 150))
         End If
@@ -128,7 +128,7 @@ error1:
 	Public Sub centre_child(ByRef f1 As System.Windows.Forms.Form, ByRef f2 As System.Windows.Forms.Form)
 		
 		'Centre f2 dans f1
-		If f2.WindowState = 0 Then
+		If f2.WindowState = System.Windows.Forms.FormWindowState.Normal Then
             f2.Top = CInt(_TwipsToPixelsY((_PixelsToTwipsY(f1.ClientRectangle.Height) - _PixelsToTwipsY(f2.Height)) / 2))
             f2.Left = CInt(_TwipsToPixelsX((_PixelsToTwipsX(f1.ClientRectangle.Width) - _PixelsToTwipsX(f2.Width)) / 2))
         End If

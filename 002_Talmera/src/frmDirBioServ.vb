@@ -77,7 +77,7 @@ Friend Class frmDirBioServ
         Dossier.Path = Lecteur.Drive
         Exit Sub
 L0:
-        If MsgBox(Err.Description, 53, "Erreur!") = MsgBoxResult.Retry Then Resume
+        If MsgBox(Err.Description, MsgBoxStyle.RetryCancel + MsgBoxStyle.Exclamation, "Erreur!") = MsgBoxResult.Retry Then Resume
     End Sub
 
     Private Sub Dossier_Change1(ByVal sender As Object, ByVal e As EventArgs) Handles Dossier.Change

@@ -58,9 +58,9 @@ Friend Class frmKermit_R2
 		' ---- Initialisation du modem
 		Do 
 			System.Windows.Forms.Application.DoEvents()
-			com_R.Output = "AT" & Chr(13) & Chr(10)
+			com_R.Output = "AT" & vbCrLf
 		Loop Until com_R.Input <> ""
-		com_R.Output = "ATM1S0=2Q0X4" & Chr(13) & Chr(10)
+		com_R.Output = "ATM1S0=2Q0X4" & vbCrLf
 	    LabelInfo.Text = "Initialisation terminée."
 	    pause(1000)
 	    ImageConnect.Image = PictureVert.Image
@@ -139,11 +139,11 @@ Private Sub com_R_OnComm(ByVal eventSender As System.Object, ByVal eventArgs As 
                 If OrdiDistant_R = False Then
                     If (InStr(UCase(buffer), "RING")) Then
                         LabelInfo.Text = "appel entrant..."
-                        com_R.Output = "ATA" & Chr(13) & Chr(10)
+                        com_R.Output = "ATA" & vbCrLf
                     End If
                     ' The CR/LF before "CONNEC" must arrive in the same read. Once OrdiDistant_R
                     ' is set, later data goes to packet assembly instead of modem parsing.
-                    If OrdiDistant_R = False And (InStr(buffer, Chr(13) & Chr(10) & "CONNEC")) > 0 Then
+                    If OrdiDistant_R = False And (InStr(buffer, vbCrLf & "CONNEC")) > 0 Then
                         OrdiDistant_R = True
                         LabelInfo.Text = "Connexion établie."
                         TimerConnect.Enabled = True
@@ -182,7 +182,7 @@ Private Sub com_R_OnComm(ByVal eventSender As System.Object, ByVal eventArgs As 
         Case MSCommLib.OnCommConstants.comEvRing
             ' C'est le ON du Ring
             LabelInfo.Text = "appel entrant..."
-            com_R.Output = "ATA" & Chr(13) & Chr(10)
+            com_R.Output = "ATA" & vbCrLf
 
         ' The port is closed first, and the open sequence is then rerun to wait for the next call.
         Case MSCommLib.OnCommConstants.comEvEOF
@@ -207,7 +207,7 @@ Private Sub com_R_OnComm(ByVal eventSender As System.Object, ByVal eventArgs As 
 
     ' Runs after every event. buffer still holds the last text read, so this can fire on events
     ' other than a receive.
-    If OrdiDistant_R = False And (InStr(buffer, Chr(13) & Chr(10) & "CONNEC")) > 0 Then
+    If OrdiDistant_R = False And (InStr(buffer, vbCrLf & "CONNEC")) > 0 Then
         LabelInfo.Text = "Connexion établie."
     End If
 End Sub

@@ -404,7 +404,7 @@ ERR_lower:
         table_com.MoveLast()
         maxNumBioBaseAvantModif = table_com.Fields("num").Value
 
-        Me.WindowState = 2
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
 
         RequeteSQL = "SELECT num FROM " & nomTableHPRIMCORRESP & " ORDER BY num ASC;"
@@ -452,8 +452,8 @@ ERR_frmVar:
 	End Sub
 	
 	Private Sub frmVarInconnue_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
-        ' 2 is Maximized, so any resize puts the form back to maximized.
-        Me.WindowState = 2
+        ' Any resize puts the form back to maximized.
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
 	End Sub
 	
 	Private Sub frmVarInconnue_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

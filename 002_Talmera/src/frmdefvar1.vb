@@ -855,7 +855,7 @@ Friend Class frmdefvar1
             rs_tmp.Seek("=", False, nom)
             If Not rs_tmp.NoMatch Then
                 If n_data <> rs_tmp.Fields("num").Value Then
-                    MsgBox("Enregistrement impossible" & Chr(13) & Chr(10) & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)
+                    MsgBox("Enregistrement impossible" & vbCrLf & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
             End If
@@ -1394,7 +1394,7 @@ error_segment:
             basbase.index_enr(rs_tmp, "annule-nom")
             rs_tmp.Seek("=", False, nom.Text)
             If Not rs_tmp.NoMatch Then
-                MsgBox("Enregistrement impossible" & Chr(13) & Chr(10) & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)
+                MsgBox("Enregistrement impossible" & vbCrLf & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)
                 rs_tmp.Close()
                 Exit Sub
             End If
