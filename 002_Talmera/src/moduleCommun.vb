@@ -202,10 +202,9 @@ Module moduleCommun
 
                 ' Append newly created index to table.
                 .Indexes.Append(index)
-                ' 17 is dbFixedField (1) plus dbAutoIncrField (16), which makes num an AutoNumber.
-                ' It is set before the TableDef is appended, because Attributes cannot be changed
-                ' after that.
-                .Fields("num").Attributes = 17
+                ' dbFixedField plus dbAutoIncrField makes num an AutoNumber. It is set before the
+                ' TableDef is appended, because Attributes cannot be changed after that.
+                .Fields("num").Attributes = DAO.FieldAttributeEnum.dbFixedField Or DAO.FieldAttributeEnum.dbAutoIncrField
 
                 ' Create new field and index on it.
                 .Fields.Append(.CreateField("nom_med_labo", DAO.DataTypeEnum.dbText, 50))
@@ -264,7 +263,7 @@ Module moduleCommun
 
                 ' Append newly created index to table.
                 .Indexes.Append(index)
-                .Fields("num").Attributes = 17
+                .Fields("num").Attributes = DAO.FieldAttributeEnum.dbFixedField Or DAO.FieldAttributeEnum.dbAutoIncrField
 
                 ' Create new field and index on it.
                 .Fields.Append(.CreateField("nom_pat_labo", DAO.DataTypeEnum.dbText, 100))
