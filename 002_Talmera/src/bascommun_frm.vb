@@ -426,8 +426,8 @@ erreur_dao:
             Resume
 
 suite:
-            ' KeyCode 113 is F2. It is handled only when flg_sherpa is set.
-            If KeyCode = 113 And flg_sherpa = True Then
+            ' F2 is handled only when flg_sherpa is set.
+            If KeyCode = System.Windows.Forms.Keys.F2 And flg_sherpa = True Then
                 tampon(0) = "aide"
                 tampon(1) = aide.Fields("nom").Value
                 tampon(2) = frm_child_courante.t_aide.Tag

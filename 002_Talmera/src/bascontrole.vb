@@ -80,13 +80,13 @@ Module bascontrole
     Public Sub prix_keydown(ByRef c As System.Windows.Forms.TextBox, ByRef KeyCode As Short)
         If c.ReadOnly Then KeyCode = 0
         Select Case KeyCode
-            Case 8
+            Case System.Windows.Forms.Keys.Back
                 ' Backspace and Delete step the caret over the separator, so these keys never
                 ' remove it.
                 If c.SelectionStart > 1 Then
                     If Mid(c.Text, c.SelectionStart, 1) = sep_deci Then c.SelectionStart = c.SelectionStart - 1
                 End If
-            Case 46
+            Case System.Windows.Forms.Keys.Delete
                 If c.SelectionStart < Len(c.Text) Then
                     If Mid(c.Text, c.SelectionStart + 1, 1) = sep_deci Then c.SelectionStart = c.SelectionStart + 1
                 End If
@@ -111,15 +111,15 @@ Module bascontrole
         Select Case key
             ' PageDown enlarges a DropDown box to show every item: 300 + 250 × count twips, so 4
             ' items give 1300. PageUp shrinks it back to 380.
-            Case 34 : GoTo L0
-            Case 33 : GoTo L1
-            Case 46
+            Case System.Windows.Forms.Keys.PageDown : GoTo L0
+            Case System.Windows.Forms.Keys.PageUp : GoTo L1
+            Case System.Windows.Forms.Keys.Delete
                 'UPGRADE_WARNING: Couldn't resolve default property of object Shift. Cliquez sur pour plus d'informations.
                 If (c.SelectedIndex > -1) And Shift Then boite_delete(c)
                 ' The height is recomputed only when the box is already enlarged past 380 twips.
                 If _PixelsToTwipsY(c.Height) > 380 And c.DropDownStyle = ComboBoxStyle.DropDown Then _
                 c.Height = _TwipsToPixelsY(300 + 220 * c.Items.Count)
-            Case 45
+            Case System.Windows.Forms.Keys.Insert
                 If c.SelectedIndex = -1 Then boite_insert(c)
                 c.SelectionStart = 9999
                 If _PixelsToTwipsY(c.Height) > 380 And c.DropDownStyle = ComboBoxStyle.DropDown Then _

@@ -124,11 +124,11 @@ Gestion_Erreurs:
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         Select Case KeyCode
-            Case 40 'flèche vers bas
+            Case System.Windows.Forms.Keys.Down 'flèche vers bas
                 If list_patients.SelectedIndex < list_patients.Items.Count - 1 Then
                     list_patients.SelectedIndex = list_patients.SelectedIndex + 1
                 End If
-            Case 38 'Flèche vers Haut
+            Case System.Windows.Forms.Keys.Up 'Flèche vers Haut
                 If list_patients.SelectedIndex > 0 Then
                     list_patients.SelectedIndex = list_patients.SelectedIndex - 1
                 End If
