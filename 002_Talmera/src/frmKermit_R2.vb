@@ -289,13 +289,13 @@ Private Sub Ti1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As Syst
 fin_R = Not fin_R
 End Sub
 
-Dim rouge As Boolean
+Dim vert As Boolean
 ''' <summary>
 ''' Blinks the connection image once per TimerConnect interval (1000 ms) while a call is connected.
 ''' </summary>
 Private Sub TimerConnect_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimerConnect.Tick
-rouge = Not rouge
-If rouge = True Then
+vert = Not vert
+If vert = True Then
 	ImageConnect.Image = PictureVert.Image
 Else
 	ImageConnect.Image = PictureRouge.Image
