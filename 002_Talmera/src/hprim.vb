@@ -647,7 +647,7 @@ Module hprim
         If pasStruct Then bio.Fields("bio_com").Value = messageCourant()
         ' Chaque valeur reçue ("E") va dans les valeurs suivies du patient, comme à l'import CDA.
         For Each tb As type_biologie In frm.ts
-            enr_variable(tb.num_var_ext, calcul_num_doc_ext(13, sauveResultatsBase), 0, CDate(bio.Fields("date_preleve").Value), tb.variable.uniteVariable(tb.indexParcoursLie).valeurVariable)
+            enr_variable(tb.num_var_ext, calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, sauveResultatsBase), 0, CDate(bio.Fields("date_preleve").Value), tb.variable.uniteVariable(tb.indexParcoursLie).valeurVariable)
         Next
         frm.sauvegardeComposition(bio, sauveResultatsBase, True)
         basbase.update_enr(bio, Nothing)

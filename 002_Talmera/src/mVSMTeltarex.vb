@@ -1107,7 +1107,7 @@ ErreurAllergie:
                     ' a state other than "R" are written. All of them were set to "E" above.
                     If frm.ts(hprim.i).num_var_ext > 0 And frm.ts(hprim.i).IdExType > 0 And (frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).numForme > 1) Then
                         If frm.ts(hprim.i).Etat <> "R" Then
-                            enr_variable(frm.ts(hprim.i).num_var_ext, calcul_num_doc_ext(13, IncrementBio), 0, CDate(bio.Fields("date_preleve").Value), frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).valeurVariable)
+                            enr_variable(frm.ts(hprim.i).num_var_ext, calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, IncrementBio), 0, CDate(bio.Fields("date_preleve").Value), frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).valeurVariable)
                         End If
                     End If
                 Next
@@ -1158,7 +1158,7 @@ ErreurAllergie:
                     For hprim.i = 0 To frm.ts.Count - 1
                         If frm.ts(hprim.i).num_var_ext > 0 And frm.ts(hprim.i).IdExType > 0 And (frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).numForme > 1) Then
                             If frm.ts(hprim.i).Etat <> "R" Then
-                                enr_variable(frm.ts(hprim.i).num_var_ext, calcul_num_doc_ext(13, rs_bio.Fields("num").Value), 0, CDate(rs_bio.Fields("date_preleve").Value), frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).valeurVariable)
+                                enr_variable(frm.ts(hprim.i).num_var_ext, calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, rs_bio.Fields("num").Value), 0, CDate(rs_bio.Fields("date_preleve").Value), frm.ts(hprim.i).variable.uniteVariable(frm.ts(hprim.i).indexParcoursLie).valeurVariable)
                             End If
                         End If
                     Next
