@@ -12,10 +12,7 @@ Friend Class frmChoixUtil
     ''' reference is dropped once it closes.
     ''' </summary>
     Private Sub boutonAPropos_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonAPropos.Click
-        Dim etat As Boolean
-
-        etat = frmAPropos.Visible
-        If etat = False Then
+        If frmAPropos.Visible = False Then
             frmAPropos.ShowDialog()
             frmAPropos = Nothing
         Else

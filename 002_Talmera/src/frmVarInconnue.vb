@@ -541,7 +541,6 @@ ERR_ChoixActi:
 	Private Sub ssUnite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Dim indexclic As Short
-        Dim indexclic2 As Short
         indexclic = Mid(eventSender.name, Len(eventSender.name), 1)
 
         ' An empty unit falls back to the other box when that one has text. The recursive call
@@ -553,8 +552,7 @@ ERR_ChoixActi:
             ssunite((indexclic + 1) Mod 2).Value = True
             unite((indexclic + 1) Mod 2).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(251, 196, 121))
             ssUnite_Click(ssunite((indexclic + 1) Mod 2), New System.EventArgs())
-            indexclic2 = (indexclic + 1) Mod 2
-            uniteChoisie = indexclic2
+            uniteChoisie = (indexclic + 1) Mod 2
         End If
         If unite(indexclic).Text <> "" Then
             unite(indexclic).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(251, 196, 121))

@@ -378,12 +378,9 @@ Erreur:
     End Function
 
     Public Function sql_str(ByRef sInput As String) As String
-        Dim sQuote As String
-        sQuote = sInput
-
         ' Doubles single quotes for use inside a '...' SQL literal. For example, O'Neil becomes
         ' O''Neil. The surrounding quotes are not added.
-        sql_str = Replace(sQuote, "'", "''", 1, -1, CompareMethod.Text)
+        sql_str = Replace(sInput, "'", "''", 1, -1, CompareMethod.Text)
     End Function
 
 End Module
