@@ -80,7 +80,6 @@ LabelErr:
 	
 	Private Sub frmLabo_Activate(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 		
-		Dim Var_desc_EDI As Short, num_labo As Integer
 		Dim RS_DAO As DAO.Recordset
 		
 		On Error GoTo LabelErr
@@ -89,13 +88,9 @@ LabelErr:
 			
 			If flg_frmHPRIM = True Then
 				
-				Var_desc_EDI = frmHPRIM2.laboSelect
-				num_labo = listeLabo(frmHPRIM2.laboSelect).numLabo
 				RequeteSQL = "SELECT * FROM [" & nomTableLaboHPRIM & "] WHERE num = " & listeLabo(frmHPRIM2.laboSelect).numLabo & ";"
 			Else
 				
-				Var_desc_EDI = frmParametres.laboSelect
-				num_labo = listeLabo(frmParametres.laboSelect).numLabo
 				RequeteSQL = "SELECT * FROM [" & nomTableLaboHPRIM & "] WHERE num = " & listeLabo(frmParametres.laboSelect).numLabo & ";"
 			End If
 			
