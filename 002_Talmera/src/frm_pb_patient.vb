@@ -153,29 +153,29 @@ Gestion_Erreurs:
         LabelNbResult.Text = "0"
         If TextBox1.Text <> "" Then
             Dim RechNom As String
-            Dim RsAtRem As DAO.Recordset
+            Dim rsPatients As DAO.Recordset
             Dim i As Integer
             '********************************************************
             '***   Boucle sur les rubriques de la table patient   ***
             '********************************************************
             RechNom = Transform_SQL("patient_data", TextBox1.Text, "nom, prenom", "nom")
-            RsAtRem = base_pat.OpenRecordset(RechNom)
-            If RsAtRem.RecordCount > 0 Then
-                While Not RsAtRem.EOF
-                    If RsAtRem.Fields.Item("adr_rue").Value <> "" Then
-                        i = ListBox1.Items.Add(UCase(RsAtRem.Fields.Item("nom").Value) & ", " & RsAtRem.Fields.Item("prenom").Value & ", né(e) le " & RsAtRem.Fields.Item("date_nais").Value & ", habitant " & enleve_10_et_13(CStr(RsAtRem.Fields.Item("adr_rue").Value)))
+            rsPatients = base_pat.OpenRecordset(RechNom)
+            If rsPatients.RecordCount > 0 Then
+                While Not rsPatients.EOF
+                    If rsPatients.Fields.Item("adr_rue").Value <> "" Then
+                        i = ListBox1.Items.Add(UCase(rsPatients.Fields.Item("nom").Value) & ", " & rsPatients.Fields.Item("prenom").Value & ", né(e) le " & rsPatients.Fields.Item("date_nais").Value & ", habitant " & enleve_10_et_13(CStr(rsPatients.Fields.Item("adr_rue").Value)))
                     Else
-                        i = ListBox1.Items.Add(UCase(RsAtRem.Fields.Item("nom").Value) & ", " & RsAtRem.Fields.Item("prenom").Value & ", né(e) le " & RsAtRem.Fields.Item("date_nais").Value)
+                        i = ListBox1.Items.Add(UCase(rsPatients.Fields.Item("nom").Value) & ", " & rsPatients.Fields.Item("prenom").Value & ", né(e) le " & rsPatients.Fields.Item("date_nais").Value)
                     End If
-                    Compatibility.VB6.SetItemData(ListBox1, i, RsAtRem.Fields.Item("num").Value)
-                    RsAtRem.MoveNext()
+                    Compatibility.VB6.SetItemData(ListBox1, i, rsPatients.Fields.Item("num").Value)
+                    rsPatients.MoveNext()
                 End While
             End If
             If Not IsNothing(LabelNbResult.Text) Then
-                LabelNbResult.Text = RsAtRem.RecordCount
+                LabelNbResult.Text = rsPatients.RecordCount
                 LabelNbResult.Refresh()
             End If
-            RsAtRem.Close()
+            rsPatients.Close()
         End If
         ListBox1.Refresh()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Arrow

@@ -112,7 +112,7 @@ PROBLEME_ECRITURE:
     End Sub
 
     Public Sub boutonImprimer_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonImprimer.Click
-        Dim ico As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
+        Dim imprimante As New Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6.Printer
         Dim page As Short
         Dim fichier, Texte As String
         Dim refer As Short
@@ -135,17 +135,17 @@ PROBLEME_ECRITURE:
         choixImpr.marge_gauche = choixImpr.marge_non_imprimable_gauche
         choixImpr.orientation = 1
 
-        ico.CurrentX = ico.ScaleWidth / 2
-        ico.Font = VB6.FontChangeSize(ico.Font, 10)
-        ico.Font = VB6.FontChangeName(ico.Font, "Courier New")
+        imprimante.CurrentX = imprimante.ScaleWidth / 2
+        imprimante.Font = VB6.FontChangeSize(imprimante.Font, 10)
+        imprimante.Font = VB6.FontChangeName(imprimante.Font, "Courier New")
 
         LigneEEC = 0
-        hauteurLigne = ico.TextHeight("M")
+        hauteurLigne = imprimante.TextHeight("M")
 
-        ico.Orientation = choixImpr.orientation
+        imprimante.Orientation = choixImpr.orientation
 
-        ico.CurrentX = 0
-        ico.CurrentY = choixImpr.marge_non_imprimable_haut
+        imprimante.CurrentX = 0
+        imprimante.CurrentY = choixImpr.marge_non_imprimable_haut
 
         refer = FreeFile()
         FileOpen(refer, fichier, OpenMode.Input)
@@ -156,36 +156,36 @@ PROBLEME_ECRITURE:
         Do
             ' Starts a new page when the next line would pass ScaleHeight minus the top and bottom
             ' unprintable margins.
-            If ico.CurrentY + hauteurLigne > ico.ScaleHeight - choixImpr.marge_non_imprimable_bas - choixImpr.marge_non_imprimable_haut Then
+            If imprimante.CurrentY + hauteurLigne > imprimante.ScaleHeight - choixImpr.marge_non_imprimable_bas - choixImpr.marge_non_imprimable_haut Then
                 LigneEEC = 0
-                ico.NewPage()
+                imprimante.NewPage()
             End If
 
             If LigneEEC = 0 Then
                 page = page + 1
-                ico.CurrentX = ico.ScaleWidth / 2
+                imprimante.CurrentX = imprimante.ScaleWidth / 2
             Else
-                ico.CurrentX = choixImpr.marge_gauche
+                imprimante.CurrentX = choixImpr.marge_gauche
             End If
 
             If LigneEEC = 0 Then
-                ico.Print("Page " & CStr(page))
+                imprimante.Print("Page " & CStr(page))
                 LigneEEC = LigneEEC + 1
             Else
                 Texte = LineInput(refer)
                 If colEntete = False Then
-                    ico.Font = VB6.FontChangeBold(ico.Font, True)
+                    imprimante.Font = VB6.FontChangeBold(imprimante.Font, True)
                 Else
-                    ico.Font = VB6.FontChangeBold(ico.Font, False)
+                    imprimante.Font = VB6.FontChangeBold(imprimante.Font, False)
                 End If
                 If LigneEEC = 1 Then
-                    ico.CurrentY = hauteurLigne
+                    imprimante.CurrentY = hauteurLigne
                 End If
-                ico.Print((Texte))
+                imprimante.Print((Texte))
                 LigneEEC = LigneEEC + 1
                 If LigneEEC = 7 Then
                     Texte = ""
-                    ico.Print((Texte))
+                    imprimante.Print((Texte))
                     colEntete = True
                 End If
 
@@ -197,7 +197,7 @@ PROBLEME_ECRITURE:
 
         Loop
 
-        ico.EndDoc()
+        imprimante.EndDoc()
         FileClose(refer)
         ' The temporary file is read, then deleted here, so it must exist again before the next
         ' print.
