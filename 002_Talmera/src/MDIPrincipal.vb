@@ -122,9 +122,9 @@ boutonMenu_MouseUp_Error:
             For i = 0 To nb_fen - 1
                 hdl_visible = IsWindowVisible(liste_handles(i).no_hdl)
                 If InStr(liste_handles(i).titre_fen, "TALMERA", CompareMethod.Text) = 0 And InStr(liste_handles(i).titre_fen, "HPRIM", CompareMethod.Text) = 0 And InStr(liste_handles(i).titre_fen, "BioServeur", CompareMethod.Text) = 0 And InStr(liste_handles(i).titre_fen, "A_Propos...", CompareMethod.Text) = 0 And InStr(liste_handles(i).titre_fen, "Paramètres", CompareMethod.Text) = 0 And hdl_visible <> 0 Then
-                    rep = ShowWindow(liste_handles(i).no_hdl, 2)
+                    rep = ShowWindow(liste_handles(i).no_hdl, SW_SHOWMINIMIZED)
                 ElseIf hdl_visible <> 0 Then
-                    rep = ShowWindow(liste_handles(i).no_hdl, 3)
+                    rep = ShowWindow(liste_handles(i).no_hdl, SW_SHOWMAXIMIZED)
                     rep = SetWindowPos(liste_handles(i).no_hdl, 0, 0, 0, 0, 0, 33)
                     End
                 End If

@@ -166,7 +166,7 @@ Friend Class frmChoixUtil
                     ' match is brought forward.
                     If num_thread = moduleThreads.thread_trouve Then
                         retour_api = SetForegroundWindow(moduleFenetres.liste_handles(i).no_hdl)
-                        retour_api = ShowWindow(moduleFenetres.liste_handles(i).no_hdl, 3)
+                        retour_api = ShowWindow(moduleFenetres.liste_handles(i).no_hdl, moduleFenetres.SW_SHOWMAXIMIZED)
                         Exit For
                     End If
                 End If

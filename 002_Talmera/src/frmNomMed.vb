@@ -68,7 +68,7 @@ Friend Class frmNomMed
                     Call GetWindowThreadProcessId(liste_handles(X0).no_hdl, m_return_value)
                     If m_return_value = thread_trouve Then
                         resultat = SetForegroundWindow(liste_handles(X0).no_hdl)
-                        resultat = ShowWindow(liste_handles(X0).no_hdl, 3)
+                        resultat = ShowWindow(liste_handles(X0).no_hdl, SW_SHOWMAXIMIZED)
                         Exit For
                     End If
                 End If
