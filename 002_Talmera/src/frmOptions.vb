@@ -11,9 +11,9 @@ Friend Class frmOptions
     End Sub
 
     Private Sub boutonRecherche_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRecherche.Click
-        Dim FicTraitPosTel As New System.Windows.Forms.OpenFileDialog
+        Dim dialogueBaseHPRIM As New System.Windows.Forms.OpenFileDialog
         'ici, on choisit un fichier au moyen de la boite "open"
-        With FicTraitPosTel
+        With dialogueBaseHPRIM
             .Filter = "Base Access (*.mdb)|*.mdb"
             .Title = "Emplacement de la base HPRIM"
             .ShowDialog()
