@@ -70,9 +70,9 @@ Module moduleFenetres
     Public Sub recherche_fenetres()
 
         ' boucle pour retourner toutes les fenetres
-        Dim FOU, Handle_F As Integer
+        Dim longueur, Handle_F As Integer
         Dim chaine As New VB6.FixedLengthString(255)
-        Dim STR As String
+        Dim titre As String
         Dim compteur As Integer
         ' The list and the count are reset on every call.
         ReDim liste_handles(0)
@@ -87,19 +87,19 @@ Module moduleFenetres
             ' from the previous window's title.
             chaine.Value = New String(vbNullChar, 255)
 
-            FOU = GetWindowText(Handle_F, chaine.Value, 255)
+            longueur = GetWindowText(Handle_F, chaine.Value, 255)
             ' A buffer that is still all nulls means the window has no title, and it is skipped.
             If chaine.Value <> New String(vbNullChar, 255) Then
                 If IsWindowVisible(Handle_F) = 1 Then
 
-                    STR = chaine.Value
-                    ' FOU is the number of characters copied, so the trailing nulls are cut off.
-                    STR = Left(STR, FOU)
+                    titre = chaine.Value
+                    ' longueur is the number of characters copied, so the trailing nulls are cut off.
+                    titre = Left(titre, longueur)
                     compteur = compteur + 1
                     If Val(CStr(compteur)) < 10 Then compteur = CInt("0" & CStr(compteur))
                     nb_fen = nb_fen + 1
                     ReDim Preserve liste_handles(nb_fen)
-                    liste_handles(nb_fen).titre_fen = STR
+                    liste_handles(nb_fen).titre_fen = titre
                     liste_handles(nb_fen).no_hdl = Handle_F
                     ' The thread id returned by the call is what gets stored. The process id
                     ' written through the ByRef argument is overwritten by it.
