@@ -12,10 +12,7 @@ Friend Class frmChoixUtil
     ''' reference is dropped once it closes.
     ''' </summary>
     Private Sub boutonAPropos_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonAPropos.Click
-        Dim etat As Boolean
-
-        etat = frmAPropos.Visible
-        If etat = False Then
+        If frmAPropos.Visible = False Then
             frmAPropos.ShowDialog()
             frmAPropos = Nothing
         Else
@@ -169,7 +166,7 @@ Friend Class frmChoixUtil
                     ' match is brought forward.
                     If num_thread = moduleThreads.thread_trouve Then
                         retour_api = SetForegroundWindow(moduleFenetres.liste_handles(i).no_hdl)
-                        retour_api = ShowWindow(moduleFenetres.liste_handles(i).no_hdl, 3)
+                        retour_api = ShowWindow(moduleFenetres.liste_handles(i).no_hdl, moduleFenetres.SW_SHOWMAXIMIZED)
                         Exit For
                     End If
                 End If

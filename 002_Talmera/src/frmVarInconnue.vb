@@ -404,7 +404,7 @@ ERR_lower:
         table_com.MoveLast()
         maxNumBioBaseAvantModif = table_com.Fields("num").Value
 
-        Me.WindowState = 2
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
 
         RequeteSQL = "SELECT num FROM " & nomTableHPRIMCORRESP & " ORDER BY num ASC;"
@@ -452,8 +452,8 @@ ERR_frmVar:
 	End Sub
 	
 	Private Sub frmVarInconnue_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
-        ' 2 is Maximized, so any resize puts the form back to maximized.
-        Me.WindowState = 2
+        ' Any resize puts the form back to maximized.
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
 	End Sub
 	
 	Private Sub frmVarInconnue_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
@@ -541,7 +541,6 @@ ERR_ChoixActi:
 	Private Sub ssUnite_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
 
         Dim indexclic As Short
-        Dim indexclic2 As Short
         indexclic = Mid(eventSender.name, Len(eventSender.name), 1)
 
         ' An empty unit falls back to the other box when that one has text. The recursive call
@@ -553,8 +552,7 @@ ERR_ChoixActi:
             ssunite((indexclic + 1) Mod 2).Value = True
             unite((indexclic + 1) Mod 2).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(251, 196, 121))
             ssUnite_Click(ssunite((indexclic + 1) Mod 2), New System.EventArgs())
-            indexclic2 = (indexclic + 1) Mod 2
-            uniteChoisie = indexclic2
+            uniteChoisie = (indexclic + 1) Mod 2
         End If
         If unite(indexclic).Text <> "" Then
             unite(indexclic).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(251, 196, 121))
