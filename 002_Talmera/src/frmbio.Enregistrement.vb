@@ -123,7 +123,7 @@ Partial Friend Class frmbio
                 Dim nv As Integer
                 Dim ndoc As Integer
                 nv = calcul_num_var_ext(4, nd)
-                ndoc = calcul_num_doc_ext(13, n_data)
+                ndoc = calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, n_data)
                 enr_variable(nv, ndoc, CShort(bio_base.Fields!unique.Value), CDate(date_preleve.Text), var)
             End If
         Next
@@ -238,7 +238,7 @@ Partial Friend Class frmbio
                     If bio_var.Fields("suivie").Value Then
                         nv = ts(i).num_var_ext
                         Dim ndoc As Integer
-                        ndoc = calcul_num_doc_ext(13, n_data)
+                        ndoc = calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, n_data)
                         Dim uniqueBioVar As Short = bio_var.Fields("unique").Value
                         enr_variable(nv, ndoc, uniqueBioVar, CDate(date_preleve.Text), ts(i).variable.uniteVariable(ts(i).indexParcoursLie).valeurVariable)
                     End If

@@ -55,7 +55,7 @@ Partial Friend Class frmbio
         If eff_enr Then
             ' Result rows point back to the document through num_origine, using the number
             ' calcul_num_doc_ext gives for type 13.
-            num = calcul_num_doc_ext(13, n)
+            num = calcul_num_doc_ext(frmChoixUtil.IdClasseDocBio, n)
             rst = variable.Clone
             index_enr(rst, "num_origine")
             ' Seeks again after every delete so all rows sharing num_origine are removed. The loop
