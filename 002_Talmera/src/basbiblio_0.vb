@@ -192,7 +192,7 @@ Module basbiblio_0
         Dim num_entree As Object
         Dim dom, esp, eponym, num_l As String
         Dim code_lang, e_m As String
-        Dim dqualif_ancien As String 'ERR100202
+        Dim dqualif_ancien As String
 
         cas = ""
         dom = ""
@@ -264,7 +264,7 @@ Module basbiblio_0
                     condition = Mid(condition, pos_e + 9)
                     pos_f = InStr(condition, "{", CompareMethod.Text)
                     If pos_f = 0 Then erreur_conv(s)
-                    dqualif_ancien = Left(condition, pos_f - 1)  'ERR100202
+                    dqualif_ancien = Left(condition, pos_f - 1)
                     condition = Mid(condition, pos_f)
                 End If
 
@@ -591,7 +591,7 @@ Erreur:
     '* ********************************************************************************************
 
     Public Function decode(ByRef s As String) As String
-        'SR10067 accents incorrects
+        'accents incorrects
 
         decode = s
 

@@ -43,7 +43,6 @@ Module kermit_R
         'mark_paquet_recu = Mid ( paquet_recu, 1,1 ) : inutile car 1 seul caractère
         chaine = Mid(paquet_recu_R, 2, 1)
         lg_paquet_recu_R = Asc(UnChar(chaine))
-        ' TRACE MODIF #1
         If Len(paquet_recu_R) <> (lg_paquet_recu_R + 2) Then 'y-a-til un problème avec la chaine reçue ?
             'en mode fil CS, les 3 derniers caractères d'un paquet Kermit sont : chaine de contr ôle +chr(13)
             envoi_nak(com)
@@ -166,7 +165,6 @@ Module kermit_R
         If paquet_init_R Then
             chaine = Mid(paquet_recu_R, 2, 1)
             lg_paquet_recu_R = Asc(UnChar(chaine))
-            ' TRACE MODIF #1
             If Len(paquet_recu_R) <> (lg_paquet_recu_R + 2) Then 'y-a-til un problème avec la chaine reçue ?
                 envoi_nak(com)
                 Exit Sub
