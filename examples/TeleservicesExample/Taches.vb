@@ -1,4 +1,4 @@
-' The jobs of the library as a host calls them (issues 13 and 14), each one reporting its outcome.
+' The jobs of the library as a host calls them, each one reporting its outcome.
 Imports System.ServiceModel
 Imports Teleservices.ePrescriptionService
 

@@ -6,7 +6,7 @@ Imports Teleservices
 Imports Teleservices.ePrescriptionService
 Imports TeleservicesServer
 
-' The teleservice jobs of issues 13 and 14 through the library's own code, as a host calls them, against the
+' The teleservice jobs through the library's own code, as a host calls them, against the
 ' loopback stand-ins (stubs/TeleservicesServer). The run's input is made here: a test CPS (openssl) and the card
 ' file the card stand-ins read, the servers' seed data, the host's ini settings, a directory extraction, last
 ' week's trace file with a test encryption certificate and its revocation list.
