@@ -94,11 +94,11 @@ namespace DMPLibrary.ServicesDMP
                 // to the _workingStream and save it
                 Copy(_originalStream, _workingStream);
                 _workingStream.Position = 0;
-                string requestSoapMessage = new StreamReader(_workingStream).ReadToEnd();
+                string responseSoapMessage = new StreamReader(_workingStream).ReadToEnd();
                 XmlDocument xd = new XmlDocument();
                 // LoadXml throws if the envelope is not well-formed XML, and the exception reaches
                 // the caller of the web method.
-                xd.LoadXml(requestSoapMessage);
+                xd.LoadXml(responseSoapMessage);
                 xd.Save("responseSoapMessage.xml");
                 _workingStream.Position = 0;
             }
@@ -107,9 +107,9 @@ namespace DMPLibrary.ServicesDMP
             if (message.Stage == SoapMessageStage.AfterSerialize)
             {
                 _workingStream.Position = 0;
-                string responseSoapMessage = new StreamReader(_workingStream).ReadToEnd();
+                string requestSoapMessage = new StreamReader(_workingStream).ReadToEnd();
                 XmlDocument xd = new XmlDocument();
-                xd.LoadXml(responseSoapMessage);
+                xd.LoadXml(requestSoapMessage);
                 xd.Save("requestSoapMessage.xml");
                 _workingStream.Position = 0;
 
