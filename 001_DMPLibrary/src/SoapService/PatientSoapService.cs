@@ -35,23 +35,23 @@ namespace DMPLibrary.SoapService
             return service.PatientAdd_PRPA_IN201311UV02(hl7creationMessage);
         }
 
-        public PRPA_IN201308UV02 getInfosDMP(PRPA_IN201307UV02 hl7creationMessage, VIHF.VIHF vihf, X509Certificate2 signatureCertificate, bool signVIHF, bool useCPS)
+        public PRPA_IN201308UV02 getInfosDMP(PRPA_IN201307UV02 hl7Message, VIHF.VIHF vihf, X509Certificate2 signatureCertificate, bool signVIHF, bool useCPS)
         {
           
             SoapUnknownHeader[] headers = createHeader("urn:hl7-org:v3:PRPA_IN201307UV02", vihf, signatureCertificate, signVIHF, useCPS);
             service.defineVihf(headers);
 
 #if DEBUG
-            System.Xml.Serialization.XmlSerializer securitySerializer = new System.Xml.Serialization.XmlSerializer(typeof(PRPA_IN201307UV02));
+            System.Xml.Serialization.XmlSerializer serializer = new System.Xml.Serialization.XmlSerializer(typeof(PRPA_IN201307UV02));
             // The path is relative, so the file lands in the current directory and is overwritten
             // on each call.
             using (StreamWriter sw = new StreamWriter("requestGetInfos.xml"))
             {
-                securitySerializer.Serialize(sw, hl7creationMessage);                
+                serializer.Serialize(sw, hl7Message);                
             }
 #endif
 
-            return service.PatientGetDemographics_PRPA_IN201307UV02(hl7creationMessage);
+            return service.PatientGetDemographics_PRPA_IN201307UV02(hl7Message);
         }
     }
 }
