@@ -15,7 +15,7 @@ Public Module Taches
                                     .numeroimm = VITALE.assure.Fields(VITALE_NUMERO_IMMAT), .datenais = Left(VITALE.benef(1).Fields(VITALE_DATE_NAISSANCE), 8)}
     End Function
 
-    ''' <summary>Card reading (14.4): readers, a wrong PIN refused, then both cards read with the right one.</summary>
+    ''' <summary>Card reading: readers, a wrong PIN refused, then both cards read with the right one.</summary>
     Public Function cartes() As Boolean
         journal("=== cartes")
         resultat("cartes", Not lireCartes("0000"), "code porteur erroné refusé")
@@ -41,7 +41,7 @@ Public Module Taches
         Return createContexteLPS(type_Id_National & id_National, "EXEMPLE", "EXEMPLE-HOTE", "1.00")
     End Function
 
-    ' ---------------------------------------------------------------- 13.1 e-prescription
+    ' ---------------------------------------------------------------- e-prescription
     Private Function nouvellePrescription(molecule As String, posologie As String) As SE_CREEREPRESCR_SE_CREEREPRESCR
         Dim maintenant As Date = Now
         Dim ligne As New LIGMEDICAMENTEUX_SE_CREEREPRESCR With {.NumLigne = "1", .TypeEltPrescrit = "2", .NbConditionnement = "1", .NbRenouv = "0",
@@ -147,7 +147,7 @@ Public Module Taches
         test.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- 13.2 unique id and QR code
+    ' ---------------------------------------------------------------- unique id and QR code
     Public Sub qrcode()
         initialiserServiceDeStructure(initialiserStructureTeleservice(benec, False))
         Dim id As String = creerIdentifiantUniquePrescription(Now)
@@ -198,7 +198,7 @@ Public Module Taches
         ecran.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- 13.3 health directory
+    ' ---------------------------------------------------------------- health directory
     Public Sub annuaire()
         chargerFichierAnnuaire()
         resultat("chargement de l'extraction", File.Exists(Path.Combine(basePath, "PsBase.mdb")), Path.Combine(basePath, "PsBase.mdb"))
@@ -212,7 +212,7 @@ Public Module Taches
         resultat("RPPS inconnu", getInfosAnnuaireNouveau("10009999999") Is Nothing, "aucune fiche")
     End Sub
 
-    ' ---------------------------------------------------------------- 13.4 trace mails
+    ' ---------------------------------------------------------------- trace mails
     ''' <summary>With the traces on, the first trace of the week mails last week's file (encrypted with openssl) and marks it sent.</summary>
     Public Sub traces()
         Dim dossier As String = Path.Combine(basePath, "TLSI")
@@ -228,7 +228,7 @@ Public Module Taches
                  If(dujour.Length = 1, File.ReadAllLines(dujour(0)).Length - 1 & " trace(s) dans " & Path.GetFileName(dujour(0)), "aucun fichier"))
     End Sub
 
-    ' ---------------------------------------------------------------- 14.1 INS look-up
+    ' ---------------------------------------------------------------- INS look-up
     Private Function versIndividu(r As Resultat) As INDIVIDU_INS
         Dim ins As Func(Of IdentifiantNationalSante, INS) = Function(i) New INS With {.num_identifiant = i.IdIndividu.NumIdentifiant, .cle = i.IdIndividu.Cle, .OID = i.OID}
         Dim individu As New INDIVIDU_INS With {.code = r.CR.CodeCR, .libelle = r.CR.LibelleCR, .ins_histo = New List(Of INS)}
@@ -287,7 +287,7 @@ Public Module Taches
         db.Close()
     End Sub
 
-    ' ---------------------------------------------------------------- 14.2 attending doctor
+    ' ---------------------------------------------------------------- attending doctor
     Private Function lireMT(nir As String, cle As String, dateNai As String) As SI_INFOMT_SI_INFOMT
         Dim client As New DMTServiceClient
         preparerEnTetes(client.Endpoint, True)
@@ -335,7 +335,7 @@ Public Module Taches
         resultat("historique des remboursements", dernierMessage.Contains("historique des remboursements"), "refus de la licence : " & dernierMessage)
     End Sub
 
-    ' ---------------------------------------------------------------- 14.3 rights
+    ' ---------------------------------------------------------------- rights
     Private Function acquerir(nir As String, cle As String) As Reponse_SE_INFO_ADR
         Dim fabrique As New ChannelFactory(Of ADRServicePortType)("ADR")
         preparerEnTetes(fabrique.Endpoint, True)
