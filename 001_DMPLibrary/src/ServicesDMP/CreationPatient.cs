@@ -396,7 +396,6 @@ namespace DMPLibrary.ServicesDMP
             // ignored silently.
             if (response.Item.GetType() == typeof(PRPA_IN201312UV02))
             {
-                PRPA_IN201312UV02 r =  (PRPA_IN201312UV02)response.Item; 
                 Console.WriteLine("création réussie");
                 Program.ts.TraceEvent(TraceEventType.Information, 0, "création réussie");
             }

@@ -86,8 +86,6 @@ namespace DMPLibrary.SoapService
                 request.Headers.WriteHeader(i, writer);
             }
 
-            string result = sw.ToString();
-
             // Read again so the saved text includes the replaced headers.
             RequestMessage = request.ToString();
 
