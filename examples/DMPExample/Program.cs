@@ -57,17 +57,17 @@ namespace DMPExample
             File.WriteAllText("patient.xml", "<patient><NIR_Assure>" + nirConnu + "</NIR_Assure><sexePatient>F</sexePatient><nom_Usuel>DURAND</nom_Usuel></patient>");
             Document depose = serveur.magasin.deposerDocument(nirConnu, "1.2.250.1.999.1.1.7", "Compte rendu de biologie", DateTime.Now.AddDays(-2));
 
-            titre("1. Statut du DMP d'un patient encore inconnu");
+            titre("Statut du DMP d'un patient encore inconnu");
             afficherInfos(preparer(new CreationPatient(), nirConnu).getInfosPatient(false));
 
-            titre("2. Création du DMP (patient.xml)");
+            titre("Création du DMP (patient.xml)");
             preparer(new CreationPatient(), "").launchExample(false);
 
-            titre("1. Statut après création, puis statut du patient inconnu");
+            titre("Statut après création, puis statut du patient inconnu");
             afficherInfos(preparer(new CreationPatient(), nirConnu).getInfosPatient(false));
             afficherInfos(preparer(new CreationPatient(), nirInconnu).getInfosPatient(false));
 
-            titre("5. Recherche par nom : DURAND Mariequasix, puis MARTIN Paul");
+            titre("Recherche par nom : DURAND Mariequasix, puis MARTIN Paul");
             VerifierPatient recherche = preparer(new VerifierPatient(), "");
             recherche.nom_Usuel = "DURAND";
             recherche.prenom_Beneficiaire = "Mariequasix";
@@ -76,7 +76,7 @@ namespace DMPExample
             recherche.prenom_Beneficiaire = "Paul";
             Console.WriteLine("=> trouvé : " + recherche.rechercherPatient(false));
 
-            titre("6. Certification du NIR connu, puis d'un NIR inconnu");
+            titre("Certification du NIR connu, puis d'un NIR inconnu");
             foreach (string nir in new[] { nirConnu, nirInconnu })
             {
                 VerifierPatient certification = preparer(new VerifierPatient(), "");
@@ -87,27 +87,27 @@ namespace DMPExample
                 Console.WriteLine("=> NIR " + nir + " certifié : " + certifie + ", NIR individu : " + insc);
             }
 
-            titre("7. Autorisation médecin traitant accordée");
+            titre("Autorisation médecin traitant accordée");
             Console.WriteLine("=> " + preparer(new SetAuthorization(), nirConnu).launchExample(false, actionType.AJOUT, true));
             afficherInfos(preparer(new CreationPatient(), nirConnu).getInfosPatient(false));
 
-            titre("3. Accès web du patient créé deux fois (la seconde, il existe déjà)");
+            titre("Accès web du patient créé deux fois (la seconde, il existe déjà)");
             for (int i = 0; i < 2; i++)
                 Console.WriteLine("=> accès : " + preparer(new CreationPatient(), nirConnu).creerAccesPatient(false, otpChannelTypeEnum.MAIL, "marie.durand@example.org"));
 
-            titre("4. Patients avec des documents déposés depuis 7 jours");
+            titre("Patients avec des documents déposés depuis 7 jours");
             PatientListData[] liste = null;
             bool lu = preparer(new CreationPatient(), "").getListePatientDocDeposeDepuisDateDate(false, DateTime.Now.AddDays(-7).ToString("yyyyMMdd"), ref liste);
             Console.WriteLine("=> " + lu + " : " + string.Join(", ", (liste ?? new PatientListData[0]).Select(p => p.ins + " " + p.nom + " " + p.prenom)));
 
-            titre("8. Registre : métadonnées du document, mise à jour, relecture");
+            titre("Registre : métadonnées du document, mise à jour, relecture");
             UpdateMetadonneesDocument registre = preparer(new UpdateMetadonneesDocument(), nirConnu);
             XElement entree = afficherDocuments(registre.rechercherDocuments(false, rechercheDocuments(nirConnu))).First();
             RegistryResponseType miseAJour = registre.mettreAJourMetadonnees(false, nouvelleVersion(entree, "Compte rendu de biologie (corrigé)"));
             Console.WriteLine("=> mise à jour : " + miseAJour.status);
             afficherDocuments(registre.rechercherDocuments(false, rechercheDocuments(nirConnu)));
 
-            titre("7. Autorisation retirée");
+            titre("Autorisation retirée");
             Console.WriteLine("=> " + preparer(new SetAuthorization(), nirConnu).launchExample(false, actionType.SUPPRESSION, true));
             afficherInfos(preparer(new CreationPatient(), nirConnu).getInfosPatient(false));
         }
