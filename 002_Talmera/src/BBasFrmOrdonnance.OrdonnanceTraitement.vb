@@ -15,10 +15,10 @@ Partial Module BBasFrmOrdonnance
         CursorTmp = System.Windows.Forms.Cursor.Current
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        ' A load still running from an earlier call is aborted before the treatment is reset; only
-        ' the Running state is tested.
+        ' A load still running from an earlier call is aborted before the treatment is reset; a
+        ' blocked or sleeping load counts as running.
         If thrChargeOrdo IsNot Nothing Then
-            If thrChargeOrdo.ThreadState = Threading.ThreadState.Running Then
+            If thrChargeOrdo.IsAlive Then
                 thrChargeOrdo.Abort()
                 Threading.Thread.Sleep(200)
             End If
@@ -82,6 +82,7 @@ Partial Module BBasFrmOrdonnance
                 Next
             Catch ex As Exception
             End Try
+            rdordo.Close()
         End If
         ' Reached by both branches, so the message is hidden even after an error.
         f.TOrdoEnV8.Visible = False
@@ -336,6 +337,7 @@ DiagErr1:
         Dim ValRetour As Short
         Dim i As Short
         Dim j As Integer
+        Dim k As Integer
 
         ' Read before the error handler is set, so a failure here is not caught by DiagErr1.
         Allergie = SelChampAvecNum(db_pat, "patient_data", "Allergie", patient.NumPatient, False, False)
@@ -360,7 +362,7 @@ DiagErr1:
                 patient.NbUvAllergieEcran = ExtrNum(temp, 0)
                 If patient.NbUvAllergieEcran > 0 Then ReDim patient.UvAllergieEcran(patient.NbUvAllergieEcran - 1)
                 For i = 0 To patient.NbUvAllergieEcran - 1
-                    With patient.UvAllergieEcran(i)
+                    With patient.UvAllergieEcran(i - k)
                         .NumClasse = ExtrNum(temp, 0)
                         .CodeClasse = vidal.interface_vidal.getCodeClasseUVAllergie(.NumClasse, True)
                         If .CodeClasse = "" Then
@@ -371,6 +373,7 @@ DiagErr1:
                                 patient.UvAllergieEcran(j - 1) = patient.UvAllergieEcran(j)
                             Next
                             patient.NbUvAllergieEcran -= 1
+                            k += 1
                         Else
                             .LibelleClasse = vidal.interface_vidal.getLibelleClasseUVAllergie(.NumClasse)
                             If FlgDev Then .LibelleClasse = .LibelleClasse & " ( " & .NumClasse & " )"
@@ -381,8 +384,9 @@ DiagErr1:
                 temp = Extr(tempD, 0)
                 patient.NbMedicamentAllergieEcran = ExtrNum(temp, 0)
                 If patient.NbMedicamentAllergieEcran > 0 Then ReDim patient.MedicamentAllergieEcran(patient.NbMedicamentAllergieEcran - 1)
+                k = 0
                 For i = 0 To patient.NbMedicamentAllergieEcran - 1
-                    With patient.MedicamentAllergieEcran(i)
+                    With patient.MedicamentAllergieEcran(i - k)
                         .NumClasse = ExtrNum(temp, 0)
                         .CodeClasse = vidal.interface_vidal.getCodeClasseMedicament(.NumClasse, True)
                         If .CodeClasse = "" Then
@@ -391,6 +395,7 @@ DiagErr1:
                                 patient.MedicamentAllergieEcran(j - 1) = patient.MedicamentAllergieEcran(j)
                             Next
                             patient.NbMedicamentAllergieEcran -= 1
+                            k += 1
                         Else
                             .LibelleClasse = vidal.interface_vidal.getLibelleClasseMedicament(.CodeClasse)
                             If FlgDev Then .LibelleClasse = .LibelleClasse & " ( " & .NumClasse & " )"
@@ -401,8 +406,9 @@ DiagErr1:
                 temp = Extr(tempD, 0)
                 patient.NbSubstanceAllergieEcran = ExtrNum(temp, 0)
                 If patient.NbSubstanceAllergieEcran > 0 Then ReDim patient.SubstanceAllergieEcran(patient.NbSubstanceAllergieEcran - 1)
+                k = 0
                 For i = 0 To patient.NbSubstanceAllergieEcran - 1
-                    With patient.SubstanceAllergieEcran(i)
+                    With patient.SubstanceAllergieEcran(i - k)
                         .NumClasse = ExtrNum(temp, 0)
                         .CodeClasse = vidal.interface_vidal.getCodeClasseSubstance(.NumClasse, True)
                         If .CodeClasse = "" Then
@@ -411,6 +417,7 @@ DiagErr1:
                                 patient.SubstanceAllergieEcran(j - 1) = patient.SubstanceAllergieEcran(j)
                             Next
                             patient.NbSubstanceAllergieEcran -= 1
+                            k += 1
                         Else
                             .LibelleClasse = vidal.interface_vidal.getLibelleAllergieSubstance(.NumClasse)
                             If FlgDev Then .LibelleClasse = .LibelleClasse & " ( " & .CodeClasse & " )"
@@ -421,8 +428,9 @@ DiagErr1:
                 temp = Extr(tempD, 0)
                 patient.NbClasseAllergieEcran = ExtrNum(temp, 0)
                 If patient.NbClasseAllergieEcran > 0 Then ReDim patient.ClasseAllergieEcran(patient.NbClasseAllergieEcran - 1)
+                k = 0
                 For i = 0 To patient.NbClasseAllergieEcran - 1
-                    With patient.ClasseAllergieEcran(i)
+                    With patient.ClasseAllergieEcran(i - k)
                         .NumClasse = ExtrNum(temp, 0)
                         .LibelleClasse = vidal.interface_vidal.getLibelleClasse(.NumClasse, True)
                         If .LibelleClasse = "" Then
@@ -431,6 +439,7 @@ DiagErr1:
                                 patient.ClasseAllergieEcran(j - 1) = patient.ClasseAllergieEcran(j)
                             Next
                             patient.NbClasseAllergieEcran -= 1
+                            k += 1
                         End If
                     End With
                 Next
@@ -444,6 +453,7 @@ DiagErr1:
 ' Also reached on normal completion, so the check below runs with or without an error. After an
 ' error CalculClasseAllergiePatient is skipped.
 DiagErr1:
+        If Not FlgDev AndAlso Err().Number <> 0 Then MsgBox(Err().Number & " : " & Err().Description, MsgBoxStyle.Exclamation, "TransfertAllergieBaseMemoire")
         If FlgControleDecomp And Allergie <> "" Then
             ' Re-encodes the lists with the stored leading character and compares the result with
             ' the stored text.
