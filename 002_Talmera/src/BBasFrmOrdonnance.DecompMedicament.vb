@@ -354,6 +354,7 @@ Err_Decomp:
 			' "nom" holds the medication labels joined by " - ", in the same order as
 			' Medicament().
 			tmpString = rsd.Fields("nom").Value
+			rsd.Close()
 			indice = 1
 			
 			For i = 0 To TransfertOrdonnanceBaseMemoire.NbMedicament - 1
@@ -364,7 +365,7 @@ Err_Decomp:
 					' "... " followed by its segment of "nom".
 					If .NumMed = 0 Then
 						.NumMed = 1
-						If SaveIndice > 0 Then .LibelleMed = "... " & Mid(tmpString, indice, SaveIndice - indice - 1)
+						If SaveIndice > 0 Then .LibelleMed = "... " & Mid(tmpString, indice, SaveIndice - indice)
 						If .FlgMedEnVersion8 Then StopDev("libellemed : " & .LibelleMed)
 					End If
 					
