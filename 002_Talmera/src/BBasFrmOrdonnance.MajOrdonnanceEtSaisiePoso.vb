@@ -315,6 +315,8 @@ Partial Module BBasFrmOrdonnance
             If rs_docu.Fields("num_patient").Value <> patient.NumPatient Or rs_docu.Fields("classe").Value <> 12S Then Exit Do
             rs_docu.MoveNext()
         Loop
+        rs_docu.Close()
+        rs_docu = Nothing
 
     End Sub
 
