@@ -32,8 +32,10 @@ Partial Module BBasFrmOrdonnance
             Select Case Trim(Unite)
                 Case ""
                     ' Going down from a whole number borrows one unit, e.g. "2" becomes "1 3/4".
-                    Unite = " 3/4"
-                    NbU = Val(NbU) - 1
+                    If Val(NbU) >= 1 Then
+                        Unite = " 3/4"
+                        NbU = Val(NbU) - 1
+                    End If
                 Case "1/4"
                     Unite = " "
                 Case "1/2"
@@ -206,7 +208,7 @@ Partial Module BBasFrmOrdonnance
                 While i > 0
                     dp = InStr(i, s, "TITRE", CompareMethod.Text)
                     If dp = 0 Then
-                        Stop
+                        Exit While
                     Else
                         s = Left(s, i - 1) & Mid(s, dp)
                         dp = 0
