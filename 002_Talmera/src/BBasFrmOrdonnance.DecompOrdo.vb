@@ -158,6 +158,7 @@ Partial Module BBasFrmOrdonnance
 
             Case Else
                 StopDev("")
+                GoTo L1
         End Select
 
         DecompOrdo = True
@@ -278,6 +279,7 @@ L1:
         If NumOrdo <= 1 Or NumOrdo = RR.Properties("sep_demo").Value Then
             CtrlEffaceOrdo = False
         End If
+        RR.Close()
     End Function
 
     '***************************************************************************
