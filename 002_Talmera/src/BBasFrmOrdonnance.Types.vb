@@ -612,7 +612,7 @@ Partial Module BBasFrmOrdonnance
 						End If
 						' The title is only used when it lies inside the opening tag, before its
 						' "}". For {BLOC TITRE="Posologie"}, Titre becomes "Posologie: ".
-						If PositionTitre < Position Then
+						If PositionTitre > 0 And PositionTitre < Position Then
 							Titre = Mid(Sgml, PositionTitre + 1, Position - PositionTitre - 1)
 							If Mid(Titre, 1, 1) = """" Then Titre = Mid(Titre, 2)
 							If Mid(Titre, Len(Titre), 1) = """" Then Titre = Mid(Titre, 1, Len(Titre) - 1)
@@ -827,6 +827,9 @@ Transfert_fin:
 			Call TransfertInterditBaseMemoire(patient)
 			'et les allergies
 			Call TransfertAllergieBaseMemoire(patient)
+		Else
+			rsPatient.Close()
+			rsPatient = Nothing
 		End If
 	End Sub
 
