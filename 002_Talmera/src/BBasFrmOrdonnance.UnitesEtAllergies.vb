@@ -99,7 +99,7 @@ Partial Module BBasFrmOrdonnance
                 End If
                 ' Same chain the other way: k(x, i1) = 4 and k = 10 give k(x, i2) = 40.
                 If Medicament.k(Ind1, i2) = 0 And Medicament.k(Ind1, i1) <> 0 Then
-                    Temp = Medicament.k(Ind1, i1) / k
+                    Temp = k * Medicament.k(Ind1, i1)
                     If Medicament.k(Ind1, i2) <> Temp And Medicament.k(Ind1, i2) <> 0 Then StopDev("")
                     Medicament.k(Ind1, i2) = k * Medicament.k(Ind1, i1)
                     If Medicament.k(i2, Ind1) <> 1 / Temp And Medicament.k(i2, Ind1) <> 0 Then StopDev("")
@@ -238,6 +238,7 @@ Partial Module BBasFrmOrdonnance
             If Trim(Rs.Fields("nom").Value) = Trim(NomVariable) Then NumVariable = Rs.Fields("num").Value : Exit For
             Rs.MoveNext()
         Next
+        Rs.Close()
         If FlgRechercheNumSeulement = False Then
             SqlInit()
             SqlAjout("num_forme", CShort(2), False)
@@ -270,6 +271,7 @@ Partial Module BBasFrmOrdonnance
                     End If
                     Rs.MovePrevious()
                 Loop
+                Rs.Close()
                 SqlAjout("num", NumVariable, False)
                 ' The caller receives the number returned by SqlInsert.
                 NumVariable = SqlInsert(db_com, "var_base", 0)
@@ -411,6 +413,7 @@ Partial Module BBasFrmOrdonnance
                 .NiveauClasse = NiveauClasse
             End With
             NbSubstanceAllergie = NbSubstanceAllergie + 1
+            AjouteSubstanceAllergie = True
         End If
     End Function
 
