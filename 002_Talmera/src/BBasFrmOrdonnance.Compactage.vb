@@ -54,7 +54,7 @@ Partial Module BBasFrmOrdonnance
         Flg = Flg Or ((SUniteOld = "application nasale") And (SUniteNew = "application"))
         Flg = Flg Or ((SUniteOld = "aspiration buccale") And (SUniteNew = "bouffée"))
         Flg = Flg Or ((SUniteOld = "aspiration buccale") And (SUniteNew = "dose"))
-        Flg = Flg Or ((SUniteOld = "aspiration buccale") And (SUniteNew = " inhalation"))
+        Flg = Flg Or ((SUniteOld = "aspiration buccale") And (SUniteNew = "inhalation"))
         Flg = Flg Or ((SUniteOld = "cp. sub lingual") And (SUniteNew = "comprimé"))
         Flg = Flg Or ((SUniteOld = "cuiller mesure") And (SUniteNew = "cuillère-mesure"))
         Flg = Flg Or ((SUniteOld = "cuiller mesure") And (SUniteNew = "cuillère-mesure de 2,5 ml"))
