@@ -169,6 +169,7 @@ Partial Module BBasFrmOrdonnance
 
         OuvertureBase(dbMed, NomCompletBaseMed,)
         OuvertureTable(dbMed, rsMedCor, "cor")
+        IndexEnr(rsMedCor, "num")
 
         Do Until RsClasse.EOF
             ' Only class 12 rows are kept; every other cache row is deleted.
