@@ -464,6 +464,7 @@ DeCompTableauProduit_Error:
       UpdateEnr(rs, False)
       rs.MoveNext()
     Loop
+    rs.Close()
 
   End Sub
   ''' <summary>
