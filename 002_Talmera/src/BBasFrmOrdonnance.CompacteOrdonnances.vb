@@ -50,7 +50,7 @@ Partial Module BBasFrmOrdonnance
                         ' gives 1.30.
                         PosoSemp.QuantitePatient = vb.Int(PosoSemp.QuantitePosoSemp * patient.SurfaceCorporelle * 100) / 100
                         PosoSemp.FlgControlable = patient.SurfaceCorporelle > 0
-                        If patient.Poids = 0 Then
+                        If patient.SurfaceCorporelle <= 0 Then
                             PosoSemp.LibelleNonControlable = "Poids ou Taille NON SAISI"
                         End If
                     Case Else
