@@ -163,10 +163,10 @@ Partial Module BBasFrmOrdonnance
                 PosoSemp.FrequenceSempEnJours = 2
             ElseIf PosoSemp.LibelleFrequenceSemp = "toutes les 72 heures" Then
                 PosoSemp.FrequenceSempEnJours = 3
-            ElseIf PosoSemp.LibelleFrequenceSemp = "toutes les n heures" Then
+            ElseIf InStr(PosoSemp.LibelleFrequenceSemp, "toutes les n heures") = 1 Then
                 ii = InStr(PosoSemp.LibelleFrequenceSemp, "(")
                 Dim jj As Short = InStr(Mid(PosoSemp.LibelleFrequenceSemp, ii + 1), " ")
-                PosoSemp.FrequenceSempEnJours = Val(Mid(PosoSemp.LibelleFrequenceSemp, ii + 1, jj - 1)) / 12
+                PosoSemp.FrequenceSempEnJours = Val(Mid(PosoSemp.LibelleFrequenceSemp, ii + 1, jj - 1)) / 24
             ElseIf InStr(PosoSemp.LibelleFrequenceSemp, "Par 24 heures") = 1 Then '06/04/2000
                 PosoSemp.FrequenceSempEnJours = 1
             ElseIf PosoSemp.LibelleFrequenceSemp = "Par 48 heures" Then
