@@ -50,7 +50,7 @@ Partial Module basbase
 		r = zzzWork.OpenDatabase(s1)
 		rr = zzzWork.OpenDatabase(s2)
 		' on vide les tables de la base duplicata
-		For i = 0 To rr.TableDefs.Count - 1
+		For i = rr.TableDefs.Count - 1 To 0 Step -1
 			If (rr.TableDefs.Item(i).Attributes And DAO.TableDefAttributeEnum.dbSystemObject) = 0 Then
 				' Flag -1 drops each user table. 0 empties every table. 1 keeps records whose num
 				' is 1 or less or equals sep_demo. 2 keeps records whose num is at most sep_demo.
@@ -121,7 +121,7 @@ sortie:
 			If (rr.TableDefs.Item(j).Attributes And DAO.TableDefAttributeEnum.dbSystemObject) = 0 Then
 				On Error Resume Next
 				' si la table existe dans les deux base
-				If r.TableDefs.Item(rr.TableDefs.Item(j).Name).Name = rr.TableDefs.Item(j).Name Then
+				If BaseUtil.TestPresenceTable(r, rr.TableDefs.Item(j).Name) Then
 					' The handler is restored before copying so that copy_table failures reach
 					' err_copy.
 					On Error GoTo err_copy
