@@ -123,7 +123,7 @@ Module BasFichier
         If FlgStar1 Then nom2 = Left(nom2, Len(nom2) - 1)
 
         ' GetExtension keeps the dot, so ".t*" keeps ".t" and matches ".txt". For "*.*" the prefix
-        ' is ".", which a file with no extension does not start with, so such files never match
+        ' is ".", and a file with no extension is accepted as well, so every file matches
         ' "*.*".
         FlgStar2 = (InStr(ext2, "*") = Len(ext2)) And (Len(ext2) > 0)
         If FlgStar2 Then ext2 = Left(ext2, Len(ext2) - 1)
@@ -137,7 +137,7 @@ Module BasFichier
 
         Libelle = "Différence dans l'extension : " & ext1 & " , " & ext2
         If FlgStar2 Then
-            If InStr(ext1, ext2, CompareMethod.Text) <> 1 Then GoTo Err
+            If InStr(ext1, ext2, CompareMethod.Text) <> 1 And Not (ext2 = "." And ext1 = "") Then GoTo Err
         Else
             If ext1 <> ext2 Then GoTo Err
         End If
@@ -570,6 +570,7 @@ Err:
                         Libelle = "Difference à l'octet n° " & n & " : " & Bytes1(n) & " - " & Bytes2(n)
                         LibelleErreur = Libelle
                         zzzCompareFichiers = False
+                        FileClose(NumFichier1, NumFichier2)
                         Exit Function
                     End If
                 End While
@@ -1144,7 +1145,7 @@ ErrLibelle:
         End If
         Extension = System.IO.Path.GetExtension(NomOrigine)
         Libelle = "Erreur dans l'extension du nom Origine: " & NomOrigine
-        If NomDestination2 = "$$$" Then
+        If Extension = ".$$$" Then
             GoTo Err
         End If
         Extension = System.IO.Path.GetExtension(NomDestination)
