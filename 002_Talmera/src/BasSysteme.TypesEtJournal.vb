@@ -362,6 +362,7 @@ Partial Module BasSysteme
 	Sub AjouteJournal(ByRef s As String, Optional ByRef FlgForceEcritureJournal As Boolean = False)
 
 		Dim cFich As Short
+		Static EnErreur As Boolean
 
 		On Error Resume Next
 
@@ -383,8 +384,10 @@ Partial Module BasSysteme
 
 			' Under Resume Next, a failure in open, print or close leaves Err set at this point.
 			' StopDev then records which form and control were active.
-			If Err.Number <> 0 Then
+			If Err.Number <> 0 And Not EnErreur Then
+				EnErreur = True
 				StopDev()
+				EnErreur = False
 			End If
 
 		End If
