@@ -49,6 +49,7 @@ Partial Module BasSysteme
 	
 	Public Function ControleMinMax(ByRef Valeur As Object, ByRef Vmin As Object, ByRef Vmax As Object, Optional ByRef FlgModifValeur As Boolean = False, Optional ByRef LibelleErreur As String = "", Optional ByRef Debordement As Short = 0, Optional ByRef LibelleDetail As String = "") As Boolean
 		Dim StError As Boolean
+		Dim ValeurInitiale As Object = Valeur
 		' StError is True when the value is inside the range, so True means no error.
 		StError = Valeur >= Vmin And Valeur <= Vmax
 		Debordement = 0
@@ -64,13 +65,13 @@ Partial Module BasSysteme
 				On Error GoTo Error_Renamed
 				' Example: Valeur 5, Vmin 10, Vmax 20 without FlgModifValeur gives False and
 				' Debordement -5.
-				Debordement = Valeur - Vmin
+				Debordement = ValeurInitiale - Vmin
 			End If
 			If Valeur > Vmax Then 
 				If FlgModifValeur Then Valeur = Vmax
 				Debordement = IdMaxInteger
 				On Error GoTo Error_Renamed
-				Debordement = Valeur - Vmax
+				Debordement = ValeurInitiale - Vmax
 			End If
 		End If
 		ControleMinMax = StError
@@ -198,10 +199,10 @@ Etiq_Return:
 		' With a null buffer this call only returns the size needed, in LgBuff; the next call
 		' reads the value into a buffer of that size.
 		LectureCleDansBdr = RegQueryValueEx(Hkey, ValueName, 0, 0, 0, LgBuff)
-		If LectureCleDansBdr <> 0 Then GoTo Error_Renamed
+		If LectureCleDansBdr <> 0 Then RegCloseKey(Hkey) : GoTo Error_Renamed
 		Value = New String(" "c, LgBuff)
 		LectureCleDansBdr = RegQueryValueEx(Hkey, ValueName, 0, 0, Value, LgBuff)
-		If LectureCleDansBdr <> 0 Then GoTo Error_Renamed
+		If LectureCleDansBdr <> 0 Then RegCloseKey(Hkey) : GoTo Error_Renamed
 		LectureCleDansBdr = RegCloseKey(Hkey)
 		If LectureCleDansBdr <> 0 Then GoTo Error_Renamed
 		' Only one trailing Chr(0) is removed.
@@ -228,7 +229,7 @@ Error_Renamed:
 		EcritureCleDansBdr = RegOpenKey(HKEY_CURRENT_USER, KeyName, Hkey)
 		If EcritureCleDansBdr <> 0 Then GoTo Error_Renamed
 		EcritureCleDansBdr = RegSetValueEx(Hkey, ValueName, 0, REG_SZ, Value, Len(Value))
-		If EcritureCleDansBdr <> 0 Then GoTo Error_Renamed
+		If EcritureCleDansBdr <> 0 Then RegCloseKey(Hkey) : GoTo Error_Renamed
 		EcritureCleDansBdr = RegCloseKey(Hkey)
 		If EcritureCleDansBdr <> 0 Then GoTo Error_Renamed
 		EcritureCleDansBdr = LectureCleDansBdr(KeyName, ValueName, StVerif)
