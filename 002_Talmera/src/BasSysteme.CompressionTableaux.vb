@@ -253,7 +253,7 @@ Partial Module BasSysteme
                             For In4 = LBound(tableau, 4) To _
                                     UBound(tableau, 4)
                                 AffectationVariable(tableau(In1, In2, _
-                                        In3, In4), ExtrNum(s_, 0))
+                                        In3, In4), Extr(s_, 0))
                             Next
                         Next
                     Next
