@@ -14,9 +14,9 @@ Partial Module BasSysteme
         Dim VtMax As Integer
         Dim Vt1 As Object
 
-        ' The outer pass always covers positions 1 to 256, whatever n is; only the inner scan
-        ' stops at n. Each pass moves the smallest of positions i to n into position i.
-        For i = 1 To nb
+        ' The outer pass covers positions 1 to n, and the inner scan also stops at n. Each pass
+        ' moves the smallest of positions i to n into position i.
+        For i = 1 To n
             IMin = i
             For IMinTab = i + 1 To n
                 Vt1 = t.Ele(IMinTab)
@@ -214,7 +214,7 @@ Partial Module BasSysteme
 
         Dim FullDate As String = CStr(DateNum)
 
-        If Len(FullDate) < 4 Then
+        If Len(FullDate) < 6 Then
             ExtractDate = "0000"
         Else
             ' All but the last six digits form the year/month part: 1203000045 gives "1203".
@@ -481,8 +481,8 @@ Partial Module BasSysteme
 
         Valeur = CShort(Valeur1) + CShort(Valeur2)
 
-        While (Valeur > 127 Or Valeur < -128)
-            If (Valeur > 127) Then
+        While (Valeur > 255 Or Valeur < 0)
+            If (Valeur > 255) Then
                 Valeur = Valeur - 256
             Else
                 Valeur = Valeur + 256
@@ -502,19 +502,19 @@ Partial Module BasSysteme
     '---------------------------------------------------------------------------------
     Function CalculDifferenceByte(ByRef Valeur1 As Byte, ByRef Valeur2 As Byte) As Byte
 
-        Dim Valeur As Byte
+        Dim Valeur As Short
 
-        Valeur = CByte(Valeur1 - Valeur2)
+        Valeur = CShort(Valeur1) - CShort(Valeur2)
 
-        While (Valeur > 127 Or Valeur < -128)
-            If (Valeur > 127) Then
+        While (Valeur > 255 Or Valeur < 0)
+            If (Valeur > 255) Then
                 Valeur = Valeur - 256
             Else
                 Valeur = Valeur + 256
             End If
         End While
 
-        CalculDifferenceByte = Valeur
+        CalculDifferenceByte = CByte(Valeur)
 
     End Function
 
@@ -529,7 +529,7 @@ Partial Module BasSysteme
 
         Dim Valeur As Double
 
-        Valeur = CDbl(Valeur1 - Valeur2)
+        Valeur = CDbl(Valeur1) - CDbl(Valeur2)
 
         While (Valeur > 2147483647 Or Valeur < -2147483648)
             If (Valeur > 2147483647) Then
