@@ -483,7 +483,6 @@ ERREUR:
                 MsgBox("No program is associated with *.txt files.", MsgBoxStyle.Critical)
             Case Else
                 MsgBox("An unexpected error occured.", MsgBoxStyle.Critical)
-                Resume
         End Select
         CodeRetour = -1
         ExecFichier = CodeRetour
