@@ -83,7 +83,7 @@ erreur:
         l1 = Cp1
         QueryPerformanceCounter(l1)
         Cp1 = l1
-        t = System.Diagnostics.Stopwatch.GetTimestamp
+        t = Now.ToOADate()
         ' CalculTime adds this offset to every counter reading taken in seconds, so CalculTime
         ' follows whatever this sum gives.
         OffsetTimer = (CDbl(t) * 24 * 60 * 60) - (Cp1 / FrequenceClock)
@@ -150,7 +150,7 @@ erreur:
             If x.parent.visible = False Then
                 x.parent.visible = True
             Else
-                If x.parent.parent.visible Then
+                If x.parent.parent Is Nothing OrElse x.parent.parent.visible Then
                     x.parent.refresh()
                 End If
             End If
@@ -329,7 +329,7 @@ erreur:
     End Sub
 
     Public Function FormatTime() As String
-        FormatTime = Format(Now(), "dd/MM/yyyy hh:mm:ss .fff")
+        FormatTime = Format(Now(), "dd/MM/yyyy HH:mm:ss .fff")
     End Function
 
     Public Sub GestionFontSize(ByRef c As Control, ByRef key As Short, ByRef Button As Short)
