@@ -523,7 +523,7 @@ Partial Module BasSysteme
     ''' unhandled message must go on to it through CallWindowProc, and it must be set back before
     ''' the window is destroyed.
     ''' </summary>
-    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Long) As Integer
+    Public Declare Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
     Public Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal hwnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
     ''' <summary>
@@ -667,7 +667,7 @@ Partial Module BasSysteme
     '
     Public Const black As Integer = &H0S
     Public Const RED As Integer = &HFFS
-    Public Const GREEN As Integer = &H808000
+    Public Const GREEN As Integer = &HFF00
     Public Const YELLOW As Integer = &HFFFF
     Public Const blue As Integer = &HFF0000
     Public Const MAGENTA As Integer = &HFF00FF
@@ -876,7 +876,7 @@ Partial Module BasSysteme
     Public Const SE_ERR_FNF As Short = 2S
     Public Const SE_ERR_NOASSOC As Short = 31S
 
-    Public Const INFINITE As Integer = &HFFFF
+    Public Const INFINITE As Integer = &HFFFFFFFF
     ''' <summary>
     ''' Result of WaitForSingleObject when the delay expires before the object is signalled;
     ''' WAIT_OBJECT_0 means it was signalled.
