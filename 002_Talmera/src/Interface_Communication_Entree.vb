@@ -68,11 +68,14 @@ Public Class Interface_Communication_Entree
         If num_medecin > 0 Then
             Dim rs As DAO.Recordset = hprim.base_com.OpenRecordset("SELECT nom, prenom FROM medecin_base WHERE num = " & num_medecin)
             If rs IsNot Nothing Then
-                If Not rs.EOF Then
-                    nom_med = rs.Fields("nom").Value()
-                    pre_med = rs.Fields("prenom").Value()
-                End If
-                rs.Close()
+                Try
+                    If Not rs.EOF Then
+                        nom_med = rs.Fields("nom").Value()
+                        pre_med = rs.Fields("prenom").Value()
+                    End If
+                Finally
+                    rs.Close()
+                End Try
             End If
         End If
         ' Runs even when no doctor row was found, with both names empty.
@@ -89,8 +92,8 @@ Public Class Interface_Communication_Entree
             dessin.Fields("num_consult").Value = 1
             dessin.Fields("date").Value = Date.Now
             dessin.Fields("nom").Value = nomDocument
-            ' Right keeps the last three characters, so ".pdf" is stored as "pdf".
-            dessin.Fields("extension").Value = Right(IO.Path.GetExtension(cheminFichier), 3)
+            ' Mid drops the leading dot, so ".pdf" is stored as "pdf".
+            dessin.Fields("extension").Value = Mid(IO.Path.GetExtension(cheminFichier), 2)
             ' File.Copy throws if the target already exists. The copy runs before update_enr, so a
             ' failure leaves update_enr uncalled.
             IO.File.Copy(cheminFichier, cheminBasesTeltarex & "/basedoc/" & numDoc & IO.Path.GetExtension(cheminFichier))
@@ -144,18 +147,22 @@ Public Class Interface_Communication_Entree
             If identMedecin.Length = 0 And num_medecin > 0 Then
                 Dim rs As DAO.Recordset = hprim.base_com.OpenRecordset("SELECT nom, prenom FROM medecin_base WHERE num = " & num_medecin)
                 If rs IsNot Nothing Then
-                    If Not rs.EOF Then
-                        identMedecin = rs.Fields("nom").Value()
-                        prenommed = rs.Fields("prenom").Value()
-                    End If
-                    rs.Close()
+                    Try
+                        If Not rs.EOF Then
+                            identMedecin = rs.Fields("nom").Value()
+                            prenommed = rs.Fields("prenom").Value()
+                        End If
+                    Finally
+                        rs.Close()
+                    End Try
                 End If
             End If
             ' frm_pb_medecin marks pasMedDansBase(resulSelect) once a doctor is picked: size it as the VSM path does.
             ReDim Preserve pasMedDansBase(nbTotalMess)
             mVSMTeltarex.chargerMedecinEtPatient(identMedecin, prenommed, False)
         Catch ex As Exception
-
+            AjouteJournal(ex.Message, True)
+            num_medecin = 0
         End Try
 
     End Sub
