@@ -40,7 +40,7 @@ Erreur:
     End Sub
 	
 	Private Sub boutonMenu_MouseUp(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-		Dim Index As Short = CShort(Mid(eventSender, Len(eventSender), 1))
+		Dim Index As Short = CShort(Mid(eventSender.Name, Len(eventSender.Name), 1))
 		
 		On Error GoTo boutonMenu_MouseUp_Error
 		
