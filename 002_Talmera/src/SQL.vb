@@ -81,10 +81,10 @@ Module SQL
       i = 1
       Do While True
          j = InStr(i, sRet, "é")
-         If j = 0 Then
+         If j = 0 Or (InStr(i, sRet, "è") > 0 And InStr(i, sRet, "è") < j) Then
             j = InStr(i, sRet, "è")
          End If
-         If j = 0 And Not FlgPasPourCarE Then
+         If Not FlgPasPourCarE And (j = 0 Or (InStr(i, sRet, "e") > 0 And InStr(i, sRet, "e") < j)) Then
             j = InStr(i, sRet, "e")
          End If
          If j = 0 Then
@@ -505,7 +505,7 @@ Module SQL
       sMsg = "SqlRecordset: " & vbCrLf
       sMsg = sMsg & "   - Base: "
       If IsNothing_Renamed(db) Then
-         sMsg = sMsg & db.Name & vbCrLf
+         sMsg = sMsg & vbCrLf
          sMsg = sMsg & "   - sReq: "
          sMsg = sMsg & sReq
          Call MsgDefaut("Erreur " & sMsg & vbCrLf & vbCrLf &
@@ -614,7 +614,7 @@ ErreurSql: ' Pour un type d'erreur standard de DAO 3.5
       sMsg = "SqlExecute: " & vbCrLf
       sMsg = sMsg & "   - Base: "
       If IsNothing_Renamed(db) Then
-         sMsg = sMsg & db.Name & vbCrLf
+         sMsg = sMsg & vbCrLf
          sMsg = sMsg & "   - sReq: "
          sMsg = sMsg & sReq
          Call MsgDefaut("Erreur " & sMsg & vbCrLf & vbCrLf &
