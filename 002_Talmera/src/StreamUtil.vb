@@ -4,9 +4,10 @@ Imports System.IO.Compression
 Public Module StreamUtil
 
     Public Sub exporterDataDansFichier(data As Byte(), filePath As String)
-        Dim s As FileStream = New FileStream(filePath, FileMode.Create)
-        s.Write(data, 0, data.Length)
-        s.Close()
+        Using s As FileStream = New FileStream(filePath, FileMode.Create)
+            s.Write(data, 0, data.Length)
+            s.Close()
+        End Using
     End Sub
 
     ' Read all bytes from source stream and write them to the destination stream sequentially
