@@ -113,7 +113,7 @@ Public Sub SortListView(ByRef ListView As ListView, _
             .Tag = .Text & Chr(0) & .Tag
           
             strTempDate = CDate(.Text)
-            .Text = VB6.Format(strTempDate, strFormat)
+            .Text = IIf(IsDate(.Text), VB6.Format(strTempDate, strFormat), "")
             
           End With
         Next intCpt
@@ -123,7 +123,7 @@ Public Sub SortListView(ByRef ListView As ListView, _
             .Tag = .Text & Chr(0) & .Tag
           
             strTempDate = CDate(.Text)
-            .Text = VB6.Format(strTempDate, strFormat)
+            .Text = IIf(IsDate(.Text), VB6.Format(strTempDate, strFormat), "")
             End With
         Next intCpt
       End If
@@ -240,10 +240,12 @@ Class ListViewItemComparer
             If _estDate Then
                 If ascend Then
                     ' In ascending order, a cell that is not a date sorts after a valid date.
+                    If Not IsDate(CType(x, ListViewItem).SubItems(col).Text) AndAlso Not IsDate(CType(y, ListViewItem).SubItems(col).Text) Then Return String.Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)
                     If Not IsDate(CType(x, ListViewItem).SubItems(col).Text) Then Return 1
                     If Not IsDate(CType(y, ListViewItem).SubItems(col).Text) Then Return -1
                     Return Date.Compare(CDate(CType(x, ListViewItem).SubItems(col).Text), CDate(CType(y, ListViewItem).SubItems(col).Text))
                 Else
+                    If Not IsDate(CType(y, ListViewItem).SubItems(col).Text) AndAlso Not IsDate(CType(x, ListViewItem).SubItems(col).Text) Then Return String.Compare(CType(y, ListViewItem).SubItems(col).Text, CType(x, ListViewItem).SubItems(col).Text)
                     If Not IsDate(CType(y, ListViewItem).SubItems(col).Text) Then Return 1
                     If Not IsDate(CType(x, ListViewItem).SubItems(col).Text) Then Return -1
                     Return Date.Compare(CDate(CType(y, ListViewItem).SubItems(col).Text), CDate(CType(x, ListViewItem).SubItems(col).Text))
