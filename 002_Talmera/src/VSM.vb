@@ -15,8 +15,8 @@ Public Class VSM
     Public cda As CDAFile
 
     ''' <summary>
-    ''' Filled in VSM_Load from the local record. btIntegrer_Click uses its treatment count to find
-    ''' where the shared summary's rows begin in lALD.
+    ''' Filled in VSM_Load from the local record. btIntegrer_Click starts its row counter at its
+    ''' treatment count.
     ''' </summary>
     Public oldPatho As clPathologies
 
@@ -114,6 +114,7 @@ Public Class VSM
                 itm.SubItems.Add(t.code)
                 itm.SubItems.Add(t.posologie)
                 itm.SubItems.Add(t.dateDebut)
+                itm.Tag = t
                 itm.Checked = True
                 Me.lALD.Items.Add(itm)
             End If
@@ -218,11 +219,11 @@ Public Class VSM
         End If
 
         For i = 0 To patient.NbUvAllergieEcran - 1
-            With patient.UvAllergieEcran(i)
+            With patient.UvAllergieEcran(i - (UBound(patient.UvAllergieEcran) + 1 - patient.NbUvAllergieEcran))
                 .NumClasse = ExtrNum(Allergie) ' UV esculape
                 .CodeClasse = interface_vidal.getCodeClasseUVAllergie(.NumClasse, True) ' codif-vidal
-                ' An entry with no Vidal code is removed by shifting the later entries down one
-                ' slot and reducing the count. The array keeps its size.
+                ' An entry with no Vidal code is removed by reducing the count, so the next entry
+                ' is read into its slot. The array keeps its size.
                 If .CodeClasse = "" Then
                     MessageBox.Show("Une allergie à une UV non existante a été détectée, cette allergie va être supprimée : " & .NumClasse)
                     For j As Integer = i + 1 To patient.NbUvAllergieEcran - 1
@@ -247,7 +248,7 @@ Public Class VSM
         End If
 
         For i = 0 To patient.NbMedicamentAllergieEcran - 1
-            With patient.MedicamentAllergieEcran(i)
+            With patient.MedicamentAllergieEcran(i - (UBound(patient.MedicamentAllergieEcran) + 1 - patient.NbMedicamentAllergieEcran))
                 .NumClasse = ExtrNum(Allergie) ' UV esculape
                 .CodeClasse = interface_vidal.getCodeClasseMedicament(.NumClasse, True) ' codif-vidal
                 If .CodeClasse = "" Then
@@ -272,7 +273,7 @@ Public Class VSM
         End If
 
         For i = 0 To patient.NbSubstanceAllergieEcran - 1
-            With patient.SubstanceAllergieEcran(i)
+            With patient.SubstanceAllergieEcran(i - (UBound(patient.SubstanceAllergieEcran) + 1 - patient.NbSubstanceAllergieEcran))
                 .NumClasse = ExtrNum(Allergie) ' UV esculape
                 .CodeClasse = interface_vidal.getCodeClasseSubstance(.NumClasse, True) ' codif-vidal
                 If .CodeClasse = "" Then
@@ -295,7 +296,7 @@ Public Class VSM
             ReDim patient.ClasseAllergieEcran(patient.NbClasseAllergieEcran - 1)
         End If
         For i = 0 To patient.NbClasseAllergieEcran - 1
-            With patient.ClasseAllergieEcran(i)
+            With patient.ClasseAllergieEcran(i - (UBound(patient.ClasseAllergieEcran) + 1 - patient.NbClasseAllergieEcran))
                 .NumClasse = ExtrNum(Allergie) ' UV esculape
                 .LibelleClasse = interface_vidal.getLibelleClasse(.NumClasse, True) ' libelle du produit
                 If .LibelleClasse = "" Then
@@ -778,18 +779,22 @@ Erreur:
         If rs.EOF = False Then
             max_docu = rs.Fields("num").Value
         End If
+        rs.Close()
         Dim rs_1 As Recordset = db_docu.OpenRecordset("docu_data")
 
         '########################################################################
         'ALD
         Dim i As Integer
-        ' Relies on lALD holding the local treatments first, followed by one row per shared
-        ' treatment in the same order. Row i is then the row for t.
+        ' Each row added for a shared treatment holds that treatment in its Tag. A treatment
+        ' dropped as already listed has no row and is skipped.
         i = oldPatho.traitementAuLongCours.Count
         For Each t As clTraitementAuLongCours In cda.pathologies.traitementAuLongCours
-            Dim it As ListViewItem = Me.lALD.Items(i) 'using the index to find out if the ald is in the old ald
+            Dim it As ListViewItem = Nothing 'using the tag to find the row of the ald
+            For Each row As ListViewItem In Me.lALD.Items
+                If row.Tag Is t Then it = row
+            Next
 
-            If it.Checked = True Then
+            If it IsNot Nothing AndAlso it.Checked = True Then
                 ' Only white rows, which come from the shared summary, create a new chronic
                 ' prescription. Green rows already exist in docu_data.
                 If it.BackColor = Color.White Then
@@ -862,6 +867,7 @@ Erreur:
             End If
             i = i + 1
         Next
+        rs_1.Close()
 
         table_pat.Update()
         table_pat.Close()

@@ -46,6 +46,8 @@ Public Class CourrierTests
         CommunicationLibrary.traiterMessage.CDAEnCours = Nothing
         ' Bases qu'un test précédent a pu ouvrir à la demande, dans son installation.
         db_loinc = Nothing : db_med = Nothing : interface_vidal = Nothing
+        ' Le patient qu'un test précédent a chargé : un programme qui démarre n'en tient aucun.
+        patient = Nothing
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -78,7 +80,13 @@ Public Class CourrierTests
                                                    CType(f, frm_pb_patient)._SSChoix_0.PerformClick()
                                                    CType(f, frm_pb_patient).bouton_continuer.PerformClick()
                                                ElseIf TypeOf f Is VSM Then
-                                                   CType(f, VSM).btIntegrer.PerformClick()
+                                                   ' Une intégration qui échoue se note (son erreur) et ferme l'écran, pour que la relève finisse.
+                                                   Try
+                                                       CType(f, VSM).btIntegrer.PerformClick()
+                                                   Catch ex As Exception
+                                                       vues.Add(ex.Message)
+                                                       f.Close()
+                                                   End Try
                                                Else
                                                    vues.AddRange(f.Controls.Cast(Of Control)().Select(Function(c) c.Text))
                                                    f.Close()
@@ -119,6 +127,32 @@ Public Class CourrierTests
                      Assert.Single(installation.Lire("basepat", "SELECT ant_med, post_it, fact_pro FROM patient_data WHERE num = 2")))
         Assert.Contains("$58$", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
         Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(installation.Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+    End Sub
+
+    ''' <summary>Un volet qui redit un traitement (même code) n'en montre et n'en prescrit qu'un.</summary>
+    <Fact>
+    Public Sub UnTraitementQueLeVoletRepeteNeSePrescritQuUneFois()
+        CreerPatiente()
+        Dim vsm As String = File.ReadAllText(Path.Combine(donnees, "courrier", "3-vsm.eml"))
+        Dim traitement As String = Text.RegularExpressions.Regex.Match(vsm, "<entry><substanceAdministration.*?</entry>", Text.RegularExpressions.RegexOptions.Singleline).Value
+        Dim repete As String = Path.Combine(installation.Dossier, "traitement-repete.eml")
+        File.WriteAllText(repete, vsm.Replace(traitement, traitement & traitement.Replace("matin et soir", "le midi")))
+        Relever(repete)
+        Assert.Equal({"VSM:VSM"}, vues.Distinct())
+        Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(installation.Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
+    End Sub
+
+    ''' <summary>Une allergie du dossier à une UV sortie de la base est ôtée (message), la suivante reste.</summary>
+    <Fact>
+    Public Sub UneAllergieInconnueDeLaBaseEstOteeEtLaSuivanteGardee()
+        CreerPatiente()
+        installation.Executer("basesemp", "INSERT INTO t00 (num, f0, f1, fg) VALUES (594, '000059', 'UV59', 'PENICILLINE G'); INSERT INTO t4b (num, f0, f2, f3) VALUES (595, '000059', 'PENICILLINE G', 60000001)")
+        installation.Executer("basepat", "UPDATE patient_data SET Allergie = '¤1¤$2$7$594$¤$0$¤$0$¤$0$¤' WHERE num = 2")
+        ' La base des médicaments, qu'une ordonnance ou un volet intégré plus tôt laisse ouverte.
+        Teleservices.BaseUtil.OuvertureBase(db_med, chemin_local & "basesemp.mdb")
+        Relever("courrier/3-vsm.eml")
+        Assert.Contains("VSM:VSM", vues)
+        Assert.StartsWith("¤1¤$1$594$¤", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
     End Sub
 
     ''' <summary>
