@@ -326,6 +326,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 		For i = 0 To monrs.RecordCount - 1
 			monrs.MoveNext()
 		Next i
+		monrs.Close()
 	End Sub
 
 
@@ -370,7 +371,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 			End If
 			SQL.SqlAjout("f1", ChampLib)
 
-			ChampLib = CStr(monrs.Fields("f5").Value)
+			ChampLib = CStr(RemplaceNull(monrs.Fields("f5").Value, ""))
 			j = InStr(ChampLib, Libelleold, CompareMethod.Text)
 			If j > 0 Then
 				ChampLib = Mid(ChampLib, 1, j - 1) & Libellenew & Mid(ChampLib, j + Len(Libelleold))
