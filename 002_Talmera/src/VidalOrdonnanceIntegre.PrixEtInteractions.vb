@@ -9,6 +9,7 @@ Partial Class VidalOrdonnanceIntegre
 
         Dim rs As DAO.Recordset
         Dim i As Short
+        Dim nb As Integer
 
         ' Zero marks "no price yet" for the comparison in the loop. If no row matches, both prices
         ' stay 0 and NbBoiteCalcule keeps its incoming value.
@@ -24,15 +25,16 @@ Partial Class VidalOrdonnanceIntegre
                 ' Rounds the box count up: 30 units at 28 per box gives Int(1.07 + 0.999999) = 2,
                 ' while exactly 56 gives Int(2.999999) = 2. A remainder under 0.000001 of a box
                 ' rounds down.
-                NbBoiteCalcule = Int(NbUcd / rs.Fields("fnbUcd").Value + 0.999999)
+                nb = Int(NbUcd / rs.Fields("fnbUcd").Value + 0.999999)
             Else
-                NbBoiteCalcule = 0
+                nb = 0
             End If
             ' And binds tighter than Or. The first row is always taken while prix is still 0;
             ' after that a row wins only if it has a positive price and a lower total.
-            If prix = 0 Or rs.Fields("fPrix").Value > 0 And prix > rs.Fields("fPrix").Value * NbBoiteCalcule Then
-                prix = rs.Fields("fPrix").Value * NbBoiteCalcule
-                PrixRmbt = rs.Fields("fPrixRmbt").Value * NbBoiteCalcule
+            If prix = 0 Or rs.Fields("fPrix").Value > 0 And prix > rs.Fields("fPrix").Value * nb Then
+                prix = rs.Fields("fPrix").Value * nb
+                PrixRmbt = rs.Fields("fPrixRmbt").Value * nb
+                NbBoiteCalcule = nb
             End If
 
 
@@ -301,6 +303,9 @@ Partial Class VidalOrdonnanceIntegre
 
         End If
 
+        rs.Close()
+        rs = Nothing
+        Return True
     End Function
 
 End Class
