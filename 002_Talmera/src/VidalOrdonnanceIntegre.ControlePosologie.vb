@@ -133,45 +133,49 @@ Partial Friend Class VidalOrdonnanceIntegre
                             Case 0
                                 Trouve = False
                             Case 1 ' Age
-                                If Val(patient.age) < rs.Fields("t2g.f1").Value And Val(patient.age) > rs.Fields("t2g.f2").Value Then
+                                If Val(patient.age) < rs.Fields("t2g.f1").Value Or Val(patient.age) > rs.Fields("t2g.f2").Value Then
                                     Trouve = True
                                 End If
                             Case 2 ' Poids
                                 If patient.Poids > 0 Then
-                                    If patient.Poids < rs.Fields("t2g.f1").Value And patient.Poids > rs.Fields("t2g.f2").Value Then
+                                    If patient.Poids < rs.Fields("t2g.f1").Value Or patient.Poids > rs.Fields("t2g.f2").Value Then
                                         Trouve = True
                                     End If
                                 End If
                             Case 3 ' (Enceinte)
                                 If patient.Amenorrhee > 0 Then
-                                    If (patient.Amenorrhee < rs.Fields("t2g.f1").Value And patient.Amenorrhee > rs.Fields("t2g.f2").Value) Or rs.Fields("t2g.f2").Value = 0 Then
+                                    If (patient.Amenorrhee < rs.Fields("t2g.f1").Value Or (patient.Amenorrhee > rs.Fields("t2g.f2").Value And rs.Fields("t2g.f2").Value <> 0)) Then
                                         Trouve = True
+                                        FlgEnceinte = True
                                     End If
                                 Else
                                     If FlgAllaitement Then
                                         ProdSuivant = "Patiente en Age de procréer"
                                         Trouve = True
+                                        FlgEnceinte = True
                                     End If
                                 End If
                             Case 4 ' (Allaitant)
                                 If patient.Allaitement <> 0 Then
-                                    If (patient.Allaitement < rs.Fields("t2g.f1").Value And (patient.Allaitement > rs.Fields("t2g.f2").Value Or rs.Fields("t2g.f2").Value = 0)) Then
+                                    If (patient.Allaitement < rs.Fields("t2g.f1").Value Or (patient.Allaitement > rs.Fields("t2g.f2").Value And rs.Fields("t2g.f2").Value <> 0)) Then
                                         Trouve = True
+                                        FlgEnceinte = True
                                     End If
                                 Else
                                     If FlgAllaitement Then
                                         ProdSuivant = "Patiente en Age d'allaiter"
                                         Trouve = True
+                                        FlgEnceinte = True
                                     End If
                                 End If
                             Case 5 ' Clearance
                                 If patient.ClairanceCreatinine > 0 Then
-                                    If patient.ClairanceCreatinine < rs.Fields("t2g.f1").Value And patient.ClairanceCreatinine > rs.Fields("t2g.f2").Value Then
+                                    If patient.ClairanceCreatinine < rs.Fields("t2g.f1").Value Or patient.ClairanceCreatinine > rs.Fields("t2g.f2").Value Then
                                         Trouve = True
                                     End If
                                 End If
                             Case 6
-                                If patient.sexe < rs.Fields("t2g.f1").Value And patient.sexe > rs.Fields("t2g.f2").Value Then
+                                If patient.sexe < rs.Fields("t2g.f1").Value Or patient.sexe > rs.Fields("t2g.f2").Value Then
                                     Trouve = True
                                 End If
                             Case Else
