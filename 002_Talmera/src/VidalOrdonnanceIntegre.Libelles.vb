@@ -102,6 +102,12 @@ Partial Class VidalOrdonnanceIntegre
             molecule_produit = s_posologie & " -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -  -" & vbCrLf _
                                         & s1
         End If
+        r1.Close() : r1 = Nothing
+        r2.Close() : r2 = Nothing
+        r3.Close() : r3 = Nothing
+        rcnc.Close() : rcnc = Nothing
+        rz.Close() : rz = Nothing
+        rcmp.Close() : rcmp = Nothing
     End Function
     Public Function getListeLibelleClasseSemp() As List(Of String) Implements Vidal_interface.getListeLibelleClasseSemp
         Dim liste As New List(Of String)
@@ -421,6 +427,8 @@ Partial Class VidalOrdonnanceIntegre
         End If
 
         If rs.EOF Then
+            rs.Close()
+            rs = Nothing
             Return False
         End If
 
