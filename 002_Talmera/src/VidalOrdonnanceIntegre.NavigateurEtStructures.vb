@@ -118,8 +118,8 @@ Partial Friend Class VidalOrdonnanceIntegre
             resultat = ""
         Else
             resultat = CStr(rs.Fields("f2").Value)
-            rs.Close()
         End If
+        rs.Close()
         Return resultat
     End Function
 
@@ -135,6 +135,7 @@ Partial Friend Class VidalOrdonnanceIntegre
         where = BBasFrmOrdonnance.CalculWhereLibelle(code, "f3", False)
         rs = SQL.SqlSelect(db_med, table, where, ordre, champs)
         If rs.EOF Then
+            rs.Close()
             resultat = CInt("")
         Else
             resultat = CInt(rs.Fields("f0").Value)
