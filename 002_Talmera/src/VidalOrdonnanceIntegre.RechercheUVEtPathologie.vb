@@ -85,6 +85,8 @@ Partial Friend Class VidalOrdonnanceIntegre
 					rs = Nothing
 					rs = SqlSelect(db_med, from, where, Orderby, select_Renamed, "", "", TempsExecuteSql, True)
 					If rs.EOF Then
+						rs.Close()
+						rs = Nothing
 						FlgLibelleCurseur = True
 					End If
 				End If
@@ -310,6 +312,8 @@ End_Renamed:
         rI = rRechercheUVParLibelle(SRecherche, FlgTriPrix)
 
         RechercheUVLPPParLibelle(False, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, rI)
+        rI.Close()
+        rI = Nothing
     End Sub
 
     Private Function rRecherchePathologieParLibelle(ByRef libelle As String) As DAO.Recordset
@@ -421,6 +425,7 @@ End_Renamed:
         If rs.EOF Then
             ' An id with no row gives an empty code.
             getCim10ParId = ""
+            rs.Close()
         Else
             getCim10ParId = rs.Fields("f3").Value
             rs.Close()
@@ -446,6 +451,7 @@ End_Renamed:
         If rs.EOF Then
             ' Option Strict Off converts "0" to 0, so an unknown code returns id 0.
             getIdParCim10 = "0"
+            rs.Close()
         Else
             getIdParCim10 = rs.Fields("f0").Value
             rs.Close()
@@ -484,7 +490,7 @@ End_Renamed:
         Next
         rI.Close()
         rI = Nothing
-        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
 End Class
