@@ -88,6 +88,8 @@ Partial Friend Class VidalOrdonnanceIntegre
                     'Cas des lignes de templates, libellé texte stocké dans lagenda 'Lib pres'
                     'ce n'est pas un propre médicament issue d'une base médicamenteuse
                     Medicament.CodeSpecialiteGlobal = "000000"
+                    Med.Close()
+                    Med = Nothing
                     Med = SelEnrF0(db_med, "t4e", Medicament.NumMed \ 10)
                     Medicament.LibelleUv = CStr(Med.Fields("f1").Value)
                     Medicament.LibellePublicUv = Medicament.LibelleUv
@@ -100,6 +102,8 @@ Partial Friend Class VidalOrdonnanceIntegre
                 End If
 
                 'Recherche dans la table 254 (médicaments associés)
+                Med.Close()
+                Med = Nothing
                 Med = SelEnrNum(db_med, "cor", CInt(Medicament.NumMed \ 10))
                 ' A missing cor row only triggers StopDev; the fields keep their previous values.
                 If Med.RecordCount = 0 Then StopDev("")
@@ -112,6 +116,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                     Medicament.FlgValide = True
                 End If
                 ' This exit leaves the return value False even when cor supplied a name.
+                Med.Close()
                 Exit Function
             End If
 
@@ -301,7 +306,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                         'UPGRADE_WARNING: Format a été mis à niveau vers Microsoft.VisualBasic.Compatibility.VB6.Format. Cliquez pour plus d'informations : ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="43AA74FC"'
                         Medicament.LibelleModeCalcul = "Remboursement de " & VB6.Format(Medicament.Pourcentage + "00") & " % sur le Prix Public  = " & VB6.Format(Medicament.PrixRmbt, "0.00") & " €"
                     Case 4
-                        Medicament.PrixRmbt = ArrondiPrix(CSng((Medicament.prix * Medicament.Pourcentage) + Medicament.PrixBase))
+                        Medicament.PrixRmbt = ArrondiPrix(CSng((Medicament.prix * Medicament.Pourcentage / 100) + Medicament.PrixBase))
                         'UPGRADE_WARNING: Format a été mis à niveau vers Microsoft.VisualBasic.Compatibility.VB6.Format. Cliquez pour plus d'informations : ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="43AA74FC"'
                         Medicament.LibelleModeCalcul = "Remboursement Forfaitaire de " & VB6.Format(Medicament.PrixBase, "0.00") & " € + " & VB6.Format(Medicament.Pourcentage + "00") & " % sur le Prix Public = " & VB6.Format(Medicament.PrixRmbt, "0.00") & " €"
                     ' This is a tiered rate: TauxA applies up to PrixBase and TauxB applies to the
@@ -593,6 +598,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 ' Errors caught here return False after StopDev.
 Erreur:
         StopDev("")
+        If Not Med Is Nothing Then Med.Close()
         Exit Function
 
     End Function
