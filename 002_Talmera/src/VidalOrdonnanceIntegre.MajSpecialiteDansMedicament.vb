@@ -115,11 +115,11 @@ Partial Friend Class VidalOrdonnanceIntegre
                     Medicament.produit(Medicament.NbProduit - 1).CodeProduit = Medicament.CodeSpecialiteGlobal
                     Medicament.produit(Medicament.NbProduit - 1).LibelleProduit = SelChampAvecF0(db_med, "t4b", "flibelledci", Medicament.CodeSpecialiteGlobalSiDci(i_iBoucleProduit), False, False)
                 Else
-                    Medicament.NbProduit = Medicament.NbProduit + rs.RecordCount
+                    Medicament.NbProduit = Medicament.NbProduit + j_rs.RecordCount
                     If Medicament.NbProduit > 0 Then
                         ReDim Preserve Medicament.produit(Medicament.NbProduit - 1)
                     End If
-                    For y As Short = 0 To rs.RecordCount - 1
+                    For y As Short = 0 To j_rs.RecordCount - 1
                         Medicament.produit(Medicament.NbProduit - 1 - y).CodeProduit = j_rs.Fields("f1").Value
                         Medicament.produit(Medicament.NbProduit - 1 - y).LibelleProduit = j_rs.Fields("t4b.f2").Value
                         j_rs.MoveNext()
@@ -384,6 +384,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                                 If k_bFaitUppercasePremiereLettre.RecordCount > 0 Then
                                     .LibelleType = k_bFaitUppercasePremiereLettre.Fields("f1").Value
                                 End If
+                                k_bFaitUppercasePremiereLettre.Close()
                                 .BorneInf = rs_indirect.Fields("f1").Value
                                 .BorneSup = rs_indirect.Fields("f2").Value
                                 .CodeUniteBorne = rs_indirect.Fields("f3").Value
@@ -394,6 +395,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                                 If k_bFaitUppercasePremiereLettre.RecordCount > 0 Then
                                     .LibelleUniteBorne = k_bFaitUppercasePremiereLettre.Fields("f1").Value
                                 End If
+                                k_bFaitUppercasePremiereLettre.Close()
                                 .TypeDescripteur = RemplaceNull(rs_indirect.Fields("f6").Value, "")
                                 Select Case .TypeDescripteur
                                     Case ""
@@ -518,9 +520,9 @@ Partial Friend Class VidalOrdonnanceIntegre
                                 .LibelleClasse = rs_indirect.Fields("t27.f2").Value
                                 .QuantiteClasse = RemplaceNull(rs_indirect.Fields("t07.f4").Value, 0)
                                 If .QuantiteClasse > 1 Then
-                                    .LibelleUnite = LectureUniteParNum(rs_indirect.Fields("t07.f5").Value).libelle
-                                Else
                                     .LibelleUnite = LectureUniteParNum(rs_indirect.Fields("t07.f5").Value).libellePluriel
+                                Else
+                                    .LibelleUnite = LectureUniteParNum(rs_indirect.Fields("t07.f5").Value).libelle
                                 End If
                             End With
                             Medicament.NbSubstanceActive = Medicament.NbSubstanceActive + 1
@@ -531,9 +533,9 @@ Partial Friend Class VidalOrdonnanceIntegre
                                 .LibelleClasse = rs_indirect.Fields("t27.f2").Value
                                 .QuantiteClasse = RemplaceNull(rs_indirect.Fields("t07.f4").Value, 0)
                                 If .QuantiteClasse > 1 Then
-                                    .LibelleUnite = LectureUniteParNum(RemplaceNull(rs_indirect.Fields("t07.f5").Value, 0)).libelle
-                                Else
                                     .LibelleUnite = LectureUniteParNum(RemplaceNull(rs_indirect.Fields("t07.f5").Value, 0)).libellePluriel
+                                Else
+                                    .LibelleUnite = LectureUniteParNum(RemplaceNull(rs_indirect.Fields("t07.f5").Value, 0)).libelle
                                 End If
                             End With
                             Medicament.NbExcipient = Medicament.NbExcipient + 1
@@ -841,6 +843,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 rs_direct.Close()
             ElseIf Not rs Is Nothing Then
                 rs.Close()
+                rs_direct.Close()
             End If
 
             ' All queued changes to the t4b row are written in one update, keyed on the global
