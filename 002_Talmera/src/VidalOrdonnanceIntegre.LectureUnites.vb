@@ -233,6 +233,9 @@ Partial Friend Class VidalOrdonnanceIntegre
                     If Unite.NumUnite = Unite.NumUniteReference And Unite.OrdreGrandeur <> 1 Then
                         BasSysteme.StopDev("")
                     End If
+                Else
+                    rs.Close()
+                    rs = Nothing
                 End If
             Else
                 'Unités personnalisées
@@ -394,7 +397,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                     If rs.Fields("fHopital").Value Then
                         libelle = "   *** HOS ***" & libelle
                     End If
-                    If rs.Fields("fprixucd").Value = 0 Then
+                    If rs.Fields("fprixucd").Value = 0 AndAlso Not BBasFrmOrdonnance.MedicamentEtranger(libelle) Then
                         liste.Items.Add(New VB6.ListBoxItem(libelle, rs.Fields("num").Value))
                     End If
 
@@ -402,6 +405,9 @@ Partial Friend Class VidalOrdonnanceIntegre
                 Next
             End If
         End If
+
+        If rs IsNot Nothing Then rs.Close()
+        rs = Nothing
 
         RechercheMedicamentParSubstance = nbenr
 
@@ -504,6 +510,7 @@ Partial Friend Class VidalOrdonnanceIntegre
                 If rs.RecordCount > 0 Then
                     rs.MoveFirst()
                 End If
+                NumDernierProduitInsere = 0
                 For i = 0 To rs.RecordCount - 1
                     If NumDernierProduitInsere <> rs.Fields("num").Value Then
                         libelle = rs.Fields("f3").Value
@@ -527,6 +534,9 @@ Partial Friend Class VidalOrdonnanceIntegre
             End If
 
         End If
+
+        If rs IsNot Nothing Then rs.Close()
+        rs = Nothing
 
         RechercheMedicamentParIntentionTherapeutique = nbenr
 
