@@ -8,7 +8,7 @@ Partial Class VidalOrdonnanceIntegre
 
 	''' <summary>
 	''' Returns the record count, not the number of items listed. With triParPrixUCD, rows with
-	''' fprixucd of 0 or less are counted but not shown. An idTypeMedLoc other than 1 to 4 leaves
+	''' fprixucd of 0 are listed after the priced ones. An idTypeMedLoc other than 1 to 4 leaves
 	''' the list cleared and returns 0.
 	''' </summary>
 	Public Function RechercheMedicamentParClasse(ByRef classe As String, ByRef liste As ListBox, ByVal idTypeMedLoc As Short, ByVal triParPrixUCD As Boolean) As Integer Implements Vidal_interface.RechercheMedicamentParClasse
@@ -49,7 +49,7 @@ Partial Class VidalOrdonnanceIntegre
 			iCpt = iCpt + rec.RecordCount
 			For H = 0 To rec.RecordCount - 1
 				' Under price sort, rows are ordered by fPrixUcd, so the ones at 0 come first;
-				' this test keeps them out of the list.
+				' this test leaves them to the second pass below.
 				If Not triParPrixUCD Or rec.Fields("fprixucd").Value > 0 Then
 					szInfo = rec.Fields("fg").Value
 					If rec.Fields("fRetire").Value Then
@@ -70,7 +70,7 @@ Partial Class VidalOrdonnanceIntegre
 				End If
 				rec.MoveNext()
 			Next H
-			If Not triParPrixUCD Then
+			If triParPrixUCD Then
 				If rec.RecordCount > 0 Then
 					' MoveFirst raises an error on an empty DAO recordset, hence the count check.
 					rec.MoveFirst()
@@ -92,6 +92,11 @@ Partial Class VidalOrdonnanceIntegre
 					rec.MoveNext()
 				Next H
 			End If
+		End If
+
+		If Not rec Is Nothing Then
+			rec.Close()
+			rec = Nothing
 		End If
 
 		RechercheMedicamentParClasse = iCpt
