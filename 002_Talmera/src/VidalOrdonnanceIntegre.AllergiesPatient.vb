@@ -43,10 +43,13 @@ Partial Friend Class VidalOrdonnanceIntegre
 							End If
 							tblclassedesubstances.MoveNext()
 						Next 
+						tblclassedesubstances.Close()
 					End If
 					tbsubstances.MoveNext()
 				Next 
+				tbsubstances.Close()
 			End If
+			tblclasseallergie.Close()
 		Next 
 		For i = 0 To CShort(patient.NbMedicamentAllergieEcran - 1)
 			tbsubstances = Me.rRechercheSubstancesDansProduit(patient.MedicamentAllergieEcran(i).CodeClasse)
@@ -64,9 +67,11 @@ Partial Friend Class VidalOrdonnanceIntegre
 						End If
 						tblclassedesubstances.MoveNext()
 					Next 
+					tblclassedesubstances.Close()
 				End If
 				tbsubstances.MoveNext()
 			Next 
+			tbsubstances.Close()
 		Next 
 		For i = 0 To CShort(patient.NbSubstanceAllergieEcran - 1)
 			' An entered substance is always kept as a substance when no class is derived from it.
@@ -80,11 +85,12 @@ Partial Friend Class VidalOrdonnanceIntegre
 					End If
 					tblclassedesubstances.MoveNext()
 				Next 
+				tblclassedesubstances.Close()
 			End If
 		Next 
 		'Ajoute les classes d'allergie du patient dans Talmera
 		For i = 0 To CShort(patient.NbClasseAllergieEcran - 1)
-			BBasFrmOrdonnance.AjouteClasseAllergie(patient.ClasseAllergieEcran(i).NumClasse, patient.ClasseAllergieEcran(i).LibelleClasse & "Classe: " & patient.ClasseAllergieEcran(i).LibelleClasse, 0, patient.NbClasseAllergiePatient, patient.ClasseAllergiePatient)
+			BBasFrmOrdonnance.AjouteClasseAllergie(patient.ClasseAllergieEcran(i).NumClasse, "Classe: " & patient.ClasseAllergieEcran(i).LibelleClasse, 0, patient.NbClasseAllergiePatient, patient.ClasseAllergiePatient)
 		Next 
 	End Sub
 
@@ -103,6 +109,8 @@ Partial Friend Class VidalOrdonnanceIntegre
 		If tb.RecordCount > 0 Then
 			CodeSub = CStr(tb.Fields("f0").Value)
 		End If
+		tb.Close()
+		tb = Nothing
 		CalculCodeSubstanceReference = CodeSub
 	End Function
 
@@ -291,6 +299,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 									.LibelleClasse = tbclassepatho.Fields("f2").Value
 									.NumClasse = lngnumt4n
 								End With
+								tbclassepatho.Close()
 								.NbClassePatho = .NbClassePatho + 1
 							End If
 						End If
