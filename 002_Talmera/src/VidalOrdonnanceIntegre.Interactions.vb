@@ -263,9 +263,9 @@ Partial Class VidalOrdonnanceIntegre
         val_var = RemplaceNull(valeur_variable(calcul_num_var_ext(9, NumVarPhysio(5 - 2))), "")
 
 
-        ' Breastfeeding is only read for sex codes 2 and 3, with the same week count and the same
+        ' Breastfeeding is only read for sex codes 2, 3 and 5, with the same week count and the same
         ' 1000-week cutoff.
-        If val_var <> "" And (patient.sexe = 2 Or patient.sexe = 3) Then
+        If val_var <> "" And (patient.sexe = 2 Or patient.sexe = 3 Or patient.sexe = 5) Then
             patient.DateAllaitement = Extr(val_var)
             patient.Allaitement = (CDate(sDateJour).ToOADate - patient.DateAllaitement.ToOADate) / 7
             If patient.Allaitement > 1000 Then patient.Allaitement = 0
@@ -295,7 +295,7 @@ Partial Class VidalOrdonnanceIntegre
             'Créatinine
             Quoi = "t50.f0 , t50.f1"
             m_ts = "t2G inner join t50 on t2g.f4 = t50.f0"
-            Criter = "( ( t2g.f0 = 4 ) AND ( t2g.f1 <= " & patient.ClairanceCreatinine & " ) AND ( t2g.f2 >= " & patient.ClairanceCreatinine & " ) )"
+            Criter = "( ( t2g.f0 = 5 ) AND ( t2g.f1 <= " & patient.ClairanceCreatinine & " ) AND ( t2g.f2 >= " & patient.ClairanceCreatinine & " ) )"
             rec_.Close()
             rec_ = Nothing
             rec_ = SqlSelect(bascommun.db_med, m_ts, Criter, , Quoi, , , , True)
