@@ -339,7 +339,7 @@ Friend Class VidalOrdonnanceLibrary
             Medicament.LibelleSpecialite = product.Name
             Medicament.LibelleReduitSpecialite = pack.ShortName
             Medicament.LibellePublicSpecialite = product.PrescriptionName
-            Medicament.PrixUcdSpecialite = pack.PublicPrice
+            Medicament.PrixUcdSpecialite = pack.UcdPrice
 
             Medicament.FlgSurveillanceRenforcee = False
 
@@ -661,7 +661,7 @@ Friend Class VidalOrdonnanceLibrary
         Next i
 
         For i = 0 To patient.NbClasseAllergieEcran - 1
-            BBasFrmOrdonnance.AjouteClasseAllergie(patient.ClasseAllergieEcran(i).NumClasse, patient.ClasseAllergieEcran(i).LibelleClasse & "Classe: " & patient.ClasseAllergieEcran(i).LibelleClasse, 0, patient.NbClasseAllergiePatient, patient.ClasseAllergiePatient)
+            BBasFrmOrdonnance.AjouteClasseAllergie(patient.ClasseAllergieEcran(i).NumClasse, "Classe: " & patient.ClasseAllergieEcran(i).LibelleClasse, 0, patient.NbClasseAllergiePatient, patient.ClasseAllergiePatient)
         Next i
 
     End Sub
@@ -874,8 +874,8 @@ Friend Class VidalOrdonnanceLibrary
         End If
 
         libelle = ""
-        ' Only sexe = 1 is sent as MALE. Every other value, including 0, is sent as FEMALE.
-        Dim precautionList As ProductPrecautionEppList = vapi.GetService(Of PrecautionService).SearchByProductIdsAndEpp(listUv, patient.DateNaissance, patient.Poids, newpatient, patient.Amenorrhee, patient.ClairanceCreatinine, IIf(patient.sexe = 1, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE))
+        ' Only sexe = 1 or 4 is sent as MALE. Every other value, including 0, is sent as FEMALE.
+        Dim precautionList As ProductPrecautionEppList = vapi.GetService(Of PrecautionService).SearchByProductIdsAndEpp(listUv, patient.DateNaissance, patient.Poids, newpatient, patient.Amenorrhee, patient.ClairanceCreatinine, IIf(patient.sexe = 1 Or patient.sexe = 4, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE))
         Dim precautionCouple As PrecautionEPPCouple
         For Each precautionCouple In precautionList.PrecautionEppCouples
             CalculInteractionPhysio += 1
@@ -886,7 +886,7 @@ Friend Class VidalOrdonnanceLibrary
             End If
         Next
 
-        Dim contraIndicationList As ProductContraIndicationEppList = vapi.GetService(Of ContraIndicationService).SearchByProductsIdsAndEpp(listUv, patient.DateNaissance, patient.Poids, newpatient, patient.Amenorrhee, patient.ClairanceCreatinine, IIf(patient.sexe = 1, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE))
+        Dim contraIndicationList As ProductContraIndicationEppList = vapi.GetService(Of ContraIndicationService).SearchByProductsIdsAndEpp(listUv, patient.DateNaissance, patient.Poids, newpatient, patient.Amenorrhee, patient.ClairanceCreatinine, IIf(patient.sexe = 1 Or patient.sexe = 4, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE))
         Dim contraIndicationCouple As ContraIndicationEPPCouple
         For Each contraIndicationCouple In contraIndicationList.ContraIndicationEPPCoupleList
             CalculInteractionPhysio += 1
@@ -1076,7 +1076,7 @@ Friend Class VidalOrdonnanceLibrary
                 Dim A As Single = CSng(s)
                 ' The dose sent is QuantitePrise times FrequencePrise: 2 units taken 3 times gives
                 ' 6. The product and route lists are sent empty.
-                Dim pagedPosologyAlertList As PosologyAlertList = vapi.GetService(Of PosologyService).CheckNumberOfDoseForProductIdIndicationIdsRouteIds(Medicament.NumUv, Medicament.Posologie.poso(i).Prise(j).QuantitePrise * Medicament.Posologie.poso(i).Prise(j).FrequencePrise, Medicament.Posologie.poso(i).Prise(j).NumUniteQuantite, False, Medicament.Posologie.poso(i).Prise(j).FrequencePrise, getUniteFrequence(Medicament.Posologie.poso(i).Prise(j).NumUniteFrequence), 0, Medicament.Posologie.poso(i).Prise(j).QuantiteTotalePrise, VidalAPI.Domain.DurationType.DAY, 0, VidalAPI.Domain.DurationType.NONE, 0, VidalAPI.Domain.DurationType.NONE, IIf(patient.sexe = 1, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE), A, patient.Poids, patient.taille, patient.ClairanceCreatinine, VidalAPI.Domain.HepaticInsufficiency.NO, listUv, listVoie)
+                Dim pagedPosologyAlertList As PosologyAlertList = vapi.GetService(Of PosologyService).CheckNumberOfDoseForProductIdIndicationIdsRouteIds(Medicament.NumUv, Medicament.Posologie.poso(i).Prise(j).QuantitePrise * Medicament.Posologie.poso(i).Prise(j).FrequencePrise, Medicament.Posologie.poso(i).Prise(j).NumUniteQuantite, False, Medicament.Posologie.poso(i).Prise(j).FrequencePrise, getUniteFrequence(Medicament.Posologie.poso(i).Prise(j).NumUniteFrequence), 0, Medicament.Posologie.poso(i).Prise(j).QuantiteTotalePrise, VidalAPI.Domain.DurationType.DAY, 0, VidalAPI.Domain.DurationType.NONE, 0, VidalAPI.Domain.DurationType.NONE, IIf(patient.sexe = 1 Or patient.sexe = 4, VidalAPI.Domain.Gender.MALE, VidalAPI.Domain.Gender.FEMALE), A, patient.Poids, patient.taille, patient.ClairanceCreatinine, VidalAPI.Domain.HepaticInsufficiency.NO, listUv, listVoie)
                 For Each alerts As PosologyAlert In pagedPosologyAlertList
                     Dim [Lib] As String = ""
 
