@@ -216,12 +216,13 @@ Friend Class ApiCrypt
         Dim DateMsg As String
         Dim body As String
         Dim expediteur As String
+        Dim client As OpenPop.Pop3.Pop3Client = Nothing
 
         Try
 
 
             If Not (m_varServeur_pop.Length = 0) Then
-                Dim client As New OpenPop.Pop3.Pop3Client()
+                client = New OpenPop.Pop3.Pop3Client()
 
                 client.Connect(Serveur_pop, 110, Not True)
 
@@ -308,7 +309,7 @@ Friend Class ApiCrypt
                             End If
 
                             MsgBox("Vous avez reçu un message qui n'est pas un résultat APICrypt ! (Body sans APICRYPT)" & vbCrLf & vbCrLf & " Sujet : " & sujet & vbCrLf & " Expéditeur : " & expediteur & vbCrLf & " Contenu : " & body, MsgBoxStyle.Exclamation)
-                            If MsgBox("Voulez-vous supprimer ce message de votre boite aux lettres ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
+                            If MsgBox("Voulez-vous supprimer ce message de votre boite aux lettres ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2) = MsgBoxResult.Yes Then
                                 client.DeleteMessage(idMsg)
                             End If
                         End If
@@ -330,6 +331,11 @@ Friend Class ApiCrypt
             End If
         Catch e As Exception
             pr.Invoke(erreurMethode, e.Message())
+        Finally
+            If client IsNot Nothing Then
+                client.Dispose()
+                client = Nothing
+            End If
         End Try
     End Function
 
