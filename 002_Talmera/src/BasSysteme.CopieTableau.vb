@@ -20,13 +20,13 @@ Partial Module BasSysteme
             j = d
             flgContinue = True
             Do While flgContinue
-                Do While t.Ele(i) < x
+                Do While i <= d AndAlso t.Ele(i) < x
                     i = i + 1
                 Loop
 
                 ' Elements equal to the pivot stop the left scan and are skipped by this one, so
                 ' duplicates of the pivot end up in the right part.
-                Do While t.Ele(j) >= x
+                Do While j > G AndAlso t.Ele(j) >= x
                     j = j - 1
                 Loop
 
@@ -154,16 +154,18 @@ Partial Module BasSysteme
         Select Case n
             Case vbByte
                 CalculNbOctet = 1
-            Case vbInteger
+            Case VariantType.Short
                 CalculNbOctet = 2
-            Case vbLong
+            Case vbInteger
                 CalculNbOctet = 4
+            Case vbLong
+                CalculNbOctet = 8
             Case vbSingle
                 CalculNbOctet = 4
             Case vbDouble
                 CalculNbOctet = 8
             Case vbDecimal
-                CalculNbOctet = 8
+                CalculNbOctet = 16
             ' Any unlisted type shows a message and returns 0.
             Case Else
                 MsgBox("n: " & n)
