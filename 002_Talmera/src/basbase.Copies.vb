@@ -16,7 +16,7 @@ Partial Module basbase
 		tb = db.OpenRecordset(t, DAO.RecordsetTypeEnum.dbOpenTable)
         ' From here on, errors from selenr or delete_enr go to the caller instead of ending the
         ' program.
-        On Error GoTo 0
+        On Error GoTo error_appelant
 
         If selenr(n, tb, 2) Then
             delete_enr_complet = delete_enr(tb, n, test, n_new, Nothing)
@@ -36,6 +36,16 @@ error_:
         msg_defaut(erreur() & vbCrLf & "Arrêt du programme Teltarex", S, Nothing, Nothing)
 
         End
+
+error_appelant:
+        Dim ex_appelant As Exception = Err.GetException()
+        Resume Fin_appelant
+Fin_appelant:
+        On Error Resume Next
+        tb.Close()
+        db.Close()
+        On Error GoTo 0
+        Throw ex_appelant
 
 Exit_Renamed: 
         On Error Resume Next
@@ -345,9 +355,9 @@ nouv_access:
         OpenFileDialog1.Description = "Détermination du dossier d'Teltarex"
 
         OpenFileDialog1.ShowNewFolderButton = False
-        Call OpenFileDialog1.ShowDialog()
-
-        AddToINI("Options", "chemin_teltarex", OpenFileDialog1.SelectedPath, chemin & "\Talmera.ini")
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            AddToINI("Options", "chemin_teltarex", OpenFileDialog1.SelectedPath, chemin & "\Talmera.ini")
+        End If
 
         MsgBox("Veuillez relancer Talmera pour confirmer ce nouveau paramétrage", MsgBoxStyle.Exclamation)
         End
