@@ -318,6 +318,7 @@ GestError:
         str0 = ""
         str = ""
         db = zzzWork.OpenDatabase(nom)
+        Try
         For i = 0 To db.TableDefs.Count - 1
             ' Under Option Strict Off, False converts to 0, so this is true when the system-object
             ' bit is clear.
@@ -369,7 +370,9 @@ GestError:
             End If
         Next i
         If str <> "" Then str0 = "Base : " & nom & vbCrLf & str & vbCrLf
-        db.Close()
+        Finally
+            db.Close()
+        End Try
         controle_base = str0
 
     End Function
@@ -395,7 +398,7 @@ GestError:
                 S(ii) = S(ii) & "  -  " & db.TableDefs.Item(i).Properties.Item("rw").Value
                 S(ii) = S(ii) & "  -  " & db.TableDefs.Item(i).Properties.Item("delete").Value
                 S(ii) = S(ii) & "  -  nom :" & db.TableDefs.Item(i).Properties.Item("nom").Value
-                S(ii) = S(ii) & "  -  nom :" & db.TableDefs.Item(i).Properties.Item("base").Value
+                S(ii) = S(ii) & "  -  base :" & db.TableDefs.Item(i).Properties.Item("base").Value
                 S(ii) = S(ii) & vbCrLf
             End If
         Next
