@@ -183,6 +183,7 @@ Partial Module basbase
             Champ1.Type = TypeChamp
         Catch e As Exception
             MsgBox(e.Message)
+            Exit Sub
         End Try
         ' --- Si taille présente, dimensiones le champ ---
         If Not IsNothing(TailleChamp) Then Champ1.Size = CInt(CShort(TailleChamp))
@@ -255,6 +256,7 @@ Partial Module basbase
             End If
         Catch e As Exception
             MsgBox(e.Message)
+            If TbEnr IsNot Nothing Then TbEnr.Close()
         End Try
 
         TbEnr = Nothing
@@ -280,8 +282,11 @@ Partial Module basbase
         ' The database is opened for this one call and closed after it. Use the db overload when
         ' several fields are added to the same base.
         Teleservices.BaseUtil.OuvertureBase(db, NomBase, False, False, False, "")
-        AjouteChamp(db, NomTable, NomChamp, TypeChamp, TailleChamp, ValeurChamp)
-        db.Close()
+        Try
+            AjouteChamp(db, NomTable, NomChamp, TypeChamp, TailleChamp, ValeurChamp)
+        Finally
+            db.Close()
+        End Try
         db = Nothing
     End Sub
 
