@@ -37,6 +37,7 @@ Partial Module basbase
                 db.Seek("=", NumEnrCopie)
                 If db.NoMatch Then
                     mesg_err = mesg_err & "Impossible de copier l'enregistrement n° " & CStr(NumEnrCopie) & " - l'enregistrement n'existe pas dans la table" & vbCrLf
+                    StopDev(mesg_err)
                 Else
                     CopieChamps(db, tb)
                 End If
@@ -108,7 +109,7 @@ Aff_Erreur:
 			' sep_demo 100 and the record before it at 42, the new record gets 43. If the zone is
 			' full (99), numbering falls back to the last record plus one.
 			If flg_demo And tb.Properties.Item("sep_demo").Value > 0 Then
-				tb.Seek("=", tb.Properties.Item("sep_demo"))
+				tb.Seek("=", tb.Properties.Item("sep_demo").Value)
 				If tb.NoMatch Then
 					msg_defaut("Erreur: Pas de sep_demo - n_sep_demo =" & Str(tb.Properties.Item("sep_demo").Value), mesgsup, Nothing, Nothing)
 					tb.MoveLast()
