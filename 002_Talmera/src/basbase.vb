@@ -155,12 +155,12 @@ Partial Module basbase
 					rc2 = db2.OpenRecordset(db2.TableDefs(cpt).Name, DAO.RecordsetTypeEnum.dbOpenTable)
 					rc1.Index = "num"
 					rc2.Index = "num"
+					txt = ""
 					If rc1.RecordCount <> rc2.RecordCount Then
 						txt = "La table " & db2.TableDefs(cpt).Name & " n'a pas le meme nombre d'enregistrements que la table " & db1.TableDefs(cpt2).Name & " - " & rc2.RecordCount & " - " & rc1.RecordCount & vbCrLf
 					End If
 
 					On Error Resume Next
-					txt = ""
 					' The two tables are walked together in ascending "num" order. When the
 					' numbers differ, the smaller one has no match and only its side advances. For
 					' example, with 1,2,4 against 1,3,4, record 2 is reported as extra in db1 and
@@ -198,6 +198,8 @@ Partial Module basbase
 			PrintLine(1, txt)
 		Next cpt
 		FileClose(1)
+		db1.Close()
+		db2.Close()
 
 	End Function
 
@@ -258,6 +260,7 @@ Partial Module basbase
 					End If
 					rc1.MoveNext()
 				Loop
+				rc1.Close()
 			End If
 		Next cpt2
 
