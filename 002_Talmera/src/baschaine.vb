@@ -713,7 +713,7 @@ Module baschaine
 	
 	''' <summary>
 	''' Asc gives the ANSI code, so 192 to 255 are accented Latin letters mapped to their base
-	''' letter, 223 to "B", the rest of that range to Chr(20). Lower codes pass unchanged.
+	''' letter, 223 to "B", the rest of that range to a space. Lower codes pass unchanged.
 	''' </summary>
 	Public Function EffaceAccent(ByVal s As String) As String
 		Dim i, l As Short
@@ -763,7 +763,7 @@ Module baschaine
 					Case 223
 						l = Asc("B")
 					Case Else
-						l = 20
+						l = 32
 				End Select
 			End If
 			ch = ch & Chr(l)
@@ -1038,7 +1038,7 @@ Fin:
 			p = InStr(p + 1, RemplaceChaine, sCherchee, CompareMethod.Text)
 			If p = 0 Then Exit While
 			RemplaceChaine = Left(RemplaceChaine, p - 1) & sRemplace & Mid(RemplaceChaine, p + Len(sCherchee))
-			p = p + Len(sRemplace)
+			p = p + Len(sRemplace) - 1
 		End While
 	End Function
 	
