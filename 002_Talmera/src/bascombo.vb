@@ -70,14 +70,14 @@ Module bascombo
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 					If ui > - 1 Then
 						'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-						c.ListIndex = - 1
+						c.selectedindex = - 1
 					Else
 						'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-						c.ListIndex = 0
+						c.selectedindex = 0
 					End If
 					bascommun.flg_selitem_click = 0
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					c.ListIndex = ui
+					c.selectedindex = ui
 				Else
 					' An empty list has no index 0 to detour through. So a placeholder item is
 					' added and selected, the selection is moved to ui (always -1 here), and the
@@ -87,15 +87,15 @@ Module bascombo
 					'cela va avoir pour effet de selectionner n°0 sans passer par
 					'cnom_selectedindexchanged
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.AddItem(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					c.AddItem("temporaire")
+					c.items.add("temporaire")
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					c.ListIndex = 0
+					c.selectedindex = 0
 					bascommun.flg_selitem_click = 0
 					'on retablie le bon index sans passer par l'evenement
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.ListIndex. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					c.ListIndex = ui
+					c.selectedindex = ui
 					'UPGRADE_WARNING: Couldn't resolve default property of object c.RemoveItem(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-					c.RemoveItem(0)
+					c.items.removeat(0)
 				End If
 			End If
 		Else
@@ -190,6 +190,7 @@ Module bascombo
 				End If
 				t_tmp.MoveNext()
 			Loop 
+			t_tmp.Close()
 		End If
 		
 	End Sub
@@ -250,6 +251,7 @@ Module bascombo
 				End If
 				t_tmp.MoveNext()
 			Loop 
+			t_tmp.Close()
 		End If
 		
 	End Sub
@@ -311,6 +313,7 @@ Module bascombo
 				End If
 				t_tmp.MoveNext()
 			Loop 
+			t_tmp.Close()
 		End If
 		
 	End Sub
@@ -371,6 +374,7 @@ Module bascombo
 				End If
 				t_tmp.MoveNext()
 			Loop 
+			t_tmp.Close()
 		End If
 		
 	End Sub
@@ -482,6 +486,7 @@ Module bascombo
 				End If
 				t_tmp.MoveNext()
 			Loop 
+			t_tmp.Close()
 		End If
 		
 	End Sub
@@ -623,6 +628,7 @@ Module bascombo
 		If Not c.Enabled Then Exit Sub
 		
 		tb = bascommun.medecin.Clone
+		If Not (tb.BOF And tb.EOF) Then tb.MoveFirst()
 		
 		Do Until tb.EOF
 			If tb.Fields("annule").Value = False Then
@@ -634,6 +640,7 @@ Module bascombo
 			
 			tb.MoveNext()
 		Loop 
+		tb.Close()
 		
 		If Not IsNothing(n) Then
 			n_enr = n
