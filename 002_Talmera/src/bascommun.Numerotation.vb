@@ -116,6 +116,7 @@ Partial Module bascommun
             End If
             imp.MoveNext()
         Loop
+        imp.Close()
     End Function
 
     '***************************************************************************
@@ -206,17 +207,21 @@ err_dao:
             t.MoveNext()
         Loop
         t.Close()
+        d.Close()
 
         d = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_com)
         maj_num_serie_version(d)
+        d.Close()
 
         d = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_pat)
         maj_num_serie_version(d)
+        d.Close()
 
         ' The local base is only stamped when a local path has been set.
         If nom_base_loc <> "" Then
             d = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_loc)
             maj_num_serie_version(d)
+            d.Close()
         End If
 
         d = Teleservices.BaseUtil.zzzWork.OpenDatabase(nom_base_med)
@@ -346,6 +351,8 @@ err_dao:
                 edit_enr(t_tempo)
                 t_tempo.Fields("num_consult").Value = 1
                 update_enr(t_tempo)
+                t_tempo.Seek("=", n2)
+                Continue Do
             End If
             t_tempo.MoveNext()
         Loop
