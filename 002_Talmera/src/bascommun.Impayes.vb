@@ -116,15 +116,15 @@ Partial Module bascommun
                 edit_enr(LImp, Nothing)
                 LImp.Fields("montant").Value = montant_impaye
                 update_enr(LImp, Nothing)
-                num_limp = CInt(LImp.Fields("num").Value)
             End If
+            num_limp = CInt(LImp.Fields("num").Value)
         End If
 
         '-------effacement des doublons
         index_enr(LImp, "type_origine-num_origine")
         LImp.Seek("=", 2S, LRec.Fields("num"))
         Do While Not (LImp.EOF Or LImp.NoMatch)  'controle du impayé
-            If LImp.Fields("num").Value <> LRec.Fields("num").Value Or LImp.Fields("type_origine").Value <> 2S Then Exit Do
+            If LImp.Fields("num_origine").Value <> LRec.Fields("num").Value Or LImp.Fields("type_origine").Value <> 2S Then Exit Do
             If LImp.Fields("num").Value <> num_limp Then
 
                 mes += "Le reliquat n° " & Str(LImp.Fields("num").Value) &
@@ -170,13 +170,13 @@ Partial Module bascommun
                 edit_enr(LImp, Nothing)
                 LImp.Fields("montant").Value = montant_paiement
                 update_enr(LImp, Nothing)
-                num_lavoir = CInt(LImp.Fields("num").Value)
             End If
+            num_lavoir = CInt(LImp.Fields("num").Value)
         End If
         '-------effacement des doublons
         index_enr(LImp, "type_origine-num_origine") : LImp.Seek("=", 3S, LRec.Fields("num"))
         Do While Not (LImp.EOF Or LImp.NoMatch)  'controle du impayé
-            If LImp.Fields("num").Value <> LRec.Fields("num").Value Or LImp.Fields("type_origine").Value <> 3S Then Exit Do
+            If LImp.Fields("num_origine").Value <> LRec.Fields("num").Value Or LImp.Fields("type_origine").Value <> 3S Then Exit Do
             If LImp.Fields("num").Value <> num_lavoir Then
                 mes += "Le trop perçu n° " & Str(LImp.Fields("num").Value) & " de la recette n° " & Str(n_recette) & " est en double, il est effacé" & vbCrLf
                 delete_enr(LImp, Nothing, Nothing, Nothing, Nothing)
@@ -234,7 +234,7 @@ retry:
             s = s & My.Application.OpenForms.Item(i).Name & " " & My.Application.OpenForms.Item(i).Tag & vbCrLf
         Next
         If MsgBox("Window n'a plus assez de ressources ( mem = " & mem.dwMemoryLoad & "% )" & vbCrLf &
-       "Fermer des applications et reessayer" & vbCrLf & "Voulez-vous reessayer ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical) = MsgBoxResult.No Then End
+       "Fermer des applications et reessayer" & vbCrLf & "Voulez-vous reessayer ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then End
         GoTo retry
     End Sub
 End Module
