@@ -187,6 +187,7 @@ Partial Module bascommun
             ElseIf (unique = -1 And rst.Fields("date").Value < CDate(date_v)) Or (unique = 0 And rst.Fields("date").Value = CDate(date_v)) Then
                 edit_enr(rst, Nothing)
             Else
+                rst.Close()
                 Exit Sub
             End If
         End If
@@ -195,6 +196,7 @@ Partial Module bascommun
         rst.Fields("valeur").Value = valeur
 
         update_enr(rst, Nothing)
+        rst.Close()
         Exit Sub
 
 gestion_erreur:
@@ -327,8 +329,8 @@ gestion_erreur:
             impri.largeur_papier = LecIniVal(impri.nom_section, "largeur", Nothing, Nothing, Nothing) * coeff_mm_twips
         End If
 
-        ' The raw optional arguments are passed on, not the defaults resolved above.
-        maj_imprimante(impri, f_raz_zoom, o, False)
+        ' The raw zoom and orientation arguments are passed on, not the defaults resolved above.
+        maj_imprimante(impri, f_raz_zoom, o, edit_err)
     End Sub
 
     '------------------------------------------------------------------------
@@ -420,6 +422,7 @@ gestion_erreur:
         Call rst.MoveFirst()
         ' DateDiff counts month boundaries crossed, so 31/01 to 01/02 already counts as one month.
         nbmois = DateDiff(DateInterval.Month, CDate(rst.Fields("date").Value), CDate(date_jour))
+        rst.Close()
 
         ' A negative count means the version date is later than date_jour. Both that case and a
         ' count above 12 flag the base.
