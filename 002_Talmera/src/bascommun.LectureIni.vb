@@ -88,6 +88,9 @@ Partial Module bascommun
 		num_medecin_titulaire = calcul_num_medecin_titulaire(num_medecin)
 		
 		sect = "init" : cle = "num_menu_bmp"
+		num_menu_bmp = LecIniVal(sect, cle)
+		
+		sect = "init" : cle = "num_ecran_bmp"
 		num_ecran_bmp = LecIniVal(sect, cle)
 		
 		sect = "base" : cle = "chemin_serveur"
@@ -387,6 +390,8 @@ Partial Module bascommun
 			rec.MoveNext()
 		Loop 
 		
+		rec.Close()
+		enr.Close()
 		Exit Sub
 err_: 
 		Call err_dao(Err.Number, Err.Description)
