@@ -122,14 +122,14 @@ Partial Module bascommun
         ' On any error the function returns False.
         On Error GoTo erreurproc
         f1 = FreeFile
-        FileOpen(f1, NomFichier1, OpenMode.Input)
+        FileOpen(f1, NomFichier1, OpenMode.Binary)
         f2 = FreeFile
-        FileOpen(f2, NomFichier2, OpenMode.Input)
-        ' Only the first file's length drives the loop, so extra content in the second file isn't
-        ' examined.
-        Do While Not EOF(f1)
-            Input(f1, V1)
-            Input(f2, V2)
+        FileOpen(f2, NomFichier2, OpenMode.Binary)
+        ' Files of different lengths are different; otherwise they are compared byte by byte.
+        If LOF(f1) <> LOF(f2) Then CompareFichier = False : GoTo termine
+        Do While Seek(f1) <= LOF(f1)
+            FileGet(f1, V1)
+            FileGet(f2, V2)
             If V1 <> V2 Then CompareFichier = False : GoTo termine
         Loop
         CompareFichier = True
