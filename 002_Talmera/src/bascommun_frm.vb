@@ -269,7 +269,7 @@ error1:
         On Error GoTo 0
 
         For i = 0 To f.cnom.items.count - 1
-            If VB6.GetItemData(f.cnom, ir) = f.n_data Then
+            If VB6.GetItemData(f.cnom, i) = f.n_data Then
                 Exit For
             End If
         Next i
@@ -287,7 +287,7 @@ error1:
             'recharge la position
             selitem(n_data, f.cnom, Nothing)
         Else
-            f.cnom.List(i) = f.item_combo(f.cnom)
+            VB6.SetItemString(f.cnom, i, f.item_combo(f.cnom))
         End If
 
 erreur_maj_cnom:

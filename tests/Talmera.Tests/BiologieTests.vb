@@ -169,6 +169,20 @@ Public Class BiologieTests
         Assert.Equal({"0,9", "", "130"}, Enumerable.Range(0, 3).Select(Function(i) frmbio.saisie(i).Text))
         Assert.Equal({"Glycémie", "Potassium", "Sodium"}, Enumerable.Range(0, 3).Select(Function(i) frmbio.libelle(i).Text))
         Assert.Equal({Couleur(0), Couleur(4)}, {frmbio.saisie(0).ForeColor, frmbio.saisie(2).ForeColor})
+
+        ' Un second examen, corrigé après son enregistrement : la liste garde une ligne par examen.
+        Montrer(1)
+        frmbio.date_preleve.Text = "16/03/2024"
+        frmbio.maj_bouton()
+        Poser("GLY", 0)
+        frmbio.saisie(0).Text = "1,1"
+        frmbio.enregistre_Click(Nothing, New EventArgs())
+        Montrer(CInt(Lire(base_pat, "SELECT max(num) FROM bio_data").Fields(0).Value))
+        frmbio.saisie(0).Text = "1,2"
+        frmbio.maj_bouton()
+        frmbio.enregistre_Click(Nothing, New EventArgs())
+        Assert.Equal(2, frmbio.cnom.Items.Count)
+        Assert.Equal("16/03/24  Glycémie : 1,2 g/l", frmbio.cnom.Items(1).ToString())
     End Sub
 
     <Fact>
