@@ -20,7 +20,7 @@ Module bascontrole
         If keyascii = Asc(sep_deci) And ajout_sep_deci = 0 Then keyascii = 0
         If keyascii >= Asc("0") And keyascii <= Asc("9") Then
             Exit Sub
-        ElseIf keyascii = Asc(sep_deci) And Not c.ToString Like "*" & sep_deci & "*" Then
+        ElseIf keyascii = Asc(sep_deci) And Not c.Text Like "*" & sep_deci & "*" Then
         ElseIf keyascii = 8 Then
         Else : keyascii = 0
         End If
@@ -101,6 +101,7 @@ Module bascontrole
 
             tmp = zzzWork.Databases(no).OpenRecordset(t, RecordsetTypeEnum.dbOpenTable, RecordsetOptionEnum.dbReadOnly)
             inicombo(c, tmp, "nom", "")
+            tmp.Close()
             ' Tag stores the table name that boite_insert and boite_delete reopen. If the table is
             ' not found, the box is left unchanged.
             c.Tag = t
@@ -174,6 +175,7 @@ L1:
                     update_enr(t, False)
                     'UPGRADE_WARNING: Impossible de résoudre la propriété par défaut de l'objet t.Fields. Cliquez sur pour plus d'informations.
                     ctr = t.Fields("num").Value
+                    t.Close()
                     boite_load(c, CStr(c.Tag))
                 End If
             End If
@@ -195,6 +197,7 @@ L1:
             curs = VB6.GetItemData(c, c.SelectedIndex)
 
             If selenr(curs, t) Then delete_enr(t, curs, False)
+            t.Close()
             boite_load(c, CStr(c.Tag))
         End If
 

@@ -145,6 +145,7 @@ Public Class BiologieTests
         ' Le masque numérique : chiffres et séparateur, pas de lettre.
         Assert.True(Refuse(0, "a"c))
         Assert.False(Refuse(0, "7"c))
+        Assert.False(Refuse(0, ","c))
         ' Les normes : au-dessus en rouge, entre les deux en noir, au-dessous en bleu.
         frmbio.saisie(0).Text = "1,5"
         Assert.Equal(Couleur(1), frmbio.saisie(0).ForeColor)
