@@ -24,12 +24,10 @@ Module baserreur
 
         Sform = ""
 
-        ' When no form is active, nothing is written to the journal or tmessage, no box is shown
-        ' and FinPgm is not called.
+        ' When no form is active, the form details are skipped and the message is still reported.
         If System.Windows.Forms.Form.ActiveForm Is Nothing Then
             ' pas de form
-            Exit Sub
-        End If
+        Else
         On Error Resume Next
         ' The placeholder stays when the read below fails under Resume Next, for example when
         ' ActiveControl is Nothing.
@@ -57,6 +55,7 @@ Module baserreur
             SChamp = "????"
             SChamp = System.Windows.Forms.Application.OpenForms.Item(ind).ActiveControl.Name
             Sform = Sform & "FrmMdi.ActiveControl: " & SChamp & "  "
+        End If
         End If
 
 
