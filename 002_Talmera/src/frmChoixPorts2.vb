@@ -139,8 +139,9 @@ ErrorHandler:
     Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
         On Error Resume Next
 
-        ' Reset here because recherche_ports only adds to the count.
+        ' Reset here because recherche_ports only adds to the count and the list.
         nbPortsDispo = 0
+        List1.Items.Clear()
 
 
         recherche_ports(List1)
@@ -190,26 +191,28 @@ ErrorHandler:
             com.RTSEnable = True
             com.PortOpen = True
 
-            ' Must be reset before Ti is enabled. Ti_Tick toggles the flag rather than setting it,
-            ' so the first tick after this turns it True.
-            temps_ecoule = False
+            If com.PortOpen Then
+                ' Must be reset before Ti is enabled. Ti_Tick toggles the flag rather than setting it,
+                ' so the first tick after this turns it True.
+                temps_ecoule = False
 
-            Ti.Enabled = True
+                Ti.Enabled = True
 
-            Do
-                System.Windows.Forms.Application.DoEvents()
+                Do
+                    System.Windows.Forms.Application.DoEvents()
 
-                com.Output = "AT" & vbCrLf
+                    com.Output = "AT" & vbCrLf
 
-            Loop While com.Input = "" And temps_ecoule = False
+                Loop While com.Input = "" And temps_ecoule = False
 
 
-            If temps_ecoule = False Then
-                ' The trailing ": " matters: List1_SelectedIndexChanged keeps only the text before
-                ' the first colon.
-                ctl.Items.Add("COM" & numeroPort & ": ")
+                If temps_ecoule = False Then
+                    ' The trailing ": " matters: List1_SelectedIndexChanged keeps only the text before
+                    ' the first colon.
+                    ctl.Items.Add("COM" & numeroPort & ": ")
 
-                nbPortsDispo = nbPortsDispo + 1
+                    nbPortsDispo = nbPortsDispo + 1
+                End If
             End If
 
             com.PortOpen = False
@@ -230,6 +233,9 @@ ErrorHandler:
         End If
 
         MsgBox("Erreur " & Err.Number & " provoquée par " & Err.Source & " : " & Err.Description)
+        If com.PortOpen Then com.PortOpen = False
+        Ti.Enabled = False
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
 
         If Err.Number = 10 Then

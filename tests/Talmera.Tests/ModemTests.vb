@@ -38,9 +38,7 @@ Public Class ModemTests
                 p.Lancer("MARTIN Paul")
                 Ecran.Menu()
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
-                ' COM1 se tait deux secondes, COM2 répond, COM3 arrête la recherche par l'erreur 8018 du contrôle.
-                Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
-                Ecran.Touche("Return")
+                ' COM1 se tait deux secondes, COM2 répond, COM3 et les suivants, absents, sont passés.
                 ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir.
                 Ecran.Cliquer(Ecran.Trouver("Connexion"))
                 Dim dossier As String = Path.Combine(p.Dossier, "hprim")
@@ -85,6 +83,40 @@ Public Class ModemTests
                 For Each l As Process In lignes
                     l.Kill()
                 Next
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Sans modem (COM1 se tait, les autres ports manquent), le message vient une seule fois ; revenu du menu,
+    ''' l'écran cherche de nouveau.
+    ''' </summary>
+    <Fact>
+    Public Sub SansModemLeMessageVientUneFoisEtLaRechercheSeRefaitAuRetour()
+        Dim ligne As Process = Nothing
+        Using p As Programme = Ecran.Installer()
+            Try
+                p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
+                p.Executer("basecom", "UPDATE medecin_base SET nom = 'MARTIN', prenom = 'Paul' WHERE num = 100")
+                ligne = Process.Start(New ProcessStartInfo("socat", "-u pty,link=" & p.Dossier & "/com1,rawer /dev/null") With {.UseShellExecute = False})
+                For n As Integer = 1 To 3
+                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
+                Next
+                Threading.Thread.Sleep(1000)
+                p.Lancer("MARTIN Paul")
+                Ecran.Menu()
+                For i As Integer = 1 To 2
+                    Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
+                    Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
+                    Ecran.Touche("Return")
+                    Assert.False(Ecran.AttendreNombre("Talmera", 1, 10))
+                    Assert.True(Ecran.CliquerJusqua("Retour", "TALMERA - [Mode d'utilisation]"))
+                Next
+            Finally
+                For n As Integer = 1 To 3
+                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
+                Next
+                If ligne IsNot Nothing Then ligne.Kill()
             End Try
         End Using
     End Sub
