@@ -5,6 +5,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Friend Class frmChoixRep
 	Inherits System.Windows.Forms.Form
     Public cr_annul As Boolean
+    Private reinitDossier As Boolean = True
 
     Private Sub boutonAnnul_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonAnnul.Click
         cr_annul = True
@@ -26,6 +27,7 @@ Friend Class frmChoixRep
 		
 		cr = InputBox("Entrez le nom du nouveau dossier:") 
 		If cr = "" Then Exit Sub
+		On Error GoTo L0
 		' A drive root such as "c:\" is three characters long and already ends in a backslash, so
 		' only other paths need one added: "c:\" with "Res" gives "c:\Res", and "c:\Data" gives
 		' "c:\Data\Res".
@@ -39,6 +41,9 @@ Friend Class frmChoixRep
 			System.Windows.Forms.Application.DoEvents()
 		End If
 		Dossier.Path = LabelChemin.Text
+		Exit Sub
+L0:
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Erreur!")
 	End Sub
 	
 	Private Sub boutonOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonOK.Click
@@ -58,14 +63,21 @@ Friend Class frmChoixRep
     End Sub
 
     ''' <summary>
-    ''' This runs on every activation, so drive and folder go back to c:\ each time.
+    ''' Drive and folder go back to c:\ on the first activation after the form is shown.
     ''' </summary>
     Private Sub frmChoixRep_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
         On Error Resume Next
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         label_info.Width = Me.Width
-        Lecteur.Drive = "c"
-        Dossier.Path = "c:\"
+        If reinitDossier Then
+            Lecteur.Drive = "c"
+            Dossier.Path = "c:\"
+            reinitDossier = False
+        End If
+    End Sub
+
+    Private Sub frmChoixRep_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then reinitDossier = True
     End Sub
 
     Private Sub frmChoixRep_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
