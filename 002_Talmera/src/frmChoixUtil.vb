@@ -246,10 +246,10 @@ Friend Class frmChoixUtil
                         w = t(i).Split(New Char() {CChar(":")})
                         If w.Length > 1 Then
                             If w(1) = "1" Then
-                                Teleservices.accesMSSante.recevoirMessagesMSSante(w(0), cheminDirHPRIM, w(2))
+                                Teleservices.accesMSSante.recevoirMessagesMSSante(w(0), cheminDirHPRIM, If(w.Length > 2, w(2), ""))
                             End If
                         Else
-                            Teleservices.accesMSSante.recevoirMessagesMSSante(w(0), cheminDirHPRIM, w(2))
+                            Teleservices.accesMSSante.recevoirMessagesMSSante(w(0), cheminDirHPRIM, "")
                         End If
                     End If
                 Next
@@ -326,9 +326,11 @@ ERR_BTNI_P_CLICK:
             End If
         End If
 
+        rsOptions.Close()
         rsOptions = Nothing
         Exit Sub
 err_activate:
+        If Not rsOptions Is Nothing Then rsOptions.Close()
         Traite_Erreur("Form_Activate")
     End Sub
 

@@ -111,6 +111,18 @@ Public Class CourrierTests
         Assert.Single(Directory.GetFiles(Path.Combine(boites, Boite), "*.lu"))
     End Sub
 
+    ''' <summary>Une boîte inscrite sans médecin (« adresse:1 », comme les paramètres l'écrivent) ou sans indicateur est relevée.</summary>
+    <Fact>
+    Public Sub UneBoiteSansMedecinOuSansIndicateurEstRelevee()
+        Dim ini As String = Path.Combine(installation.Dossier, "Talmera.ini")
+        For Each inscription As String In {Boite & ":1", Boite}
+            File.WriteAllText(ini, Text.RegularExpressions.Regex.Replace(File.ReadAllText(ini), "emails=[^\r\n]*", "emails=" & inscription))
+            Relever("mail/mssante/" & Boite & "/1-hprim.eml")
+        Next
+        Assert.Empty(vues)
+        Assert.Equal(2, Directory.GetFiles(cheminDirHPRIM).Length)
+    End Sub
+
     ''' <summary>Mme MARTIN (née DURAND), la patiente des messages, déjà au dossier sous le numéro 2.</summary>
     Private Sub CreerPatiente()
         installation.Executer("basepat", "INSERT INTO patient_data (num, nom, prenom, nom_naissance, date_nais, annule, ant_med, ant_chir, ant_famil, post_it, fact_famil, fact_pro, Allergie, Pathologie) " &
