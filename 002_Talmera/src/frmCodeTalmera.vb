@@ -48,7 +48,7 @@ ErrGraveTrappee:
     End Sub
 
     Private Sub boutonQuitter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonQuitter.Click
-        If MsgBox("Voulez-vous vraiment quitter Talmera?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No Then
+        If MsgBox("Voulez-vous vraiment quitter Talmera?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             code_k.Focus()
         Else
             MsgBox("Vous devrez fournir le code à la prochaine utilisation.", MsgBoxStyle.Critical)
@@ -96,6 +96,10 @@ ErrGraveTrappee:
 
 ErrGraveTrappee:
         MsgBox("Erreur " & Err.Number & " : " & Err.Description)
+        If Not rs Is Nothing Then
+            rs.Close()
+            rs = Nothing
+        End If
 
     End Sub
 
