@@ -98,9 +98,9 @@ Partial Class frmDirBioServ
         Me.Dossier.ForeColor = System.Drawing.SystemColors.WindowText
         Me.Dossier.FormattingEnabled = True
         Me.Dossier.IntegralHeight = False
-        Me.Dossier.Location = New System.Drawing.Point(20, 19)
+        Me.Dossier.Location = New System.Drawing.Point(20, 38)
         Me.Dossier.Name = "Dossier"
-        Me.Dossier.Size = New System.Drawing.Size(473, 126)
+        Me.Dossier.Size = New System.Drawing.Size(473, 117)
         Me.Dossier.TabIndex = 11
         '
         'Lecteur
