@@ -7,6 +7,7 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class frmDirHPRIM
     Inherits System.Windows.Forms.Form
+    Private dossierInitialise As Boolean
     '===========================================================================================
     Private Sub boutonEnr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonEnr.Click
         AddToINI("Options", "chemin_dest_HPRIM", LabelChemin.Text, chemin & "\Talmera.ini")
@@ -19,6 +20,8 @@ Partial Friend Class frmDirHPRIM
     '===========================================================================================
     Private Sub boutonNouvDoss_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonNouvDoss.Click
         Dim NomNouvDoss As String
+
+        On Error GoTo L0
 
         NomNouvDoss = InputBox("Entrez le nom du nouveau dossier:")
         If NomNouvDoss = "" Then
@@ -38,6 +41,10 @@ Partial Friend Class frmDirHPRIM
             ' new folder.
             Dossier.Path = LabelChemin.Text
         End If
+        Exit Sub
+
+L0:
+        MsgBox(Err.Description, vbExclamation, "Erreur!")
     End Sub
 
     '===========================================================================================
@@ -60,8 +67,11 @@ Partial Friend Class frmDirHPRIM
 
     '===========================================================================================
     Private Sub frmDirHPRIM_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-        ' This runs on every activation, so the label and lists go back to the stored path each
-        ' time. An empty path falls back to the C: root so the drive letter below is never empty.
+        ' Only the first activation puts the label and lists on the stored path, so the folder
+        ' chosen since stays after the new-folder prompt. An empty path falls back to the C: root
+        ' so the drive letter below is never empty.
+        If dossierInitialise Then Exit Sub
+        dossierInitialise = True
         If hprim.cheminDirHPRIM = "" Then
             hprim.cheminDirHPRIM = "C:\"
         End If
