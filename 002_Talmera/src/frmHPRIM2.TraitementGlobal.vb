@@ -78,6 +78,7 @@ Partial Friend Class frmHPRIM2
     ''' </summary>
     Private Sub MAJ_Variables_Talmera()
         Dim rsBase As DAO.Recordset
+        Dim rs As DAO.Recordset = Nothing
 
 
         REM Mise à jour de la table hprim_corresp si les patient ou les medecin sont annules
@@ -89,7 +90,6 @@ Partial Friend Class frmHPRIM2
         If rsBase.RecordCount > 0 Then
 
             rsBase.MoveFirst()
-            Dim rs As DAO.Recordset
 
             Do While Not rsBase.EOF
 
@@ -102,6 +102,7 @@ Partial Friend Class frmHPRIM2
                 End If
 
                 rs.Close()
+                rs = Nothing
 
                 rsBase.MoveNext()
             Loop
@@ -110,6 +111,8 @@ Partial Friend Class frmHPRIM2
         rsBase.Close()
         Exit Sub
 vbErrorHandler:
+        If Not rs Is Nothing Then rs.Close()
+        If Not rsBase Is Nothing Then rsBase.Close()
         Call Traite_Erreur("MAJ_Variables_Talmera")
     End Sub
 	
@@ -255,6 +258,7 @@ vbErrorHandler:
 
     Private Sub listDrawItem(ByVal sender As Object, ByVal e As DrawItemEventArgs)
         e.DrawBackground()
+        If e.Index < 0 Then Exit Sub
         ' The selected item is drawn in white on the highlight background with the event font.
         ' Other items use the form's own brush and font.
         If e.Index = sender.SelectedIndex Then
