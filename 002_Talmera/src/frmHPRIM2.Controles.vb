@@ -41,6 +41,10 @@ Partial Friend Class frmHPRIM2
 			If Not components Is Nothing Then
 				components.Dispose()
 			End If
+			If Not brLoc Is Nothing Then
+				brLoc.Dispose()
+				brLoc = Nothing
+			End If
 		End If
 		' This runs on both paths so the base form always frees its window handle and its own
 		' resources.
