@@ -417,6 +417,11 @@ Suivant:
 
         Next monResultat
 
+        If Not nom_table Is Nothing Then
+            nom_table.Close()
+            nom_table = Nothing
+        End If
+
         ' Counts every result, directories and encrypted files included.
         nbTotFich = compteur
 
