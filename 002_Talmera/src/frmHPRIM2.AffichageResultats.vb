@@ -123,10 +123,10 @@ Partial Friend Class frmHPRIM2
                     FileClose(numfich)
 
 
-                    ' Under Option Compare Text this search ignores case, so any "fin" in the text
-                    ' tags the file as hpm. The end marker also contains "FIN".
+                    ' The "FIN" search is case-sensitive despite Option Compare Text, so only an
+                    ' upper-case "FIN" tags the file as hpm. The end marker also contains "FIN".
                     If InStr(1, chaine, "****FINFICHIER****") > 0 _
-                    Or InStr(1, chaine, "FIN") > 0 Then
+                    Or InStr(1, chaine, "FIN", CompareMethod.Binary) > 0 Then
                         strCreaFromFich.nomExtension = "hpm"
                     Else
                         strCreaFromFich.nomExtension = "hpb"
@@ -177,6 +177,8 @@ Partial Friend Class frmHPRIM2
             If lststr.Count = 0 Then
                 'pas de résultat
                 ListViewResult.Items.Add("mess" & nbTotalMess, "Aucun résultat.", "")
+                Me.traiteResult.Enabled = False
+                Me.traiteResultGlob.Enabled = False
             Else
                 chargeResultats(lststr)
                 If aff_err = True Then
@@ -201,7 +203,7 @@ Partial Friend Class frmHPRIM2
             End If
             Cursor.Current = Cursors.Default
 
-            ' The processing buttons are disabled only when the list is still empty after loading.
+            ' The processing buttons are also disabled when the list is still empty after loading.
             If Me.ListViewResult.Items.Count = 0 Then
                 Me.ListViewResult.Items.Add("mess" & nbTotalMess, "Aucun résultat.", "")
                 Me.traiteResult.Enabled = False
