@@ -33,23 +33,26 @@ Partial Friend Class frmHPRIM2
 
 	End Sub
 
+    Private colonneTriee As Integer = -1
+
     ''' <summary>
-    ''' Sorting holds a SortOrder value (None 0, Ascending 1, Descending 2), and the test below
-    ''' compares it with the zero-based column index.
+    ''' Sorting holds a SortOrder value (None 0, Ascending 1, Descending 2). A second click on the
+    ''' column sorted last reverses the order.
     ''' </summary>
     Public Sub ListViewColumnClick(ByRef lswListView As ListView, ByRef ColHeadIndex As Integer)
         'Met les résultats de la liste dans l'ordre sans créer de recordset
 
-        If ColHeadIndex - 1 = lswListView.Sorting Then
-            If lswListView.Sorting = System.Windows.Forms.SortOrder.None Then
+        If ColHeadIndex - 1 = colonneTriee Then
+            If lswListView.Sorting = System.Windows.Forms.SortOrder.Ascending Then
                 lswListView.Sorting = System.Windows.Forms.SortOrder.Descending
             Else
                 lswListView.Sorting = System.Windows.Forms.SortOrder.Ascending
             End If
         Else
-            lswListView.Sorting = ColHeadIndex - 1
             lswListView.Sorting = System.Windows.Forms.SortOrder.Ascending
         End If
+        colonneTriee = ColHeadIndex - 1
+        lswListView.ListViewItemSorter = New ListViewItemComparer(colonneTriee, lswListView.Sorting = System.Windows.Forms.SortOrder.Ascending, False)
         lswListView.Sort()
     End Sub
 
@@ -97,7 +100,7 @@ Partial Friend Class frmHPRIM2
 		' Items deleted before an exception stay deleted; the error only shows a message.
 		Try
             If ListViewResult.SelectedItems.Count > 0 Then
-                If MsgBox("Confirmez-vous la suppression ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+                If MsgBox("Confirmez-vous la suppression ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                     For Each item As ListViewItem In ListViewResult.SelectedItems
                         ' The result index is read from the fifth character of the item name
                         ' onward. An index of 0 or less is skipped.
@@ -108,7 +111,7 @@ Partial Friend Class frmHPRIM2
                                     ' Answering No leaves the whole handler. The remaining
                                     ' selected items are not deleted, and the list refresh below
                                     ' does not run.
-                                    If MsgBox("Attention, le résultat sélectionné est lié à d'autres résultats. La suppression de celui-ci entrainera la suppression de tous les autres." & vbCrLf & vbCrLf & " Confirmez-vous la suppression ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
+                                    If MsgBox("Attention, le résultat sélectionné est lié à d'autres résultats. La suppression de celui-ci entrainera la suppression de tous les autres." & vbCrLf & vbCrLf & " Confirmez-vous la suppression ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then Exit Sub
                                 End If
                                 ' Deletes every row sharing this numMess, which is why the linked
                                 ' results go with it.
