@@ -119,6 +119,7 @@ Partial Friend Class frmHPRIM2
 
             rs_c = base_com.OpenRecordset(RequeteSQL)
             num_bio = rs_c.Fields("num_forme").Value
+            rs_c.Close()
 
         End If
 
