@@ -217,7 +217,7 @@ Erreur_init:
 		
 err_result: 
 		Traite_Erreur("ListViewResult_ItemClick")
-		Resume
+		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 	
 	Private Sub ListViewResult_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles ListViewResult.KeyDown
@@ -262,9 +262,9 @@ err_result:
 						oCM.Items.Add("Tout Traiter")
 						AddHandler oCM.Items.Item(3).Click, AddressOf traiteResultGlob_Click
 					End If
-					' Adds up the positions of the enclosing containers so the menu opens near the
-					' pointer rather than at the list's own origin.
-					oCM.Show((SSPanel1.Left + eventSender.left) + eventArgs.X, (MainMenu1.Height + SSPanel1.Top + SSFrameListResult.Top + SSTabHPRIM.Top + ListViewResult.Top + eventSender.top) + eventArgs.Y + 30)
+					' Opens the menu at the pointer position, relative to the list control, rather
+					' than at the list's own origin.
+					oCM.Show(ListViewResult, eventArgs.Location)
 				End If
 			End If
 		End If
@@ -300,7 +300,7 @@ err_result:
 	
 	Private Sub supprime_pat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles supprime_pat.Click
 		If ListPatLabo.SelectedIndex > -1 Then
-			If MsgBox("Confirmez-vous la suppression du patient " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListPatLabo, ListPatLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+			If MsgBox("Confirmez-vous la suppression du patient " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListPatLabo, ListPatLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 				baseHPRIM.Execute("delete from " & NomTablePatCorresp & " where num = " & Microsoft.VisualBasic.Compatibility.VB6.GetItemData(ListPatLabo, ListPatLabo.SelectedIndex))
 				' Re-running the tab handler reloads the lists of the current tab after the
 				' deletion.
@@ -322,7 +322,7 @@ err_result:
 	
 	Private Sub supprime_var_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles supprime_var.Click
 		If ListVarLabo.SelectedIndex > -1 Then
-			If MsgBox("Confirmez-vous la suppression de la variable " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListVarLabo, ListVarLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+			If MsgBox("Confirmez-vous la suppression de la variable " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListVarLabo, ListVarLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 				baseHPRIM.Execute("delete from " & nomTableHPRIMCORRESP & " where num = " & Microsoft.VisualBasic.Compatibility.VB6.GetItemData(ListVarLabo, ListVarLabo.SelectedIndex))
 				SSTabHPRIM_SelectedIndexChanged(SSTabHPRIM, New System.EventArgs())
 			End If
@@ -350,7 +350,7 @@ err_result:
 	
 	Private Sub supprime_med_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles supprime_med.Click
 		If ListMedLabo.SelectedIndex > -1 Then
-			If MsgBox("Confirmez-vous la suppression du médecin " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListMedLabo, ListMedLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+			If MsgBox("Confirmez-vous la suppression du médecin " & Microsoft.VisualBasic.Compatibility.VB6.GetItemString(ListMedLabo, ListMedLabo.SelectedIndex) & " ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
 				baseHPRIM.Execute("delete from " & NomTableMedCorresp & " where num = " & Microsoft.VisualBasic.Compatibility.VB6.GetItemData(ListMedLabo, ListMedLabo.SelectedIndex))
 				SSTabHPRIM_SelectedIndexChanged(SSTabHPRIM, New System.EventArgs())
 			End If
