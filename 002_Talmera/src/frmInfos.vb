@@ -29,13 +29,15 @@ Friend Class frmInfos
 			If rs.RecordCount = 0 Then
 				MsgBox("Erreur de saisie : l'identité fournie ne correspond à aucun utilisateur répertorié dans Teltarex.", MsgBoxStyle.Critical)
 				nom_util_principal.Focus()
+				rs.Close()
 				Exit Sub
 			End If
+			rs.Close()
 		End If
 		
 		' Only asks for confirmation; answering Yes saves a number of any length.
 		If Len(tel_comm.Text) <> 10 Then
-			If MsgBox("Le numéro de téléphone n'a pas 10 chiffres. Confirmez-vous?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No Then
+			If MsgBox("Le numéro de téléphone n'a pas 10 chiffres. Confirmez-vous?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
 				tel_comm.Focus()
 				Exit Sub
 			End If
@@ -66,7 +68,7 @@ Friend Class frmInfos
 	
 	Private Sub boutonQuitter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonQuitter.Click
 		
-		If MsgBox("Si vous quittez maintenant, vous ne pourrez pas utiliser Talmera." & vbCrLf & "Voulez-vous vraiment quitter?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
+		If MsgBox("Si vous quittez maintenant, vous ne pourrez pas utiliser Talmera." & vbCrLf & "Voulez-vous vraiment quitter?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
 			Exit Sub
 		Else
 			MsgBox("L'installation n'est pas terminée.", MsgBoxStyle.Exclamation)
