@@ -97,6 +97,8 @@ LabelErr:
 			RS_DAO = baseHPRIM.OpenRecordset(RequeteSQL)
 			
 			If RS_DAO.EOF And RS_DAO.BOF Then
+				RS_DAO.Close()
+				RS_DAO = Nothing
 				Exit Sub
 			Else
 				TextNomLabo.Text = RS_DAO.Fields("nomLabo").Value
@@ -126,6 +128,12 @@ LabelErr:
 LabelErr: 
 		If Err.Number = 13 Then
 			Resume Next
+		End If
+		Traite_Erreur("frmLabo_Activate")
+		On Error Resume Next
+		If Not RS_DAO Is Nothing Then
+			RS_DAO.Close()
+			RS_DAO = Nothing
 		End If
 	End Sub
 	
