@@ -17,7 +17,7 @@ Friend Class frmNomCab
 
         ' Answering No returns to the dialog. Yes shows the notice below, then End stops the
         ' program at once.
-        If MsgBox("Voulez-vous vraiment quitter sans donner de nom de cabinet?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical) = MsgBoxResult.No Then Return
+        If MsgBox("Voulez-vous vraiment quitter sans donner de nom de cabinet?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.No Then Return
         MsgBox("Lors de la prochaine utilisation, vous devrez indiquer le nom de votre cabinet.", MsgBoxStyle.Information)
         End
 
