@@ -16,14 +16,13 @@ Friend Class frmOptions
         With dialogueBaseHPRIM
             .Filter = "Base Access (*.mdb)|*.mdb"
             .Title = "Emplacement de la base HPRIM"
-            .ShowDialog()
-            ' If the dialog is cancelled, FileName stays empty and that empty path is still
-            ' written below.
+            If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+            ' If the dialog is cancelled, nothing is written below.
             cheminHPRIM = .FileName
         End With
         Me.Hide()
         AddToINI("HPRIM", "chemin", cheminHPRIM, bascommun.chemin & "\Talmera.ini")
-        Me.nom_chemin_base.Text = frmChoixRep.LabelChemin.Text
+        Me.nom_chemin_base.Text = cheminHPRIM
     End Sub
 
     Private Sub boutonRetour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRetour.Click
@@ -32,18 +31,17 @@ Friend Class frmOptions
     End Sub
 
     ''' <summary>
-    ''' The flag is flipped, not read from the box, so it must start in step with the box or the two
-    ''' stay inverted.
+    ''' The flag is read from the box, so the two stay in step.
     ''' </summary>
     Private Sub checkHPRIM_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles checkHPRIM.CheckStateChanged
         'commutation de la variable à cause d'un chgt d'état
-        insert_base_hprim = Not insert_base_hprim
+        insert_base_hprim = (checkHPRIM.CheckState = System.Windows.Forms.CheckState.Checked)
         'si la case est cochée
         If insert_base_hprim = True Then
             'si on n'a pas défini d'emplacement de base
             If nom_chemin_base.Text = "" Then
                 MsgBox("Vous devez d'abord donner le chemin de la base sur votre disque.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
-                ' Unchecking raises this event again, which flips the flag back to False.
+                ' Unchecking raises this event again, which sets the flag back to False.
                 checkHPRIM.CheckState = System.Windows.Forms.CheckState.Unchecked
                 'si la base est en accès local
             Else

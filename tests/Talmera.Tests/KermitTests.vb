@@ -105,6 +105,26 @@ Public Class KermitTests
     End Sub
 
     ''' <summary>
+    ''' L'écran des options de la réception (frmOptions) montre le choix d'insertion dans la table sans le changer,
+    ''' à chaque activation : c'est ce choix que son bouton Enregistrer écrit dans Talmera.ini.
+    ''' </summary>
+    <Fact>
+    Public Sub LEcranDesOptionsGardeLeChoixDInsertionDansLaTable()
+        Dim mdi As MDIPrincipal = Talmera.My.MyProject.Forms.MDIPrincipal
+        RemoveHandler mdi.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), mdi, "MDIPrincipal_Load"), EventHandler)
+        insert_base_hprim = False
+        Using options As New frmOptions
+            options.nom_chemin_base.Text = "hprim.mdb"
+            Dim activer As EventHandler = DirectCast([Delegate].CreateDelegate(GetType(EventHandler), options, "frmOptions_Activated"), EventHandler)
+            For i As Integer = 1 To 2
+                activer(options, EventArgs.Empty)
+                Assert.False(insert_base_hprim)
+                Assert.False(options.checkHPRIM.Checked)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Une ligne de pty (port 8) reliée au laboratoire (port 9), ouvertes pour l'essai puis fermées, dans le
     ''' dossier de l'essai.
     ''' </summary>
