@@ -61,9 +61,11 @@ bug:
     ''' </summary>
     Public Sub afficheLaboHPRIM()
 
+        Dim tableHPRIM As DAO.Recordset = Nothing
         Try
             ReDim listeLabo(0)
             nbTotalLabo = 0
+            laboSelect = 0
 
             Cursor.Current = Cursors.WaitCursor
 
@@ -75,7 +77,6 @@ bug:
             RemplitListeLaboDetails()
 
             RequeteSQL = "SELECT * FROM [" & nomTableLaboHPRIM & "] ORDER BY nomLabo ASC;"
-            Dim tableHPRIM As DAO.Recordset
             tableHPRIM = baseHPRIM.OpenRecordset(RequeteSQL)
             ' With an empty table a placeholder row is shown with no number. nbTotalLabo stays 0,
             ' which makes Modifier do nothing and Supprimer report an empty list.
@@ -148,6 +149,11 @@ bug:
             Exit Sub
         Catch ex As Exception
             MsgBox("Erreur " & ex.Message & " : " & ex.StackTrace)
+        Finally
+            If tableHPRIM IsNot Nothing Then
+                tableHPRIM.Close()
+                tableHPRIM = Nothing
+            End If
         End Try
     End Sub
 
@@ -242,7 +248,13 @@ suivant:
 
         RequeteSQL = "SELECT noTel FROM [" & nomTableCode & "] WHERE num = 1;"
         table = baseHPRIM.OpenRecordset(RequeteSQL)
-        num_tel_HPRIM.Text = table.Fields("noTel").Value
+        If IsDBNull(table.Fields("noTel").Value) Then
+            num_tel_HPRIM.Text = ""
+        Else
+            num_tel_HPRIM.Text = table.Fields("noTel").Value
+        End If
+        table.Close()
+        table = Nothing
     End Sub
 
     Private Sub boutonEnrNomCab_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonEnrNomCab.Click
@@ -298,7 +310,7 @@ bug:
             ' Add branch: section "Cabinet", key "medecinN", value "Nom,Prénom", then the file
             ' path.
             fichierINI = "Cabinet"
-            ValeurINI = "medecin" & (ListMed.SelectedIndex + 1)
+            ValeurINI = "medecin" & medecins(ListMed.SelectedIndex + 1).pos
             CléINI = nouv_nom_med.Text & "," & nouv_prenom_med.Text
             SectionINI = chemin & "\Talmera.ini"
             AddToINI(fichierINI, ValeurINI, CléINI, SectionINI)
@@ -401,7 +413,7 @@ bug:
             End If
             If MsgBox("Voulez-vous vraiment que ce médecin ne soit plus concerné par le transfert?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
             ' An empty value is what afficheMedecins treats as a free slot.
-            AddToINI("Cabinet", "medecin" & (ListMed.SelectedIndex + 1), "", chemin & "\Talmera.ini")
+            AddToINI("Cabinet", "medecin" & medecins(ListMed.SelectedIndex + 1).pos, "", chemin & "\Talmera.ini")
             afficheMedecins()
         End If
     End Sub
@@ -631,7 +643,7 @@ bug:
         Dim tabMedecin() As String
 
         mailsMedecin = Space(5000)
-        longueur = GetPrivateProfileString("MsSante", "emails", "", mailsMedecin, 255, chemin & "\Talmera.ini")
+        longueur = GetPrivateProfileString("MsSante", "emails", "", mailsMedecin, Len(mailsMedecin), chemin & "\Talmera.ini")
         mailsMedecin = Microsoft.VisualBasic.Left(mailsMedecin, longueur)
         tabMedecins = mailsMedecin.Split(",")
         For i = 0 To tabMedecins.Length - 1
@@ -720,7 +732,7 @@ bug:
     End Sub
 
     Private Sub ListViewLabo_ItemSelectionChanged(sender As Object, e As ListViewItemSelectionChangedEventArgs) Handles ListViewLabo.ItemSelectionChanged
-        If nbTotalLabo > 0 Then
+        If nbTotalLabo > 0 AndAlso e.IsSelected Then
             ' The placeholder row of an empty list yields 0, which Supprimer treats as no
             ' selection.
             laboSelect = e.ItemIndex + 1
@@ -749,7 +761,7 @@ bug:
         accesMSSante.initialiserService(chemin & "\Talmera.ini", Nothing, Nothing, Nothing, Nothing)
 
         mailsMedecins = Space(5000)
-        longueur = GetPrivateProfileString("MsSante", "emails", "", mailsMedecins, 255, chemin & "\Talmera.ini")
+        longueur = GetPrivateProfileString("MsSante", "emails", "", mailsMedecins, Len(mailsMedecins), chemin & "\Talmera.ini")
 
         ListView1.Clear()
         ListView1.Font = New Font("Arial", 12, FontStyle.Regular)

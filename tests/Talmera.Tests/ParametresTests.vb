@@ -77,6 +77,50 @@ Public Class ParametresTests
     End Sub
 
     ''' <summary>
+    ''' Deux médecins supprimés l'un après l'autre de la liste de l'onglet Cabinet : chacun vide sa propre clé de
+    ''' [Cabinet], même quand le premier a laissé sa place libre avant le second.
+    ''' </summary>
+    <Fact>
+    Public Sub DeuxMedecinsSupprimesLUnApresLAutreQuittentTousDeuxLaListe()
+        Using p As Programme = Installation()
+            OuvrirParametres(p)
+            Ecran.Onglet(1)
+            Dim cadre As String = "Liste des m"
+            For Each medecin As String In {"DUPONT,Jean", "MARTIN,Paul"}
+                ' Le premier de la liste.
+                Ecran.Cliquer(Ecran.Trouver(cadre, True), 40, 30)
+                Ecran.Cliquer(Ecran.Trouver("Supprimer", parent:=cadre))
+                Ecran.Cliquer(Ecran.Trouver("Yes"))
+                Assert.True(Ecran.Jusqua(Function() Not File.ReadAllText(Path.Combine(p.Dossier, "Talmera.ini")).Contains(medecin)))
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Supprimer, dans l'onglet Laboratoires, ne supprime que le laboratoire choisi : rien quand le choix a été
+    ''' défait (clic hors de la liste), ni quand la liste vient d'être relue après une suppression.
+    ''' </summary>
+    <Fact>
+    Public Sub SupprimerUnLaboratoireDemandeQuIlSoitChoisi()
+        Using p As Programme = Installation()
+            p.Executer("hprim", "INSERT INTO hprimLabo (nomLabo) VALUES ('LABO A'), ('LABO B')")
+            OuvrirParametres(p)
+            Dim liste As IntPtr = Ecran.Voisines(Ecran.Trouver("2 laboratoire(s)."))(0)
+            Ecran.Cliquer(liste, 50, 30)
+            Ecran.Cliquer(liste, 50, 250)
+            Ecran.Cliquer(Ecran.Trouver("Supprimer", parent:="Laboratoires"))
+            Ecran.Cliquer(Ecran.Trouver("OK"))
+            Ecran.Cliquer(liste, 50, 30)
+            Ecran.Cliquer(Ecran.Trouver("Supprimer", parent:="Laboratoires"))
+            Ecran.Cliquer(Ecran.Trouver("Yes"))
+            Assert.True(Ecran.Attendre("1 laboratoire(s)."))
+            Ecran.Cliquer(Ecran.Trouver("Supprimer", parent:="Laboratoires"))
+            Ecran.Cliquer(Ecran.Trouver("OK"))
+            Assert.Equal({"LABO B"}, p.Lire("hprim", "SELECT nomLabo FROM hprimLabo").ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Les déverrouillages HPRIM et BIOSERVEUR de l'onglet Codes (leurs cadres montrés par les verrous de la base)
     ''' refusent un code vide et un code faux : la base reste verrouillée.
     ''' </summary>
