@@ -133,6 +133,7 @@ Load_Error:
                 tableHPRIM.Fields(nomChampConsulte).Value = lesMessConsult
                 tableHPRIM.Fields(nomChampProp).Value = lesMessProp
                 tableHPRIM.Update(1, False)
+                messDefTraite = (lesMessConsult = tousMessConsult)
                 If lesMessConsult = tousMessConsult Then
                     ' A second Edit is needed because the previous Update ended the edit.
                     tableHPRIM.Edit()
