@@ -52,8 +52,10 @@ Friend Class frmVarInconnue
 
         rb = base_com.OpenRecordset(RequeteSQL)
         If rb.RecordCount = 0 Then
+            rb.Close()
             Exit Sub
         End If
+        rb.Close()
 
         ' Rows are sorted as text, so "@10" comes before "@9"; every row is read and the largest
         ' suffix kept rather than taking the last row.
@@ -95,6 +97,8 @@ Friend Class frmVarInconnue
                 rb.MoveNext()
             Loop
         End If
+
+        rb.Close()
 
         ' + binds tighter than &, so the suffix is added before joining: indice_max 7 gives
         ' "GLY@8", not "GLY@71". With no suffixed rows indice_max stays 1 and the result is
@@ -142,6 +146,8 @@ ERR_DEF:
             End If
             bcopy.MoveNext()
         Loop
+        bcopy.Close()
+        btemp.Close()
 
         'Si on a trouvé au moins 1 variable, possibilite de la correspondance avec une var existante
         _SSChoix_1.Enabled = ListVarTeltarex.Items.Count > 0
@@ -167,7 +173,7 @@ ERR_lower:
         'Si des variables sont présentes dans la table de correspondances HPRIM,
         'on propose à l'utilisateur de les conserver.
         If flg_modif Then
-            If MsgBox("Au moins 1 correspondance a été faite entre les variables " & " envoyées par le laboratoire et celles contenues dans les tables " & "d'Teltarex. " & " Voulez-vous la (les) garder?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No Then
+            If MsgBox("Au moins 1 correspondance a été faite entre les variables " & " envoyées par le laboratoire et celles contenues dans les tables " & "d'Teltarex. " & " Voulez-vous la (les) garder?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                 ' Rollback removes only rows whose num is above the maximum read at Load. This
                 ' relies on num only growing for rows added later.
                 RequeteSQL = "DELETE FROM " & nomTableHPRIMCORRESP & " WHERE num > " & maxNumHPRIMCorrespAvantModif & ";"
@@ -177,8 +183,8 @@ ERR_lower:
 
 
         If flg_BioBaseModif Then
-            If MsgBox("Au moins 1 nouvelle variable a été insérée dans les tables d'Teltarex " & "au cours du processus. " & " Voulez-vous la (les) garder?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No Then
-                ' maxNumBioBaseAvantModif comes from active named rows only, read at Load.
+            If MsgBox("Au moins 1 nouvelle variable a été insérée dans les tables d'Teltarex " & "au cours du processus. " & " Voulez-vous la (les) garder?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                ' maxNumBioBaseAvantModif is the highest num of all rows but 1000, read at Load.
                 RequeteSQL = "DELETE FROM bio_base WHERE num > " & maxNumBioBaseAvantModif & " AND num <> 1000;"
                 base_com.Execute(RequeteSQL)
             End If
@@ -245,7 +251,7 @@ ERR_lower:
                 table_com = base_com.OpenRecordset(RequeteSQL)
                 ' The unit comparison ignores case. A mismatch can still be accepted by the user.
                 If table_com.Fields("unite").Value.toUpper() <> Me.unite(uniteChoisie).Text.toUpper() Then
-                    If MsgBox("Les unités des variables que vous voulez mettre en correspondance ne sont pas les mêmes." & vbCrLf & " Confirmez-vous votre choix?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Attention") = MsgBoxResult.No Then
+                    If MsgBox("Les unités des variables que vous voulez mettre en correspondance ne sont pas les mêmes." & vbCrLf & " Confirmez-vous votre choix?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Attention") = MsgBoxResult.No Then
                         Exit Sub
                     End If
                 End If
@@ -304,6 +310,8 @@ ERR_lower:
 
         Catch ex As Exception
             MsgBox(ex.Message & " : " & ex.StackTrace)
+        Finally
+            If table_com IsNot Nothing Then table_com.Close()
         End Try
 
     End Sub
@@ -396,13 +404,16 @@ ERR_lower:
         Next c
         ListVarTeltarex.Enabled = True
 
-        table_com = base_com.OpenRecordset("SELECT num, nom, libelle_ordo, unite " & "FROM bio_base " & "WHERE nom <> '' and annule = false " & "ORDER BY num ASC;")
+        table_com = base_com.OpenRecordset("SELECT num, nom, libelle_ordo, unite " & "FROM bio_base " & "WHERE num <> 1000 " & "ORDER BY num ASC;")
 
-        ' On an empty result MoveFirst fails. That error is not among those resumed below, so Load
-        ' ends without a message.
-        table_com.MoveFirst()
-        table_com.MoveLast()
-        maxNumBioBaseAvantModif = table_com.Fields("num").Value
+        ' An empty result gives 0, so every row counts as new.
+        If table_com.RecordCount = 0 Then
+            maxNumBioBaseAvantModif = 0
+        Else
+            table_com.MoveFirst()
+            table_com.MoveLast()
+            maxNumBioBaseAvantModif = table_com.Fields("num").Value
+        End If
 
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
@@ -438,6 +449,7 @@ ERR_frmVar:
         If Err.Number = 438 Or Err.Number = 383 Or Err.Number = 394 Or Err.Number = 393 Then
             Resume Next
         End If
+        MsgBox("Erreur " & Err.Number & " : " & Err.Description, MsgBoxStyle.Exclamation, "chargement de la feuille")
     End Sub
 	
 	Private Sub frmVarInconnue_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -464,6 +476,7 @@ ERR_frmVar:
 		RequeteSQL = "SELECT unite FROM bio_base WHERE nom  = '" & sql_str(VB6.GetItemString(ListVarTeltarex, ListVarTeltarex.SelectedIndex)) & "' and annule = false;"
 		table_com = base_com.OpenRecordset(RequeteSQL)
 		SSPanelUniteVarTeltarex.Text = table_com.Fields("unite").Value
+		table_com.Close()
 	End Sub
 	
 	Private Sub retour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles retour.Click
@@ -494,7 +507,7 @@ ERR_frmVar:
             'Si le 2ème Enabled = True, on donne le focus à la liste de variables
             If indexChoisi = 1 And sschoix(indexChoisi).checked = True Then
                 ListVarTeltarex.Enabled = True
-                If ListVarTeltarex.Items.Count > 0 And indexChoisi = 0 Then
+                If ListVarTeltarex.Items.Count > indiceList And indexChoisi = 1 Then
                     ListVarTeltarex.SelectedIndex = indiceList
                 End If
 
@@ -547,9 +560,9 @@ ERR_ChoixActi:
         ' ends because the other text is non-empty, and with both boxes empty uniteChoisie keeps
         ' its previous value.
         If unite(indexclic).Text = "" And unite((indexclic + 1) Mod 2).Text <> "" Then
-            ssunite(indexclic).Value = False
+            ssunite(indexclic).Checked = False
             unite(indexclic).BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
-            ssunite((indexclic + 1) Mod 2).Value = True
+            ssunite((indexclic + 1) Mod 2).Checked = True
             unite((indexclic + 1) Mod 2).BackColor = System.Drawing.ColorTranslator.FromOle(RGB(251, 196, 121))
             ssUnite_Click(ssunite((indexclic + 1) Mod 2), New System.EventArgs())
             uniteChoisie = (indexclic + 1) Mod 2
