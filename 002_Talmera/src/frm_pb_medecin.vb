@@ -109,7 +109,7 @@ Erreur_Init:
             Loop
 
             ' With no matching row the dialog is not hidden, so the user stays on it.
-            If Not numlu Then Exit Sub
+            If Not numlu Then rst.Close() : Exit Sub
 
             num_medecin = rst.Fields("num").Value
 
