@@ -28,7 +28,11 @@ Friend Class frm_pb_patient
             hprim.prenomPatient = Mid(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), InStr(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), ", ") + 2, InStr(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), "né(e) le ") - 1 - InStr(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), ", ") - 3)
             hprim.dateNaissPatient = Mid(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), InStr(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), "né(e) le ") + 9, 10)
             Dim num_debut_adresse As Short = InStr(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), "habitant ") + 9
-            hprim.adrPatient = hprim.enleve_10_et_13(Mid(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), num_debut_adresse))
+            If num_debut_adresse > 9 Then
+                hprim.adrPatient = hprim.enleve_10_et_13(Mid(Compatibility.VB6.GetItemString(list_patients, list_patients.SelectedIndex), num_debut_adresse))
+            Else
+                hprim.adrPatient = ""
+            End If
         Else
             MsgBox("Veuillez sélectionner un patient !", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -103,7 +107,7 @@ Gestion_Erreurs:
         'Transformation des characteres en lettre Majuscule
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii >= 97 Then
-            KeyAscii = KeyAscii - 32
+            KeyAscii = Asc(UCase(Chr(KeyAscii)))
         End If
         eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
