@@ -208,7 +208,7 @@ Partial Friend Class frmbio
             ' With preference 17, a result bound for consultation 1 can be moved to the latest
             ' consultation after confirmation.
             If bpref(17) And id_consult = 1 And num_derniere_consult > 1 Then
-                If MsgBox("Confirmez vous l'enregistrement de ce résultat dans la dernière consultation ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "Enregistrement d'un document") = MsgBoxResult.Yes Then id_consult = num_derniere_consult
+                If MsgBox("Confirmez vous l'enregistrement de ce résultat dans la dernière consultation ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Enregistrement d'un document") = MsgBoxResult.Yes Then id_consult = num_derniere_consult
             End If
 
             bio.Fields!num_consult.Value = id_consult
