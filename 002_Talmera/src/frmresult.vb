@@ -205,6 +205,7 @@ PROBLEME_ECRITURE:
         Exit Sub
 
 L0:
+        If refer <> 0 Then FileClose(refer)
         ' Error 482 is the Visual Basic printer error. Every other error gets a generic message.
         If Err.Number() = 482 Then
             MsgBox("Erreur imprimante", MsgBoxStyle.Critical)
