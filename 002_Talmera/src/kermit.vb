@@ -118,7 +118,8 @@ Module kermit
         Dim chaine As String
 
         'calcul de CRC16
-        calcCRC16(paquet, Len(paquet), val)
+        ' calcCRC16 ignore les deux derniers caractères : deux caractères sont ajoutés au paquet
+        calcCRC16(paquet & "  ", Len(paquet) + 2, val)
 
         ' The 16-bit CRC is split into 4, 6 and 6 bits, each made printable by ToChar.
         chaine = Chr((val And &HF000) / 4096)
