@@ -212,8 +212,8 @@ Module kermit_R
                 Exit Sub
             End If
 
-            ' Here the checksum span starts at SEQ (position 3) and is lg - chkt characters long.
-            If Right(paquet_recu_R, chkt_paquet) <> calculCheckSum(chkt_paquet, Mid(paquet_recu_R, 3, lg_paquet_recu_R - chkt_paquet)) Then
+            ' Here the checksum span starts at LEN (position 2) and is lg - chkt + 1 characters long.
+            If Right(paquet_recu_R, chkt_paquet) <> calculCheckSum(chkt_paquet, Mid(paquet_recu_R, 2, lg_paquet_recu_R - chkt_paquet + 1)) Then
                 envoi_nak(com)
                 Exit Sub
             End If
@@ -231,14 +231,14 @@ Module kermit_R
                     Call envoi_ack(com)
                     Exit Sub
                 Else
-                    If noSeq_recu_R <> (noSeq_envoye_R + 1) Then
+                    If noSeq_recu_R <> (noSeq_envoye_R + 1) Mod 64 Then
                         Call envoi_nak(com)
                         Exit Sub
                     End If
                 End If
             End If
             chaine = Mid(paquet_recu_R, 4, 1)
-            type_paquet_recu_R = UnChar(chaine)
+            type_paquet_recu_R = chaine
             If InStr("DYNSBFZETIARCKG", type_paquet_recu_R) = 0 Then
                 envoi_nak(com)
                 Exit Sub
