@@ -67,31 +67,31 @@ Module moduleCommun
 
         For k = 0 To replbase.TableDefs(pos_table_hprim).Fields.Count - 1
             ' If any one of the four new names is present, all four are taken as present and the
-            ' copy below is skipped.
+            ' copy below is skipped unless the old columns are still there.
             If replbase.TableDefs(pos_table_hprim).Fields(k).Name = nomChampMessTraites Or replbase.TableDefs(pos_table_hprim).Fields(k).Name = nomChampProp Or replbase.TableDefs(pos_table_hprim).Fields(k).Name = nomChampConsulte Or replbase.TableDefs(pos_table_hprim).Fields(k).Name = nomChampPatConnu Then
                 TrouveChampHprim = True
                 Exit For
             End If
         Next k
 
-        If Not TrouveChampHprim Then
+        If Not TrouveChampHprim Or Champ_Existe(replbase.TableDefs(pos_table_hprim), "messTraites") Then
             ReplTable = replbase.TableDefs(pos_table_hprim)
 
             ' Each new column copies AllowZeroLength and Required from the old column it replaces,
             ' so the moved data meets the same rules.
-            ReplTable.Fields.Append(ReplTable.CreateField(nomChampMessTraites, DAO.DataTypeEnum.dbText, 255))
+            If Not Champ_Existe(ReplTable, nomChampMessTraites) Then ReplTable.Fields.Append(ReplTable.CreateField(nomChampMessTraites, DAO.DataTypeEnum.dbText, 255))
             ReplTable.Fields(nomChampMessTraites).AllowZeroLength = ReplTable.Fields("messTraites").AllowZeroLength
             ReplTable.Fields(nomChampMessTraites).Required = ReplTable.Fields("messTraites").Required
 
-            ReplTable.Fields.Append(ReplTable.CreateField(nomChampConsulte, DAO.DataTypeEnum.dbText, 255))
+            If Not Champ_Existe(ReplTable, nomChampConsulte) Then ReplTable.Fields.Append(ReplTable.CreateField(nomChampConsulte, DAO.DataTypeEnum.dbText, 255))
             ReplTable.Fields(nomChampConsulte).AllowZeroLength = ReplTable.Fields("consulte").AllowZeroLength
             ReplTable.Fields(nomChampConsulte).Required = ReplTable.Fields("consulte").Required
 
-            ReplTable.Fields.Append(ReplTable.CreateField(nomChampProp, DAO.DataTypeEnum.dbText, 255))
+            If Not Champ_Existe(ReplTable, nomChampProp) Then ReplTable.Fields.Append(ReplTable.CreateField(nomChampProp, DAO.DataTypeEnum.dbText, 255))
             ReplTable.Fields(nomChampProp).AllowZeroLength = ReplTable.Fields("prop").AllowZeroLength
             ReplTable.Fields(nomChampProp).Required = ReplTable.Fields("prop").Required
 
-            ReplTable.Fields.Append(ReplTable.CreateField(nomChampPatConnu, DAO.DataTypeEnum.dbText, 255))
+            If Not Champ_Existe(ReplTable, nomChampPatConnu) Then ReplTable.Fields.Append(ReplTable.CreateField(nomChampPatConnu, DAO.DataTypeEnum.dbText, 255))
             ReplTable.Fields(nomChampPatConnu).AllowZeroLength = ReplTable.Fields("pat_connu").AllowZeroLength
             ReplTable.Fields(nomChampPatConnu).Required = ReplTable.Fields("pat_connu").Required
 
@@ -118,6 +118,7 @@ Module moduleCommun
                 Loop
 
             End If
+            rsTemp.Close()
             rsTemp = Nothing
             ReplTable = Nothing
         End If
@@ -288,6 +289,7 @@ Module moduleCommun
 
         ' The base is closed first so the file is not held open while it is compacted.
         replbase.Close()
+        replbase = Nothing
         ''compactage de la base de donnees HPRIM
         compacte_base(cheminHPRIM & "\" & nomBaseHPRIM)
 
@@ -304,6 +306,9 @@ erreur:
             Resume fin
         End If
         MsgBox("Erreur " & Err.Number & " : " & Err.Description, MsgBoxStyle.Exclamation)
+        If Not replbase Is Nothing Then
+            replbase.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -335,6 +340,16 @@ erreur:
 erreur:
         MsgBox(Err.Number & " : " & Err.Description)
     End Sub
+
+    Private Function Champ_Existe(ByRef td As DAO.TableDef, ByRef s_champ As String) As Boolean
+        Dim f As DAO.Field
+        For Each f In td.Fields
+            If f.Name = s_champ Then
+                Return True
+            End If
+        Next f
+        Return False
+    End Function
 
     Public Sub Traite_Erreur(ByRef s_ProcName As String)
 
