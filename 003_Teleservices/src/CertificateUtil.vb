@@ -101,6 +101,7 @@ Module CertificateUtil
 
         Dim cert As X509Certificate2 = Nothing
         Dim monStream As FileStream = File.Open(path, System.IO.FileMode.Open)
+        Try
 
         Dim monBytearray As Byte()
         monBytearray = getBytesFromStream(monStream)
@@ -109,14 +110,17 @@ Module CertificateUtil
         certificat = Encoding.ASCII.GetString(monBytearray)
         If (certificat.Contains("-----BEGIN CERTIFICATE-----") And certificat.Contains("-----END CERTIFICATE-----")) Then
             certificat = certificat.Remove(certificat.IndexOf("-----BEGIN CERTIFICATE-----"), ("-----BEGIN CERTIFICATE-----").Length + 1)
-            certificat = certificat.Remove(certificat.IndexOf("-----END CERTIFICATE-----"), ("-----END CERTIFICATE-----").Length + 1)
+            Dim finIndex As Integer = certificat.IndexOf("-----END CERTIFICATE-----")
+            certificat = certificat.Remove(finIndex, Math.Min(("-----END CERTIFICATE-----").Length + 1, certificat.Length - finIndex))
             certificat = certificat.Trim()
             Dim rawData As Byte() = Convert.FromBase64String(certificat)
             If rawData IsNot Nothing Then
                 cert = New X509Certificate2(rawData)
             End If
         End If
-        monStream.Close()
+        Finally
+            monStream.Close()
+        End Try
 
         Return cert
     End Function
