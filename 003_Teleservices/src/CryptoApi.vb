@@ -165,6 +165,7 @@ Public Class CryptoApi
             Dim pProvInfo As IntPtr = Marshal.AllocHGlobal(New IntPtr(provInfoSize))
             bResult = CertGetCertificateContextProperty(pCertContext, CERT_KEY_PROV_INFO_PROP_ID, pProvInfo, provInfoSize)
             If Not bResult Then MessageBox.Show("CertGetCertificateContextProperty error –> " + Marshal.GetLastWin32Error().ToString())
+            Marshal.FreeHGlobal(pProvInfo)
             Return Nothing
         Else
             If provInfoSize <> 0 Then
@@ -176,11 +177,12 @@ Public Class CryptoApi
                 Else
                     Try
                         'CRYPT_KEY_PROV_INFO : pwszContainerName, pwszProvName, dwProvType
-                        Dim cspParams As New CspParameters(Marshal.ReadInt32(New IntPtr(pKeyProvInfo.ToInt32() + 8)), Marshal.PtrToStringUni(New IntPtr(Marshal.ReadInt32(New IntPtr(pKeyProvInfo.ToInt32() + 4)))), Marshal.PtrToStringUni(New IntPtr(Marshal.ReadInt32(pKeyProvInfo))))
-                        Marshal.FreeHGlobal(pKeyProvInfo)
+                        Dim cspParams As New CspParameters(Marshal.ReadInt32(pKeyProvInfo, 2 * IntPtr.Size), Marshal.PtrToStringUni(Marshal.ReadIntPtr(pKeyProvInfo, IntPtr.Size)), Marshal.PtrToStringUni(Marshal.ReadIntPtr(pKeyProvInfo)))
                         Return New RSACryptoServiceProvider(cspParams)
                     Catch ex As Exception
                         MessageBox.Show(ex.Message)
+                    Finally
+                        Marshal.FreeHGlobal(pKeyProvInfo)
                     End Try
                 End If
             End If
