@@ -26,7 +26,7 @@ Module CryptoUtil
                 File.Delete(outPutFile)
             End If
 
-            Dim p As New Process()
+            Using p As New Process()
             p.StartInfo.RedirectStandardOutput = True
             p.StartInfo.RedirectStandardError = True
             p.StartInfo.UseShellExecute = False
@@ -42,7 +42,12 @@ Module CryptoUtil
 
                 sOP = p.StandardOutput.ReadToEnd()
                 sErr = p.StandardError.ReadToEnd()
+                If p.ExitCode <> 0 Then
+                    Log("erreur OpenSSL (smtpUtil.encryptFileOpenSSL): " + sErr)
+                    Return ""
+                End If
             End If
+            End Using
 
             Return outPutFile
         Catch ex As Exception
@@ -101,7 +106,7 @@ Module CryptoUtil
         Dim encryptedBytes As Byte() = EncryptBytesAes(data, key, iv)
 
         'Append the salt bytes to the encrypted bytes.
-        Dim encryptedBytesWithSalt(salt.Length + encryptedBytes.Length + 8) As Byte
+        Dim encryptedBytesWithSalt(salt.Length + encryptedBytes.Length + 8 - 1) As Byte
         System.Buffer.BlockCopy(System.Text.ASCIIEncoding.ASCII.GetBytes("Salted__"), 0, encryptedBytesWithSalt, 0, 8)
         System.Buffer.BlockCopy(salt, 0, encryptedBytesWithSalt, 8, salt.Length)
         System.Buffer.BlockCopy(encryptedBytes, 0, encryptedBytesWithSalt, salt.Length + 8, encryptedBytes.Length)
@@ -125,7 +130,7 @@ Module CryptoUtil
         Dim encryptor As ICryptoTransform = aes.CreateEncryptor(key, iv)
         Dim encryptedBytes As Byte() = EncryptBytes(data, encryptor)
 
-        Dim encryptedBytesWithIv(iv.Length + encryptedBytes.Length) As Byte
+        Dim encryptedBytesWithIv(iv.Length + encryptedBytes.Length - 1) As Byte
         System.Buffer.BlockCopy(iv, 0, encryptedBytesWithIv, 0, iv.Length)
         System.Buffer.BlockCopy(encryptedBytes, 0, encryptedBytesWithIv, iv.Length, encryptedBytes.Length)
 
@@ -220,13 +225,13 @@ Module CryptoUtil
     Private Sub DeriveKeyAndIV_MD5(ByVal passphrase As String, ByVal salt As Byte(), ByRef key() As Byte, ByRef iv() As Byte)
         Dim keyAndIVBytes As New List(Of Byte)(48)
         Dim passphraseBytes As Byte() = Encoding.UTF8.GetBytes(passphrase)
-        Dim loopHash() As Byte = New Byte(0) {}
+        Dim loopHash() As Byte = New Byte() {}
         Dim md5 As MD5 = MD5.Create()
         Dim stopLoop As Boolean = False
 
         While (Not (stopLoop))
             Dim hashableBytesLength As Int32 = ((loopHash.Length + passphraseBytes.Length) + salt.Length)
-            Dim hashableBytes(hashableBytesLength) As Byte
+            Dim hashableBytes(hashableBytesLength - 1) As Byte
             System.Buffer.BlockCopy(loopHash, 0, hashableBytes, 0, loopHash.Length)
             System.Buffer.BlockCopy(passphraseBytes, 0, hashableBytes, loopHash.Length, passphraseBytes.Length)
             System.Buffer.BlockCopy(salt, 0, hashableBytes, (loopHash.Length + passphraseBytes.Length), salt.Length)
@@ -281,7 +286,7 @@ Module CryptoUtil
         Try
             Using msDecrypt As MemoryStream = New MemoryStream
                 Using csDecrypt As CryptoStream = New CryptoStream(msDecrypt, decryptor, CryptoStreamMode.Write)
-                    Dim decal As Integer = (blockSize - (data.Length Mod blockSize))
+                    Dim decal As Integer = ((blockSize \ 8) - (data.Length Mod (blockSize \ 8))) Mod (blockSize \ 8)
 
                     Dim paddedData(data.Length + decal - 1) As Byte
 
@@ -301,7 +306,7 @@ Module CryptoUtil
         algorithm.Mode = CipherMode.CBC
         algorithm.KeySize = 128
         algorithm.BlockSize = 128
-        algorithm.Padding = PaddingMode.Zeros
+        algorithm.Padding = PaddingMode.PKCS7
         Return algorithm
     End Function
 
