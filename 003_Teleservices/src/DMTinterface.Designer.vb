@@ -145,7 +145,7 @@ Partial Class DMTinterface
         Me.GroupBox2.Location = New System.Drawing.Point(20, 253)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.GroupBox2.Size = New System.Drawing.Size(440, 118)
+        Me.GroupBox2.Size = New System.Drawing.Size(838, 118)
         Me.GroupBox2.TabIndex = 5
         Me.GroupBox2.TabStop = False
         Me.GroupBox2.Text = "Identification de l'assuré(e) et du bénéficiaire"
