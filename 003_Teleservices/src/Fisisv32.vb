@@ -50,7 +50,7 @@ Public Module Fisisv32
 
 
     '       FISISV_ZLIB_Decompresser_GZIP
-    Declare Function FISISV_ZLIB_Decompresser_GZIP Lib "FISISV32.DLL" (ByVal pZipFile As String) As Long
+    Declare Function FISISV_ZLIB_Decompresser_GZIP Lib "FISISV32.DLL" (ByVal pZipFile As String) As Integer
 
     ' FISISV_ZLIB_Compresser_ZIP
     Declare Function FISISV_ZLIB_Compresser_ZIP Lib "FISISV32.DLL" (ByVal pFile As String, ByVal pZipFile As String) As Integer
@@ -293,6 +293,7 @@ Public Module Fisisv32
         Dim Old As System.Windows.Forms.Cursor
         Dim ClefIni As String
         Dim actif As Integer
+        Dim fichierLogOuvert As Boolean
 
         ' A code the caller uses for a cancelled operation. Like CPA_NO_OP it is passed straight
         ' through, with no message, log line or box.
@@ -1439,13 +1440,16 @@ Public Module Fisisv32
             Else
                 FileOpen(69, fisisvdossierlog & "\" & "FISIsv32.log", OpenMode.Append)  ' Open file.
             End If
+            fichierLogOuvert = True
             ' s already spans several lines, and PrintLine adds its own line end after the vbCrLf,
             ' so each entry is followed by a blank line in the file.
             PrintLine(69, Title & " : " & s & vbCrLf)  ' Write string.
             FileClose(69)
+            fichierLogOuvert = False
         End If
 
 sortirtraceerreur2:
+        If fichierLogOuvert Then FileClose(69)
         ' Every path that gets past the early return ends here, including a failed log write, and
         ' returns the input code unchanged.
         TrapSSVError = err_Renamed
