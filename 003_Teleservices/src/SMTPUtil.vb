@@ -212,8 +212,8 @@ Module SMTPUtil
         If Not (identificationSMTP Is Nothing) Then
             client.UseDefaultCredentials = False
             client.Credentials = identificationSMTP
-            client.EnableSsl = enableSSL
         End If
+        client.EnableSsl = enableSSL
     End Sub
 
     Public Function IsCertificateInCrl(ByVal cert As X509Certificate2) As Boolean
@@ -221,7 +221,11 @@ Module SMTPUtil
         Dim fluxCrl As FileStream = Nothing
         If File.Exists(My.Application.Info.DirectoryPath + "\crl_facturation.crl") Then
             fluxCrl = File.Open(My.Application.Info.DirectoryPath + "\crl_facturation.crl", FileMode.Open)
-            data = StreamUtil.getBytesFromStream(fluxCrl)
+            Try
+                data = StreamUtil.getBytesFromStream(fluxCrl)
+            Finally
+                fluxCrl.Close()
+            End Try
         Else
             If encoursagrement = 1 Or carte_de_test Then
                 data = CertificateUtil.getDataLDAP("cn=AC-FACTURATION-TEST,ou=AC-FACTURATION-TEST,ou=AC-SESAM-VITALE-TEST-2034,o=sesam-vitale,c=fr", "certificateRevocationList", "annuaire.sesam-vitale.fr")
@@ -327,9 +331,9 @@ Module SMTPUtil
             ' incorrect server name -> certificate issued to a different machine
             ' Perform server name validation with server certificate name specifically
             ' certificate name restriction added to ldap certificate the server certificate name restriction could be with a specific common name for example
-            ' but it would be very hssard to maintain with new authorities for each DPS !!! so changing the code accordingly            
+            ' but it would be very hssard to maintain with new authorities for each DPS !!! so the mismatch is rejected
             Log("RemoteCertificateNameMismatch " + certificate.GetName())
-            Return True
+            Return False
 
         End If
 
@@ -342,12 +346,13 @@ Module SMTPUtil
                     ' the default WCF validation code will build a certificate chain and use the RemoteCertificateChainErrors in the 
                     ' ServiceAuthenticationManager class.
                     ' Because WCF doesn't trust remote certificates with a root issuer it will always cause an validation build error
-                    ' when using selfsigned certificates -> Selfsigned certificates with an untrusted root are valid.
+                    ' when using selfsigned certificates -> Selfsigned certificates with an untrusted root are rejected.
 
                     If (certificate.Subject = certificate.Issuer) And status.Status = System.Security.Cryptography.X509Certificates.X509ChainStatusFlags.UntrustedRoot Then
 
-                        ' self-signed certificates with an untrusted root are valid. 
-                        Log("Self-signed certificates with an untrusted root are valid. ")
+                        ' self-signed certificates with an untrusted root are not trusted.
+                        Log("Self-signed certificates with an untrusted root are not trusted. ")
+                        Return False
                     Else
                         If status.Status <> X509ChainStatusFlags.NoError Then
 
@@ -361,9 +366,8 @@ Module SMTPUtil
                 Next
             End If
 
-            ' When processing reaches this line, the only errors in the certificate chain are
-            ' untrusted root errors for self-signed certificates. These certificates are valid
-            ' for default Exchange server installations, so return True.
+            ' When processing reaches this line, no status in the certificate chain
+            ' reports an error, so return True.
             Log("ok untrusted root errors")
             Return True
         Else
