@@ -322,7 +322,7 @@ Public Module ServiceCommon
             ' "date;time;REQUETE;ERR;message details : text".
             Dim monLog As String = Format(Now(), "dd/MM/yyyy;HH:mm:ss:ff") & ";REQUETE;ERR;" + ex.Message + " details : " + ex.ToString() + vbCrLf
             My.Computer.FileSystem.WriteAllText(Application.StartupPath + "/TLSI/FisiADR.log", monLog, True)
-            If ex.ToString = "Slot CPS invalide" Then
+            If ex.Message = "Slot CPS invalide" Then
                 MessageBox.Show("Erreur de lecture de la carte CPS sur " + g_cps + vbCrLf + vbCrLf +
                     "Veuillez enlevez et remettre la carte CPS du lecteur" + vbCrLf + vbCrLf + "Puis appuyez sur " + Chr(34) + "OK" + Chr(34))
             End If
@@ -612,7 +612,7 @@ Public Module ServiceCommon
                 Return False
             End If
 
-            Dim dateIssueInstant As DateTime = Convert.ToDateTime(dateText)
+            Dim dateIssueInstant As DateTime = DateTime.Parse(dateText, System.Globalization.CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.AdjustToUniversal Or System.Globalization.DateTimeStyles.AssumeUniversal)
             If dateIssueInstant.AddSeconds(DELAI_VALIDITE_ASSERTION_PS).CompareTo(DateTime.UtcNow()) < 0 Then
                 Return False
             End If
@@ -671,8 +671,8 @@ Public Module ServiceCommon
         initialiserStructureTeleservice = New appelTeleserviceStructure
         Try
             initialiserStructureTeleservice.nirAssure = VITALE.assure.Fields(VITALE_NUMERO_IMMAT)
-            initialiserStructureTeleservice.nom_usuel = VITALE.benef(benec).Fields(VITALE_NOM_PATRO)
-            initialiserStructureTeleservice.nom_patro = VITALE.benef(benec).Fields(VITALE_NOM_USUEL)
+            initialiserStructureTeleservice.nom_usuel = VITALE.benef(benec).Fields(VITALE_NOM_USUEL)
+            initialiserStructureTeleservice.nom_patro = VITALE.benef(benec).Fields(VITALE_NOM_PATRO)
             initialiserStructureTeleservice.cle_nir_assure = VITALE.assure.Fields(VITALE_CLE_MATRICULE)
             initialiserStructureTeleservice.dateNaissance = VITALE.benef(benec).Fields(VITALE_DATE_NAISSANCE)
 
