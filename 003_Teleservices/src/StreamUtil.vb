@@ -77,10 +77,10 @@ Public Module StreamUtil
     Public Function getStandardStringFromStream(ByVal ms As Stream) As String
         Dim response_buffer() As Byte = getBytesFromStream(ms)
 
-        ' Reads three bytes, so the body must hold at least three. The non-short-circuit And
+        ' Reads three bytes, so bodies shorter than three skip the check. The non-short-circuit And
         ' evaluates all three checks. EF BB BF is the UTF-8 byte order mark, skipped by starting
         ' at index 3.
-        If (response_buffer(0) = &HEF) And (response_buffer(1) = &HBB) And (response_buffer(2) = &HBF) Then
+        If response_buffer.Length >= 3 AndAlso (response_buffer(0) = &HEF) And (response_buffer(1) = &HBB) And (response_buffer(2) = &HBF) Then
             ' Using UTF-8
             Return System.Text.Encoding.UTF8.GetString(response_buffer, 3, response_buffer.Count - 3)
         Else
