@@ -186,7 +186,8 @@ echecLog:
 		''' OID. And does not short-circuit, so all three comparisons run.
 		''' </summary>
 		Public Overrides Function Equals(obj As Object) As Boolean
-			Return cle.Equals(obj.cle) And num_identifiant.Equals(obj.num_identifiant) And OID.Equals(obj.OID)
+			If obj Is Nothing Then Return False
+			Return Object.Equals(cle, obj.cle) And Object.Equals(num_identifiant, obj.num_identifiant) And Object.Equals(OID, obj.OID)
 		End Function
 
 	End Class
@@ -198,8 +199,7 @@ echecLog:
 		Public code As String
 		Public libelle As String
 		''' <summary>
-		''' ins_actif and ins_histo start as Nothing. Equals reads ins_actif, so it must be set
-		''' before two individuals are compared.
+		''' ins_actif and ins_histo start as Nothing.
 		''' </summary>
 		Public ins_actif As INS
 		Public ins_histo As List(Of INS)
@@ -217,6 +217,7 @@ echecLog:
 		''' DateNaissance, code, libelle and ins_histo are not compared.
 		''' </summary>
 		Public Overrides Function Equals(indiv As Object) As Boolean
+			If indiv Is Nothing Then Return False
 			' And evaluates all five comparisons before the INS check is reached.
 			If nom_naissance = indiv.nom_naissance And
 				prenoms = indiv.prenoms And
@@ -224,7 +225,7 @@ echecLog:
 				sexe = indiv.sexe And
 				NirIndividu = indiv.NirIndividu Then
 				' Delegates to INS.Equals, which compares key, identifier and OID.
-				Return ins_actif.Equals(indiv.ins_actif)
+				Return Object.Equals(ins_actif, indiv.ins_actif)
 			Else
 				Return False
 			End If
