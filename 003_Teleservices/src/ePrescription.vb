@@ -72,6 +72,7 @@ Public Module ePrescription
     Public dateRequeteEPresc As DateTime = DateTime.Now
     Public dateReponseEPresc As DateTime = DateTime.Now
     Private nomFichierEPresc As String = ""
+    Private ReadOnly verrouTracesEPresc As New Object
     Public activerTracesEPrescription As Boolean = False
     Public envoiTracesEPrescription As Boolean = False
 
@@ -273,8 +274,9 @@ Public Module ePrescription
 
             ' The dates go as dd/MM/yyyy text into DateTime parameters, so the conversion depends
             ' on the current culture reading the day first. "CREATION" selects the
-            ' prescription-date range in rechercherEprescription. If the search throws, the array
-            ' keeps the previous results.
+            ' prescription-date range in rechercherEprescription. The array is cleared first, so
+            ' a search that throws leaves it empty.
+            ePrescriptionsPatientEnCours = Nothing
             ePrescriptionsPatientEnCours = rechercherEprescription(typeEPrescription, "CREATION", dateD.ToString("dd/MM/yyyy"), dateF.ToString("dd/MM/yyyy"), True)
 
 
@@ -698,15 +700,18 @@ fin:
         Dim i As Long
         Dim s1 As String
 
-        FileInformation.Open(System.IO.FileMode.Open)
+        FileInformation = New System.IO.FileInfo(Fichier)
+        Lg = FileInformation.Length - 1
         ReDim contenuDuFichier(Lg)
 
 
         ff = FreeFile()
+        FileOpen(ff, Fichier, OpenMode.Binary, OpenAccess.Read)
         S = ""
-        While Not EOF(ff)
-
+        While Seek(ff) <= FileInformation.Length
+            FileGet(ff, contenuDuFichier(Seek(ff) - 1))
         End While
+        FileClose(ff)
         For i = 0 To UBound(contenuDuFichier, 1)
             s1 = Hex(contenuDuFichier(i))
             If i Mod 500 = 0 And i > 1 Then
@@ -764,6 +769,7 @@ fin:
 
     'we need to convert our object to wmfbits so we can put it into our RTF.
     Public Declare Function GdipEmfToWmfBits Lib "gdiplus.dll" (hEmf As IntPtr, bufferSize As UInteger, buffer As Byte(), mappingMode As Integer, flags As EmfToWmfBitsFlags) As UInteger
+    Private Declare Function DeleteEnhMetaFile Lib "gdi32.dll" (hemf As IntPtr) As Boolean
 
 
     Public Enum EmfToWmfBitsFlags
@@ -809,6 +815,7 @@ fin:
         ' Mono's libgdiplus records nothing into a metafile (its Graphics has no resolution) and has no
         ' GdipEmfToWmfBits: there the image goes in as a PNG picture, its resolution set for width × height at 96 dpi.
         If dpiX = 0 Then
+            metafileGraphic.Dispose()
             DirectCast(image, Bitmap).SetResolution(image.Width * 96 / width, image.Height * 96 / height)
             Return InsertPngImage(image)
         End If
@@ -820,6 +827,8 @@ fin:
         Dim bufferSize As UInteger = GdipEmfToWmfBits(enhandle, CType(0, UInteger), Nothing, MM_ANISOTROPIC, EmfToWmfBitsFlags.EmfToWmfBitsFlagsDefault)
         Dim buffer As Byte() = New Byte(CType(bufferSize, Integer)) {}
         Dim convertedSize As UInteger = GdipEmfToWmfBits(enhandle, bufferSize, buffer, MM_ANISOTROPIC, EmfToWmfBitsFlags.EmfToWmfBitsFlagsDefault)
+        DeleteEnhMetaFile(enhandle)
+        metafileGraphic.Dispose()
 
         Dim value = BitConverter.ToString(buffer, 0).Replace("-", String.Empty)
 
@@ -992,8 +1001,10 @@ fin:
     ''' </summary>
     Private Sub ePrescTimeOutTimerEventProcessor(ByVal myObject As Object, ByVal myEventArgs As System.EventArgs) Handles ePrescTimeOutTimer.Tick
         ePrescTimeOutTimer.Stop()
-        Call killePrescProcess()
-        statutEPresc = statutEPrescType.EnErreur
+        If statutEPresc <> statutEPrescType.Succès Then
+            Call killePrescProcess()
+            statutEPresc = statutEPrescType.EnErreur
+        End If
 
     End Sub
     ''' <summary>
@@ -1050,14 +1061,19 @@ fin:
     Public Sub logEPrescription(msg As String, type_ep As String, action As String, code As String)
         If activerTracesEPrescription Then
             Try
-                Dim nomFichier As String = getNomFichierEPresc()
+                SyncLock verrouTracesEPresc
+                    Dim nomFichier As String = getNomFichierEPresc()
 
-                FileOpen(1, nomFichier, OpenMode.Append)
-                If msg.Length > 100 Then
-                    msg = msg.Substring(0, 100)
-                End If
-                PrintLine(1, DateTime.Now.ToString("yyyyMMddHHmmssffffff") & ";03.00;03.00;" & type_ep & ";" & action & ";" & identifiant_Type & cle_Identifiant_Type & ";" & ";" & situcps(situec).Fields(13) & ";" & identifiantUniqueEPrescription & ";" & dateDemandeEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & dateRequeteEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & dateReponseEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & code & ";" & msg & ";" & nomApplication & ";" & VersionCNDATeltarexEprescription)
-                FileClose(1)
+                    FileOpen(1, nomFichier, OpenMode.Append)
+                    Try
+                        If msg.Length > 100 Then
+                            msg = msg.Substring(0, 100)
+                        End If
+                        PrintLine(1, DateTime.Now.ToString("yyyyMMddHHmmssffffff") & ";03.00;03.00;" & type_ep & ";" & action & ";" & identifiant_Type & cle_Identifiant_Type & ";" & ";" & situcps(situec).Fields(13) & ";" & identifiantUniqueEPrescription & ";" & dateDemandeEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & dateRequeteEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & dateReponseEPresc.ToString("yyyyMMddHHmmssffffff") & ";" & code & ";" & msg & ";" & nomApplication & ";" & VersionCNDATeltarexEprescription)
+                    Finally
+                        FileClose(1)
+                    End Try
+                End SyncLock
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
@@ -1081,7 +1097,7 @@ fin:
             ' The subject covers the Monday-to-Sunday week of the file's date. For a Wednesday, (3
             ' + 6) Mod 7 = 2 gives the Monday two days earlier, and 6 − 2 = 4 gives the Sunday
             ' four days later.
-            paramMail.sujetMessage = "[e-prescription_PR]  " & nomEditeur & " - Traces  période  du " & dateEPresc.AddDays(-((dateEPresc.DayOfWeek + 6) Mod 7)).ToString("yyyyMMdd") & " au " & dateEPresc.AddDays(6 - ((dateEPresc.DayOfWeek + 6) Mod 7)) & " - " & identifiant_Type & cle_Identifiant_Type
+            paramMail.sujetMessage = "[e-prescription_PR]  " & nomEditeur & " - Traces  période  du " & dateEPresc.AddDays(-((dateEPresc.DayOfWeek + 6) Mod 7)).ToString("yyyyMMdd") & " au " & dateEPresc.AddDays(6 - ((dateEPresc.DayOfWeek + 6) Mod 7)).ToString("yyyyMMdd") & " - " & identifiant_Type & cle_Identifiant_Type
             paramMail.typeFichier = "TRC"
             paramMail.fluxATransmettre = System.IO.File.Open(fichierTraces, System.IO.FileMode.Open)
             paramMail.nomFichierJoint = IO.Path.GetFileName(fichierTraces)
@@ -1092,8 +1108,12 @@ fin:
             End If
             paramMail.certificatSesamVitale = False
             paramMail.certificatPEM_local = True
-            Dim cr = SMTPUtil.envoyerSMTP(paramMail)
-            paramMail.fluxATransmettre.Close()
+            Dim cr As Boolean
+            Try
+                cr = SMTPUtil.envoyerSMTP(paramMail)
+            Finally
+                paramMail.fluxATransmettre.Close()
+            End Try
             Return cr
         Else
             Return False
@@ -1610,7 +1630,7 @@ fin:
             Dim query As DAO.Recordset
             If PsBase Is Nothing Then
                 Dim filename As String = basePath & "\PsBase.mdb"
-                PsBase = DAODBEngine_definst.OpenDatabase(filename)
+                PsBase = DAODBEngine_definst.OpenDatabase(filename, False, False, ";pwd=<MOT_DE_PASSE>")
             End If
 
             ' The identifier is passed as a parameter, so it never becomes part of the SQL text.
@@ -1701,12 +1721,12 @@ fin:
             Return listeAdressesPharmacies
         End If
         chargerPharmacies = New Dictionary(Of String, annuaireSante)
-        cheminAnnuaire = "O:\SV\Agrement 1.4\ePrescription\PS_LibreAcces_202106271150\PsBase.mdb"
+        cheminAnnuaire = basePath & "\PsBase.mdb"
 
         Try
             Dim query As DAO.Recordset
             If PsBase Is Nothing Then
-                PsBase = DAODBEngine_definst.OpenDatabase(cheminAnnuaire)
+                PsBase = DAODBEngine_definst.OpenDatabase(cheminAnnuaire, False, False, ";pwd=<MOT_DE_PASSE>")
             End If
 
             query = PsBase.OpenRecordset("select * from PS_LibreAcces_Personne_activite where Code_profession = 21")
@@ -1928,6 +1948,10 @@ fin:
     Public Sub compilerPsBaseDeAnnuaireSante(ByRef str As System.IO.Stream)
         Dim cheminAnnuaire As String = basePath & "\PsBase.mdb"
         Dim cheminTmpAnnuaire As String = basePath & "\Tmp_PsBase.mdb"
+        If Not PsBase Is Nothing Then
+            PsBase.Close()
+            PsBase = Nothing
+        End If
         If IO.File.Exists(cheminAnnuaire) Then
             If IO.File.Exists(cheminTmpAnnuaire) Then
                 IO.File.Delete(cheminTmpAnnuaire)
@@ -2122,8 +2146,11 @@ fin:
                 filename = "O:\SV\Agrement 1.4\ePrescription\Dossier Agrement ePrescription Teltarex\Package_Prescripteur_e-prescription_01.00.00\SEL-GCONFORM_e-prescription_AnnuaireSanteTest-v1.00.csv"
             End If
             Dim str = IO.File.Open(filename, IO.FileMode.Open, IO.FileAccess.Read)
-            chargerAnnuaireAncienneVersionEPrescriptionDeStream(str)
-            str.Close()
+            Try
+                chargerAnnuaireAncienneVersionEPrescriptionDeStream(str)
+            Finally
+                str.Close()
+            End Try
 
         Catch ex As Exception
 
@@ -2149,6 +2176,7 @@ fin:
         requete.Parameters("pIdentifiant").Value = identifiant
         query = requete.OpenRecordset()
         If query.EOF Then
+            query.Close()
             Return Nothing
         End If
         getInfosPSIdent = getInfosPSRecordset(query)

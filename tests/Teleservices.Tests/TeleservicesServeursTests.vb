@@ -279,6 +279,8 @@ Public Class TeleservicesServeursTests
         Dim mail As String = File.ReadAllText(Directory.GetFiles(Path.Combine(f.Dossier, "mails")).Single())
         Assert.Contains("traces.test@eprescription.sesam-vitale.fr", mail)
         Assert.Contains("Application/EDI-consent", mail)
+        ' The period in the subject ends on a yyyyMMdd date, as it starts (the subject is Q-encoded: a space is =20).
+        Assert.Matches("du=20\d{8}=20au=20\d{8}=20-", mail)
         Process.Start("rm", "-r " & memoire & " " & Path.Combine(programme, "TLSI")).WaitForExit()
     End Sub
 
