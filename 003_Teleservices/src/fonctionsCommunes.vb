@@ -80,7 +80,7 @@ Public Module fonctionsCommunes
                     Case 223
                         CodeCar = 66  ' Code ASCII de "B"
                     Case Else
-                        CodeCar = 20
+                        CodeCar = 32
                 End Select
             End If
             Res = Res & Chr(CodeCar)
