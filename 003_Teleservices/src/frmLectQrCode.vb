@@ -19,6 +19,8 @@ Public Class frmLectQrCode
 
     Public locSync As Form
 
+    Private generationLecture As Integer = 0
+
     ''' <summary>
     ''' Hiding on loss of focus is enough, because the next display resets all state in
     ''' VisibleChanged.
@@ -73,10 +75,14 @@ Public Class frmLectQrCode
     Public Sub LireQrCode()
 
         ' The reader waits 1.5 s, then polls every 100 ms until at least 326 characters have
-        ' arrived. There is no timeout.
+        ' arrived. There is no timeout, but the wait ends when the window is shown again.
+        Dim maGeneration As Integer = generationLecture
         If type = typeLecture.ePrescription Then
             System.Threading.Thread.Sleep(1500)
             While tbQrCode.Text.Length < 326
+                If generationLecture <> maGeneration Then
+                    Return
+                End If
                 Dim longueurCode As Integer
                 longueurCode = tbQrCode.Text.Length
                 System.Threading.Thread.Sleep(100)
@@ -85,8 +91,15 @@ Public Class frmLectQrCode
 
         If type = typeLecture.Medicament Then
             While tbQrCode.Text.Length < 32
+                If generationLecture <> maGeneration Then
+                    Return
+                End If
                 System.Threading.Thread.Sleep(100)
             End While
+        End If
+
+        If generationLecture <> maGeneration Then
+            Return
         End If
 
         Try
@@ -181,6 +194,9 @@ Public Class frmLectQrCode
                 End If
 
             ElseIf type = typeLecture.Medicament Then
+                cip = ""
+                datePeremption = ""
+                numeroLot = ""
 
                 If IsNumeric(tbQrCode.Text.Substring(0, 16)) And Not IsNumeric(decodeCodeB.Substring(0, 16)) Then
                     decodeCodeB = tbQrCode.Text
@@ -215,7 +231,7 @@ Public Class frmLectQrCode
             End If
 
         Catch ex As Exception
-
+            MsgBox("Les données du code 2D ne sont pas exploitables : " & ex.Message)
         End Try
 
     End Sub
@@ -358,6 +374,7 @@ Public Class frmLectQrCode
             ' Centres the form on the primary screen. For example, 1920 / 2 - 284 / 2 = 818.
             Me.Left = Screen.PrimaryScreen.Bounds.Width / 2 - Me.Width / 2
             Me.Top = Screen.PrimaryScreen.Bounds.Height / 2 - Me.Height / 2
+            generationLecture += 1
             bloqueChangeText = False
         End If
     End Sub
