@@ -129,7 +129,7 @@ Public Class frmRechercheEPrescription
             ' Appended as one line to FisiADR.log under the application folder.
             Dim log As String = Format(Now, "dd/MM/yyyy;HH:mm:ss:ff") & ";REQUETE;ERR;" & ex.Message & " details : " & ex.ToString & vbCrLf
             My.Computer.FileSystem.WriteAllText(Application.StartupPath & "/TLSI/FisiADR.log", log, True)
-            If ex.ToString = "Slot CPS invalide" Then
+            If ex.Message = "Slot CPS invalide" Then
                 MessageBox.Show("Erreur de lecture de la carte CPS" & vbCrLf & vbCrLf & "Veuillez enlevez et remettre la carte CPS du lecteur" & vbCrLf & vbCrLf & "Puis appuyez sur ""OK""")
             End If
             ePrescription.logEPrescription(log, "PRODUITS_SANTE", "", "PR_AUT")
@@ -209,6 +209,7 @@ Public Class frmRechercheEPrescription
     End Sub
 
     Private Sub ListePrescriptions_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles ListePrescriptions.MouseDoubleClick
+        Try
         If ListePrescriptions.SelectedItems.Count > 0 Then
             Dim curPrescription As ePrescriptionService.INFOPRESCRIPTION_SE_ARCONSEPRESCR
             Dim infoModifications As ePrescriptionService.INFOMODIFICATION_SE_ARCONSEPRESCR_INF_MODIF()
@@ -232,6 +233,13 @@ Public Class frmRechercheEPrescription
                 End If
             End If
         End If
+        Catch ex As Exception
+            release_tlsi_mutex()
+            Dim msg As String = "exception dans appeler ePrescription : " & ex.Message & " " & ex.StackTrace
+            ePrescription.logEPrescription(msg, "", "", "PR_AUT")
+            Log(msg)
+            MsgBox(msg)
+        End Try
     End Sub
 
     Private Sub ListePrescriptions_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListePrescriptions.SelectedIndexChanged
