@@ -55,7 +55,7 @@ Public Class frmTestEPrescription
             My.Computer.FileSystem.WriteAllText(
                  Application.StartupPath & "/TLSI/FisiADR.log", msgLog, True)
 
-            If (ex.ToString() = "Slot CPS invalide") Then
+            If (ex.Message = "Slot CPS invalide") Then
                 MessageBox.Show("Erreur de lecture de la carte CPS" + vbCrLf + vbCrLf +
                     "Veuillez enlevez et remettre la carte CPS du lecteur" + vbCrLf + vbCrLf +
                     "Puis appuyez sur ""OK""")
@@ -121,7 +121,7 @@ Public Class frmTestEPrescription
             My.Computer.FileSystem.WriteAllText(
                  Application.StartupPath & "/TLSI/FisiADR.log", msgLog, True)
 
-            If (ex.ToString() = "Slot CPS invalide") Then
+            If (ex.Message = "Slot CPS invalide") Then
                 MessageBox.Show("Erreur de lecture de la carte CPS" + vbCrLf + vbCrLf +
                     "Veuillez enlevez et remettre la carte CPS du lecteur" + vbCrLf + vbCrLf +
                     "Puis appuyez sur ""OK""")
@@ -171,6 +171,7 @@ Public Class frmTestEPrescription
 
             Dim listeID As String = ""
             ListePrescriptions.Clear()
+            If Not prescriptions Is Nothing Then
             For i = 0 To prescriptions.Length - 1
                 Dim dateEPresc = ePrescription.getDateDeIdentifiantEPrescription(prescriptions(i).PRESCRIPTION.Numero)
 
@@ -178,6 +179,7 @@ Public Class frmTestEPrescription
                 ListePrescriptions.Items.Add(prescriptions(i).PRESCRIPTION.Numero)
 
             Next
+            End If
 
 
         Catch ex As FaultException
@@ -213,6 +215,7 @@ Public Class frmTestEPrescription
         Dim INFOMODIFICATION() As ePrescriptionService.INFOMODIFICATION_SE_ARCONSEPRESCR_INF_MODIF
         Dim INFOEXECUTION() As ePrescriptionService.INFOEXECUTION_SE_ARCONSEPRESCR_INF_EXEC
         ' A double-click on an empty part of the list selects nothing and does nothing.
+        Try
         If ListePrescriptions.SelectedItems.Count > 0 Then
             Dim statConsuEPresc = ePrescription.consulterEprescription(
                    ListePrescriptions.SelectedItems.Item(0).Text,
@@ -229,6 +232,15 @@ Public Class frmTestEPrescription
             End If
 
         End If
+        Catch ex As AssertionException
+            MsgBox(ex.Message)
+        Catch ex As Exception
+            ServiceCommon.release_tlsi_mutex()
+            Dim messageErreur = "exception dans appeler ePrescription : " + ex.Message + " " + ex.StackTrace
+            ePrescription.logEPrescription(messageErreur, "", "", "PR_AUT")
+            Log(messageErreur)
+            MsgBox(messageErreur)
+        End Try
 
     End Sub
 
