@@ -132,6 +132,7 @@ Public Module interface_entree_TLSI
         versiontc = VB6.Format(Val(My.Application.Info.Version.Major), "00") & "." & VB6.Format(Val(My.Application.Info.Version.Minor), "00")
 
         'écriture du fichier d'appel xml entrée sorties
+        If Not Directory.Exists(My.Application.Info.DirectoryPath & "\TLSI\") Then Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\TLSI\")
         FileOpen(98, My.Application.Info.DirectoryPath & "\TLSI\fisiDT.xml", OpenMode.Output)
 
         PrintLine(98, "<?xml version=""1.0"" encoding=""UTF-8"" ?>")
@@ -158,8 +159,8 @@ Public Module interface_entree_TLSI
         PrintLine(98, "            <code_Regime>" & VITALE.assure.Fields(VITALE_CODE_REGIME) & "</code_Regime>")
         PrintLine(98, "            <code_Caisse>" & VITALE.assure.Fields(VITALE_CAISSE_GESTIONNAIRE) & "</code_Caisse>")
         PrintLine(98, "            <code_Centre>" & VITALE.assure.Fields(VITALE_CENTRE_GESTIONNAIRE) & "</code_Centre>")
-        PrintLine(98, "            <nom_Usuel>" & VITALE.benef(benec).Fields(VITALE_NOM_PATRO) & "</nom_Usuel>")
-        PrintLine(98, "            <nom_Famille>" & VITALE.benef(benec).Fields(VITALE_NOM_USUEL) & "</nom_Famille>")
+        PrintLine(98, "            <nom_Usuel>" & VITALE.benef(benec).Fields(VITALE_NOM_USUEL) & "</nom_Usuel>")
+        PrintLine(98, "            <nom_Famille>" & VITALE.benef(benec).Fields(VITALE_NOM_PATRO) & "</nom_Famille>")
         PrintLine(98, "            <prenom>" & VITALE.benef(benec).Fields(VITALE_PRENOM) & "</prenom>")
         PrintLine(98, "            <nom_assure>" & nompatientchoisi & "</nom_assure>")
         PrintLine(98, "            <prenom_assure>" & prenompatientchoisi & "</prenom_assure>")
@@ -199,7 +200,7 @@ Public Module interface_entree_TLSI
         ' If the executable is missing, the sub ends silently, having already written the request
         ' file.
         If Dir$(nm) <> "" Then
-            nm = My.Application.Info.DirectoryPath & "\FisiDMT.exe " & My.Application.Info.DirectoryPath & "\TLSI\fisiDT.xml"
+            nm = """" & My.Application.Info.DirectoryPath & "\FisiDMT.exe"" """ & My.Application.Info.DirectoryPath & "\TLSI\fisiDT.xml"""
             ' Shell returns at once with the process id. This sub does not wait for the program to
             ' finish.
             res = Shell(nm, AppWinStyle.NormalFocus)
@@ -322,8 +323,8 @@ Public Module interface_entree_TLSI
         PrintLine(98, "            <code_Regime>" & VITALE.assure.Fields(VITALE_CODE_REGIME) & "</code_Regime>")
         PrintLine(98, "            <code_Caisse>" & VITALE.assure.Fields(VITALE_CAISSE_GESTIONNAIRE) & "</code_Caisse>")
         PrintLine(98, "            <code_Centre>" & VITALE.assure.Fields(VITALE_CENTRE_GESTIONNAIRE) & "</code_Centre>")
-        PrintLine(98, "            <nom_Usuel>" & VITALE.benef(benec).Fields(VITALE_NOM_PATRO) & "</nom_Usuel>")
-        PrintLine(98, "            <nom_Famille>" & VITALE.benef(benec).Fields(VITALE_NOM_USUEL) & "</nom_Famille>")
+        PrintLine(98, "            <nom_Usuel>" & VITALE.benef(benec).Fields(VITALE_NOM_USUEL) & "</nom_Usuel>")
+        PrintLine(98, "            <nom_Famille>" & VITALE.benef(benec).Fields(VITALE_NOM_PATRO) & "</nom_Famille>")
         PrintLine(98, "            <prenom>" & VITALE.benef(benec).Fields(VITALE_PRENOM) & "</prenom>")
         PrintLine(98, "            <NIR_Beneficiaire>" & VITALE.benef(benec).Fields(VITALE_NIR_CERTIFIE) & "</NIR_Beneficiaire>")
         PrintLine(98, "            <cle_NIR_Beneficiaire>" & VITALE.benef(benec).Fields(VITALE_CLE_NIR_CERTIFIE) & "</cle_NIR_Beneficiaire>")
@@ -353,7 +354,7 @@ Public Module interface_entree_TLSI
         nm = My.Application.Info.DirectoryPath & "\FisiHR.exe"
         ' If the executable is missing, nothing is launched and no message is shown.
         If Dir$(nm) <> "" Then
-            nm = My.Application.Info.DirectoryPath & "\FisiHR.exe " & My.Application.Info.DirectoryPath & "\TLSI\fisiHRI.xml"
+            nm = """" & My.Application.Info.DirectoryPath & "\FisiHR.exe"" """ & My.Application.Info.DirectoryPath & "\TLSI\fisiHRI.xml"""
             res = Shell(nm, AppWinStyle.NormalFocus)
         End If
 
