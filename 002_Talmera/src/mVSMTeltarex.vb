@@ -63,13 +63,13 @@ Module mVSMTeltarex
 
                 For i = 0 To patient.NbUvAllergieEcran - 1
 
-                    With patient.UvAllergieEcran(i)
+                    With patient.UvAllergieEcran(i - (UBound(patient.UvAllergieEcran) + 1 - patient.NbUvAllergieEcran))
                         op = 0
                         .NumClasse = ExtrNum(chaine, op)
                         .CodeClasse = interface_vidal.getCodeClasseUVAllergie(.NumClasse, True)
 
-                        ' An unknown code removes the entry: later entries shift down one slot and
-                        ' the count drops. The array keeps its length.
+                        ' An unknown code removes the entry: the count drops, so the next entry is
+                        ' read into its slot. The array keeps its length.
                         If .CodeClasse = "" Then
                             MessageBox.Show("Une allergie à une UV non existante a été détectée, cette allergie va être supprimée : " & .NumClasse)
 
@@ -102,7 +102,7 @@ Module mVSMTeltarex
 
                 For i = 0 To patient.NbMedicamentAllergieEcran - 1
 
-                    With patient.MedicamentAllergieEcran(i)
+                    With patient.MedicamentAllergieEcran(i - (UBound(patient.MedicamentAllergieEcran) + 1 - patient.NbMedicamentAllergieEcran))
                         op = 0
                         .NumClasse = ExtrNum(chaine, op)
                         .CodeClasse = interface_vidal.getCodeClasseMedicament(.NumClasse, True)
@@ -142,7 +142,7 @@ Module mVSMTeltarex
 
                 For i = 0 To patient.NbSubstanceAllergieEcran - 1
 
-                    With patient.SubstanceAllergieEcran(i)
+                    With patient.SubstanceAllergieEcran(i - (UBound(patient.SubstanceAllergieEcran) + 1 - patient.NbSubstanceAllergieEcran))
                         op = 0
                         .NumClasse = ExtrNum(chaine, op)
                         .CodeClasse = interface_vidal.getCodeClasseSubstance(.NumClasse, True)
@@ -179,7 +179,7 @@ Module mVSMTeltarex
 
                 For i = 0 To patient.NbClasseAllergieEcran - 1
 
-                    With patient.ClasseAllergieEcran(i)
+                    With patient.ClasseAllergieEcran(i - (UBound(patient.ClasseAllergieEcran) + 1 - patient.NbClasseAllergieEcran))
                         op = 0
                         .NumClasse = ExtrNum(chaine, op)
                         ' Classes have no separate code, so an empty label is what marks them as
