@@ -2,6 +2,7 @@ Option Compare Text
 Imports Microsoft.VisualBasic.Compatibility
 Friend Class frmDirBioServ
 	Inherits System.Windows.Forms.Form
+    Private dossierInitialise As Boolean
     Private Sub boutonEnr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonEnr.Click
         'Enregistre le chemin des fichiers bioserveur et met à jour le fichier ini
 
@@ -17,6 +18,7 @@ Friend Class frmDirBioServ
         Dim Reponse As String
 
         'Créer un nouveau dossier
+        On Error GoTo L0
         Reponse = InputBox("Entrez le nom du nouveau dossier:")
         If Reponse <> "" Then
             ' A length of 3 means a drive root such as "C:\", which already ends with a backslash:
@@ -33,6 +35,9 @@ Friend Class frmDirBioServ
             ' Setting the path raises Change, which refreshes the file list and the label.
             Dossier.Path = LabelChemin.Text
         End If
+        Exit Sub
+L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Erreur!")
     End Sub
 
     Private Sub boutonRetour_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles boutonRetour.Click
@@ -51,11 +56,13 @@ Friend Class frmDirBioServ
         LabelChemin.Text = Dossier.Path
     End Sub
     ''' <summary>
-    ''' Runs on every activation, so the view goes back to the saved folder and any unsaved browsing
-    ''' is dropped.
+    ''' Only the first activation puts the view on the saved folder, so the folder chosen since
+    ''' stays after the new-folder prompt.
     ''' </summary>
     Private Sub frmDirBioServ_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
         'portion prise de l'interface de l'outil pour déterminer le chemin des fichier hl7
+        If dossierInitialise Then Exit Sub
+        dossierInitialise = True
 
         If cheminDirBioServ = "" Then
             cheminDirBioServ = "C:\"
