@@ -212,7 +212,9 @@ Public Class VSM
             ' no screen allergies.
             GoTo Erreur
         End If
-        Allergie = Extr(Allergie)
+        ' Each of the four blocks is the next field of the whole string.
+        ChaineAllergie = Allergie
+        Allergie = Extr(ChaineAllergie)
         patient.NbUvAllergieEcran = ExtrNum(Allergie)
         If patient.NbUvAllergieEcran > 0 Then
             ReDim patient.UvAllergieEcran(patient.NbUvAllergieEcran - 1)
@@ -241,7 +243,7 @@ Public Class VSM
         Next
 
         'medicaments
-        Allergie = Extr(Allergie)
+        Allergie = Extr(ChaineAllergie)
         patient.NbMedicamentAllergieEcran = ExtrNum(Allergie)
         If patient.NbMedicamentAllergieEcran > 0 Then
             ReDim patient.MedicamentAllergieEcran(patient.NbMedicamentAllergieEcran - 1)
@@ -266,7 +268,7 @@ Public Class VSM
             End With
         Next
         'substances
-        Allergie = Extr(Allergie)
+        Allergie = Extr(ChaineAllergie)
         patient.NbSubstanceAllergieEcran = ExtrNum(Allergie)
         If patient.NbSubstanceAllergieEcran > 0 Then
             ReDim patient.SubstanceAllergieEcran(patient.NbSubstanceAllergieEcran - 1)
@@ -290,7 +292,7 @@ Public Class VSM
         Next
 
         ' UV classe pises
-        Allergie = Extr(Allergie)
+        Allergie = Extr(ChaineAllergie)
         patient.NbClasseAllergieEcran = ExtrNum(Allergie)
         If patient.NbClasseAllergieEcran > 0 Then
             ReDim patient.ClasseAllergieEcran(patient.NbClasseAllergieEcran - 1)
@@ -825,9 +827,9 @@ Erreur:
                     ' Creates slots 0 and 1. Only slot 0 is filled, and NbMedicament says one.
                     ReDim o.Medicament(1)
                     Dim str_pro_num As String = interface_vidal.getNumProduitParCIP(t.code)
-                    ' Drops the first character before CInt. An empty product number makes Right
-                    ' throw, and a non-numeric remainder makes CInt throw.
-                    str_pro_num = Strings.Right(str_pro_num, str_pro_num.Length - 1)
+                    ' Drops the first character, the 1 that marks a match, before CInt. No match
+                    ' (-1) leaves NumMed at 0.
+                    If str_pro_num = "-1" Then str_pro_num = "0" Else str_pro_num = Strings.Right(str_pro_num, str_pro_num.Length - 1)
                     o.Medicament(0).Initialize()
 
                     o.Medicament(0).FlgMedEnVersion8 = True
@@ -917,7 +919,7 @@ Erreur:
                         If Microsoft.VisualBasic.Left(it.SubItems(2).Text, 2) = "F-" Then
                         Else
                             Dim str_pro_num As String = interface_vidal.getNumProduitParCIP(it.SubItems(2).Text)
-                            str_pro_num = Strings.Right(str_pro_num, str_pro_num.Length - 1)
+                            If str_pro_num = "-1" Then str_pro_num = "0" Else str_pro_num = Strings.Right(str_pro_num, str_pro_num.Length - 1)
                             patient.MedicamentAllergieEcran(i_allergieCourante - 1).NumClasse = CInt(str_pro_num)
                         End If
                     End If

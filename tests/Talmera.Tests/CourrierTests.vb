@@ -154,17 +154,20 @@ Public Class CourrierTests
         Assert.Equal("2|METFORMINE 500 mg cp|True", Assert.Single(installation.Lire("basedocu", "SELECT num_patient, nom, chronique FROM docu_data")))
     End Sub
 
-    ''' <summary>Une allergie du dossier à une UV sortie de la base est ôtée (message), la suivante reste.</summary>
+    ''' <summary>
+    ''' Une allergie du dossier à une UV sortie de la base est ôtée (message), la suivante reste, comme l'allergie
+    ''' médicamenteuse du dossier ; celle du volet, d'un code absent de la base, s'ajoute sans numéro de produit.
+    ''' </summary>
     <Fact>
     Public Sub UneAllergieInconnueDeLaBaseEstOteeEtLaSuivanteGardee()
         CreerPatiente()
         installation.Executer("basesemp", "INSERT INTO t00 (num, f0, f1, fg) VALUES (594, '000059', 'UV59', 'PENICILLINE G'); INSERT INTO t4b (num, f0, f2, f3) VALUES (595, '000059', 'PENICILLINE G', 60000001)")
-        installation.Executer("basepat", "UPDATE patient_data SET Allergie = '¤1¤$2$7$594$¤$0$¤$0$¤$0$¤' WHERE num = 2")
+        installation.Executer("basepat", "UPDATE patient_data SET Allergie = '¤1¤$2$7$594$¤$1$595$¤$0$¤$0$¤' WHERE num = 2")
         ' La base des médicaments, qu'une ordonnance ou un volet intégré plus tôt laisse ouverte.
         Teleservices.BaseUtil.OuvertureBase(db_med, chemin_local & "basesemp.mdb")
         Relever("courrier/3-vsm.eml")
         Assert.Contains("VSM:VSM", vues)
-        Assert.StartsWith("¤1¤$1$594$¤", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
+        Assert.StartsWith("¤1¤$1$594$¤$2$595$0$¤", Assert.Single(installation.Lire("basepat", "SELECT Allergie FROM patient_data WHERE num = 2")))
     End Sub
 
     ''' <summary>
