@@ -39,8 +39,12 @@ Public Class ModemTests
                 Ecran.Menu()
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
                 ' COM1 se tait deux secondes, COM2 répond, COM3 et les suivants, absents, sont passés.
-                ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir.
-                Ecran.Cliquer(Ecran.Trouver("Connexion"))
+                ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir. Il ne prend le clic qu'une
+                ' fois activé (agrandi, son message « initialisation du modem... » effacé).
+                Dim connexion As IntPtr = Ecran.Trouver("Connexion")
+                Assert.True(Ecran.Jusqua(Function() Ecran.Nombre("initialisation du modem...") = 0))
+                Threading.Thread.Sleep(1500)
+                Ecran.Cliquer(connexion)
                 Dim dossier As String = Path.Combine(p.Dossier, "hprim")
                 Ecran.Jusqua(Function() Directory.GetFiles(dossier, "RESUTEXT*").Length >= 2, 120)
                 ' Après le second appel, la ligne est rouverte pour le suivant.
