@@ -15,8 +15,7 @@ Public Class VSM
     Public cda As CDAFile
 
     ''' <summary>
-    ''' Filled in VSM_Load from the local record. btIntegrer_Click starts its row counter at its
-    ''' treatment count.
+    ''' Filled in VSM_Load from the local record.
     ''' </summary>
     Public oldPatho As clPathologies
 
@@ -786,10 +785,8 @@ Erreur:
 
         '########################################################################
         'ALD
-        Dim i As Integer
         ' Each row added for a shared treatment holds that treatment in its Tag. A treatment
         ' dropped as already listed has no row and is skipped.
-        i = oldPatho.traitementAuLongCours.Count
         For Each t As clTraitementAuLongCours In cda.pathologies.traitementAuLongCours
             Dim it As ListViewItem = Nothing 'using the tag to find the row of the ald
             For Each row As ListViewItem In Me.lALD.Items
@@ -867,7 +864,6 @@ Erreur:
 
                 End If
             End If
-            i = i + 1
         Next
         rs_1.Close()
 
