@@ -248,11 +248,7 @@ suivant:
 
         RequeteSQL = "SELECT noTel FROM [" & nomTableCode & "] WHERE num = 1;"
         table = baseHPRIM.OpenRecordset(RequeteSQL)
-        If IsDBNull(table.Fields("noTel").Value) Then
-            num_tel_HPRIM.Text = ""
-        Else
-            num_tel_HPRIM.Text = table.Fields("noTel").Value
-        End If
+        num_tel_HPRIM.Text = RemplaceNull(table.Fields("noTel").Value, "")
         table.Close()
         table = Nothing
     End Sub
