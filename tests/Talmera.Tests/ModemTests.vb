@@ -22,21 +22,13 @@ Public Class ModemTests
         Dim lignes As New List(Of Process)
         Using p As Programme = Ecran.Installer()
             Try
-                p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
-                p.Executer("basecom", "UPDATE medecin_base SET nom = 'MARTIN', prenom = 'Paul' WHERE num = 100")
                 p.Executer("basepat", "INSERT INTO patient_data (num, nom, nom_naissance, prenom, date_nais, annule) VALUES " &
                     "(2, 'DURAND', 'DURAND', 'Marie', '1975-06-05 00:00:00', 0), (3, 'LEROY', 'LEROY', 'Paul', '1950-12-12 00:00:00', 0)")
                 For i As Integer = 0 To 1
                     File.WriteAllText(Path.Combine(p.Dossier, "envoi" & i & ".hpr"), Envois(i), ansi)
                 Next
-                lignes.Add(Process.Start(New ProcessStartInfo("socat", "-u pty,link=" & p.Dossier & "/com1,rawer /dev/null") With {.UseShellExecute = False}))
                 lignes.Add(Process.Start(New ProcessStartInfo("socat", "pty,link=" & p.Dossier & "/com2,rawer ""EXEC:bash " & modem & " " & p.Dossier & "/envoi0.hpr " & p.Dossier & "/envoi1.hpr"",pty,rawer,setsid,ctty") With {.UseShellExecute = False}))
-                For n As Integer = 1 To 3
-                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
-                Next
-                Threading.Thread.Sleep(1000)
-                p.Lancer("MARTIN Paul")
-                Ecran.Menu()
+                Demarrer(p, lignes)
                 Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
                 ' COM1 se tait deux secondes, COM2 répond, COM3 et les suivants, absents, sont passés.
                 ' Un seul modem trouvé : l'écran de réception s'ouvre sans demander de choisir. Il ne prend le clic qu'une
@@ -81,12 +73,7 @@ Public Class ModemTests
                 Ecran.Cliquer(Ecran.Trouver("Continuer"))
                 Assert.True(Ecran.Jusqua(Function() String.Join(";", p.Lire("hprim", "SELECT messTraites2, CAST(traite AS INTEGER) FROM hprim")) = "OO|-1"))
             Finally
-                For n As Integer = 1 To 3
-                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
-                Next
-                For Each l As Process In lignes
-                    l.Kill()
-                Next
+                Liberer(lignes)
             End Try
         End Using
     End Sub
@@ -97,18 +84,10 @@ Public Class ModemTests
     ''' </summary>
     <Fact>
     Public Sub SansModemLeMessageVientUneFoisEtLaRechercheSeRefaitAuRetour()
-        Dim ligne As Process = Nothing
+        Dim lignes As New List(Of Process)
         Using p As Programme = Ecran.Installer()
             Try
-                p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
-                p.Executer("basecom", "UPDATE medecin_base SET nom = 'MARTIN', prenom = 'Paul' WHERE num = 100")
-                ligne = Process.Start(New ProcessStartInfo("socat", "-u pty,link=" & p.Dossier & "/com1,rawer /dev/null") With {.UseShellExecute = False})
-                For n As Integer = 1 To 3
-                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
-                Next
-                Threading.Thread.Sleep(1000)
-                p.Lancer("MARTIN Paul")
-                Ecran.Menu()
+                Demarrer(p, lignes)
                 For i As Integer = 1 To 2
                     Ecran.Cliquer(Ecran.Voisines(Ecran.Trouver("Réception point à point"))(0))
                     Assert.True(Ecran.AttendreNombre("Talmera", 1, 40))
@@ -117,12 +96,34 @@ Public Class ModemTests
                     Assert.True(Ecran.CliquerJusqua("Retour", "TALMERA - [Mode d'utilisation]"))
                 Next
             Finally
-                For n As Integer = 1 To 3
-                    Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
-                Next
-                If ligne IsNot Nothing Then ligne.Kill()
+                Liberer(lignes)
             End Try
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' Réception point à point débloquée, COM1 muet ajouté aux lignes, COM1 à COM3 pris dans le dossier du programme,
+    ''' puis le programme lancé jusqu'au menu.
+    ''' </summary>
+    Private Shared Sub Demarrer(ByVal p As Programme, ByVal lignes As List(Of Process))
+        p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, verrouHPRIM = 0, nom = 'MARTIN', prenom = 'Paul', cabinet = 'Cabinet test' WHERE num = 1")
+        p.Executer("basecom", "UPDATE medecin_base SET nom = 'MARTIN', prenom = 'Paul' WHERE num = 100")
+        lignes.Add(Process.Start(New ProcessStartInfo("socat", "-u pty,link=" & p.Dossier & "/com1,rawer /dev/null") With {.UseShellExecute = False}))
+        For n As Integer = 1 To 3
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, p.Dossier & "/com" & n)
+        Next
+        Threading.Thread.Sleep(1000)
+        p.Lancer("MARTIN Paul")
+        Ecran.Menu()
+    End Sub
+
+    Private Shared Sub Liberer(ByVal lignes As List(Of Process))
+        For n As Integer = 1 To 3
+            Environment.SetEnvironmentVariable("MSCOMM_PORT_" & n, Nothing)
+        Next
+        For Each l As Process In lignes
+            l.Kill()
+        Next
     End Sub
 
 End Class
