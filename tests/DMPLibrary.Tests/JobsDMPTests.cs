@@ -102,6 +102,8 @@ namespace DMPLibrary.Tests
             Assert.Equal(CreationPatient.tStatutDMP.ACTIF, infos.statutDMP);
             Assert.Equal(CreationPatient.tStatutAutorisation.VALIDE, infos.statutAutorisation);
             Assert.True(infos.autorisationMedecinTraitant);
+            // L'en-tête et son VIHF signé ne sont écrits dans aucun fichier du dossier courant.
+            Assert.False(File.Exists("header.xml"));
 
             infos = borne(() => preparer(new CreationPatient(), "1850575123456").getInfosPatient(false));
             Assert.Equal(CreationPatient.tStatutDMP.NON_EXISTE, infos.statutDMP);

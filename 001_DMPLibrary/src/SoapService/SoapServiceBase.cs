@@ -165,10 +165,6 @@ namespace DMPLibrary.SoapService
 
             // The base string has no XML declaration, so FirstChild is the Header root.
             soapHeader.FirstChild.AppendChild(securityNode);
-            
-#if DEBUG
-            soapHeader.Save("header.xml");
-#endif
 
             // Each child becomes one header: MessageID, To, ReplyTo, FaultTo, Action and Security,
             // six in all. A non-element child would fail the cast.
@@ -216,9 +212,6 @@ namespace DMPLibrary.SoapService
 
             soapHeader.FirstChild.AppendChild(securityNode);
             
-#if DEBUG
-            soapHeader.Save("header.xml");            
-#endif
             XmlNodeList headList = soapHeader.DocumentElement.ChildNodes;
 
             // Envoi de ces headers à la creation du proxy
