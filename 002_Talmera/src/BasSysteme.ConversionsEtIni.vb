@@ -358,7 +358,7 @@ err_Renamed:
 
         extension_image = False
         ext = LCase(Microsoft.VisualBasic.Right(nom_fichier, 3))
-        If ext = "bmp" Or ext = "jpg" Or ext = "jpeg" Then extension_image = True
+        If ext = "bmp" Or ext = "jpg" Or LCase(Microsoft.VisualBasic.Right(nom_fichier, 4)) = "jpeg" Then extension_image = True
 
     End Function
     ' Action : Renvoi Vrai si l'objet n'est pas defini
