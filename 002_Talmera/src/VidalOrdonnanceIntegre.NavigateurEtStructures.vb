@@ -136,7 +136,7 @@ Partial Friend Class VidalOrdonnanceIntegre
         rs = SQL.SqlSelect(db_med, table, where, ordre, champs)
         If rs.EOF Then
             rs.Close()
-            resultat = CInt("")
+            resultat = -1
         Else
             resultat = CInt(rs.Fields("f0").Value)
             rs.Close()
