@@ -447,7 +447,7 @@ Module basbiblio_0
             If i > 1 Then
                 conv_html = conv_html & Mid(t, 1, i - 1)
             End If
-            l = InStr(t, ">", CompareMethod.Text)
+            l = InStr(i, t, ">", CompareMethod.Text)
             ' Every tag other than a br seen while op_inhibe is True flips op_inhibe. A br gives a
             ' line break only while op_inhibe is True. Example: " <p>a<br>b</p> " gives " a" CRLF
             ' "b ".
