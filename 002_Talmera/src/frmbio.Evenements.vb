@@ -93,7 +93,7 @@ Partial Friend Class frmbio
             Do Until .possibleContinue
                 System.Windows.Forms.Application.DoEvents()
             Loop
-            .Timer1.Interval = 0
+            .Timer1.Enabled = False
         End With
     End Sub
 
