@@ -487,7 +487,7 @@ Partial Module BasSysteme
     ''' </summary>
     Public Declare Function GetKeyState Lib "user32.dll" (ByVal nVirtKey As Integer) As Short
     Public Declare Function RemoveMenu Lib "user32.dll" (ByVal hMenu As Integer, ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
-    Public Declare Function GetKeyboardState Lib "user32.dll" (ByRef pbKeyState As String) As Integer
+    Public Declare Function GetKeyboardState Lib "user32.dll" (ByVal pbKeyState() As Byte) As Integer
     ''' <summary>
     ''' On success the system owns hRgn, so it must not be passed to DeleteObject afterwards.
     ''' </summary>

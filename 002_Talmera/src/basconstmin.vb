@@ -137,7 +137,7 @@ Module basconstmin
     Public Declare Function WriteProfileSection Lib "KERNEL32.DLL"  Alias "WriteProfileSectionA"(ByVal lpAppName As String, ByVal lpString As String) As Integer
     Public Declare Function GetPrivateProfileSection Lib "KERNEL32.DLL"  Alias "GetPrivateProfileSectionA"(ByVal lpAppName As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public Declare Function WritePrivateProfileSection Lib "KERNEL32.DLL"  Alias "WritePrivateProfileSectionA"(ByVal lpAppName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Public Declare Function GetKeyboardState Lib "USER32.DLL"  Alias "GetKeyboardState"(ByRef pbKeyState As String) As Integer
+    Public Declare Function GetKeyboardState Lib "USER32.DLL"  Alias "GetKeyboardState"(ByVal pbKeyState() As Byte) As Integer
     Public Declare Sub GlobalMemoryStatus Lib "KERNEL32.DLL"  Alias "GlobalMemoryStatus"(ByRef lpbuffer As  BasSysteme.memoryStatus)
 
 	''' <summary>
