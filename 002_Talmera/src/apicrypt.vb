@@ -224,7 +224,7 @@ Friend Class ApiCrypt
             If Not (m_varServeur_pop.Length = 0) Then
                 client = New OpenPop.Pop3.Pop3Client()
 
-                client.Connect(Serveur_pop, 110, Not True)
+                client.Connect(Serveur_pop, 995, True)
 
                 Dim auth As Integer = OpenPop.Pop3.AuthenticationMethod.Auto
                 client.Authenticate(m_varUser_name, Mot_de_passe, auth)

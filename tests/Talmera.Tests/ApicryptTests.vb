@@ -4,6 +4,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' La relève Apicrypt (CommunicationLibrary.ApiCrypt, comme frmChoixUtil.receptionApicrypt la lance) sur le serveur
 ''' POP3 dovecot de Debian, lancé sur 127.0.0.1 par Data/mail/pop3.sh avec les deux messages de Data/mail/apicrypt.
+''' Le serveur ne parle que TLS (995) : son autorité de test est ajoutée, le temps du test, aux racines de l'utilisateur que
+''' lit le TLS de Mono (btls), celles de Mono.Security ; X509Store ne les écrit pas.
 ''' </summary>
 Public Class ApicryptTests
     Implements IDisposable
@@ -11,6 +13,7 @@ Public Class ApicryptTests
     Private ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), "apicrypt-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly boite As String = Path.Combine(dossier, "pop3", "mail", "medecin", "Maildir")
     Private ReadOnly serveur As Process
+    Private ReadOnly autorite As Mono.Security.X509.X509Certificate
 
     Public Sub New()
         Dim mail As String = Path.Combine(Programme.Donnees(), "mail")
@@ -20,13 +23,15 @@ Public Class ApicryptTests
         Do
             Threading.Thread.Sleep(200)
             Try
-                Using c As New TcpClient("127.0.0.1", 110)
+                Using c As New TcpClient("127.0.0.1", 995)
                     Exit Do
                 End Using
             Catch ex As SocketException
                 If Now > fin Or serveur.HasExited Then Throw
             End Try
         Loop
+        autorite = New Mono.Security.X509.X509Certificate(File.ReadAllBytes(Path.Combine(dossier, "pop3", "ca.crt")))
+        Mono.Security.X509.X509StoreManager.NewCurrentUser.TrustedRoot.Import(autorite)
         Directory.CreateDirectory(Path.Combine(dossier, "hprim"))
         Directory.CreateDirectory(Path.Combine(dossier, "cles"))
         chemin = dossier
@@ -34,6 +39,7 @@ Public Class ApicryptTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Mono.Security.X509.X509StoreManager.NewCurrentUser.TrustedRoot.Remove(autorite)
         Process.Start("kill", serveur.Id.ToString()).WaitForExit()
         serveur.WaitForExit(10000)
         Directory.Delete(dossier, True)
@@ -73,6 +79,8 @@ Public Class ApicryptTests
         ' Le message à pièce jointe est en plusieurs parties : apicrypt.vb en prend le message entier.
         Assert.Single(textes, Function(t) t.Contains("filename=""MARTIN_Marie.hpr""") And t.Contains("RES|Glycemie|GLY|N|5.2|mmol/l"))
         Assert.Empty(Directory.GetFiles(Path.Combine(boite, "new")).Concat(Directory.GetFiles(Path.Combine(boite, "cur"))))
+        ' Le compte et le mot de passe sont passés sous TLS.
+        Assert.Contains(", TLS, ", Assert.Single(File.ReadAllLines(Path.Combine(dossier, "pop3", "dovecot.log")), Function(l) l.Contains("Login: user=<medecin>")))
     End Sub
 
     <Fact>
