@@ -70,16 +70,16 @@ Partial Friend Class frmHPRIM2
 				cheminFichierTemporaire = videsinull(tableHPRIM.Fields("MessageID"))
 				contenuFichierTemporaire = videsinull(tableHPRIM.Fields(nomContenu))
 				On Error GoTo eraseMessTraites
-				' CStr on a Null field raises error 94. The handler set just above fills that
-				' field and then resumes after this line, so each field read switches to its own
+				' A Null proposal, consulted or known-patient field reads as "" and is filled below,
+				' once this record's message count is known. Each field read switches to its own
 				' handler.
 				lesMessTraites = CStr(tableHPRIM.Fields(nomChampMessTraites).Value)
 				On Error GoTo eraseMessprop
-				lesMessProp = CStr(tableHPRIM.Fields(nomChampProp).Value)
+				lesMessProp = videsinull(tableHPRIM.Fields(nomChampProp))
 				On Error GoTo erasemessConsult
-				lesMessConsult = CStr(tableHPRIM.Fields(nomChampConsulte).Value)
+				lesMessConsult = videsinull(tableHPRIM.Fields(nomChampConsulte))
 				On Error GoTo erasemesspatconnu
-				lesMessPatConnu = CStr(tableHPRIM.Fields(nomChampPatConnu).Value)
+				lesMessPatConnu = videsinull(tableHPRIM.Fields(nomChampPatConnu))
 				On Error GoTo eraseMessTraites
 
 				Dim extensionAfficher As String = "." & videsinull(tableHPRIM.Fields("extension")).ToUpper
@@ -188,8 +188,8 @@ Partial Friend Class frmHPRIM2
 							tousMessPatConnu = tousMessPatConnu & "O"
 						Next 
 						
-						' This catches the empty-string case, while a Null field goes through
-						' error 94. Both end with one flag letter per message in the envoi.
+						' An empty or Null field is filled here with one flag letter per message
+						' in the envoi.
 						If lesMessTraites = "" Then
 							tableHPRIM.Edit()
 							For cj = 1 To leNbMessDansEnvoi

@@ -142,6 +142,21 @@ Public Class ResultatsTests
     End Sub
 
     <Fact>
+    Public Sub LesResultatsTraitesRemplissentUnEtatNulSelonLeNombreDeLeursMessages()
+        Using p As Programme = Installation()
+            Dim un As String = File.ReadAllText(Path.Combine(Programme.Donnees(), "hprim", "resutext02.hpr"), Text.Encoding.GetEncoding("iso-8859-1"))
+            Dim deux As String = File.ReadAllText(Path.Combine(Programme.Donnees(), "hprim", "RESUTEXT01.HPM"), Text.Encoding.GetEncoding("iso-8859-1"))
+            ' Un envoi d'un message, puis un de deux messages aux états consulté et patient connu nuls, puis un d'un message à l'état proposé nul.
+            p.Executer("hprim", "INSERT INTO hprim (numMess, contenu, extension, traite, messTraites2, prop2, consulte2, pat_connu2) VALUES " &
+                "(1, '" & un & "', 'hpr', -1, 'O', 'O', 'O', 'O'), (2, '" & deux & "', 'hpm', -1, 'OO', 'OO', NULL, NULL), (3, '" & un & "', 'hpr', -1, 'O', NULL, 'O', 'O')")
+            Ouvrir(p)
+            ' Le message du premier envoi et les deux du deuxième ; le troisième, non proposé, reste caché.
+            Assert.True(Ecran.CliquerJusqua("Résultats déjà traités", "3 résultat(s) traité(s)."))
+            Assert.Equal("O|O|O|O;OO|OO|NN|OO;O|N|O|O", Lire(p, "hprim", "SELECT messTraites2, prop2, consulte2, pat_connu2 FROM hprim ORDER BY numMess"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ConsulterMontreLeTexteEtLeTableauEtImprime()
         Using p As Programme = Installation()
             Ouvrir(p)
