@@ -184,7 +184,7 @@ Partial Module bascommun
                 rst.Fields("num_patient").Value = num_patient
                 rst.Fields("num_var").Value = num
                 rst.Fields("num_origine").Value = num_origine
-            ElseIf (unique = -1 And rst.Fields("date").Value < CDate(date_v)) Or (unique = 0 And rst.Fields("date").Value = CDate(date_v)) Then
+            ElseIf (unique = -1 And rst.Fields("date").Value <= CDate(date_v)) Or (unique = 0 And rst.Fields("date").Value = CDate(date_v)) Then
                 edit_enr(rst, Nothing)
             Else
                 rst.Close()

@@ -220,4 +220,12 @@ Public Class BiologieTests
         Assert.Equal(Couleur(1), frmbio.saisie(0).ForeColor)
     End Sub
 
+    <Fact>
+    Public Sub UneValeurUniqueRemplaceCelleDuMemeJour()
+        ' Une valeur suivie à valeur unique (drapeau unique de bio_base, -1), enregistrée puis corrigée le même jour.
+        enr_variable(402, 1302, -1, CDate("16/03/2024"), "1,1")
+        enr_variable(402, 1302, -1, CDate("16/03/2024"), "1,2")
+        Assert.Equal("1|1,2", String.Join(";", installation.Lire("basevar", "SELECT count(*), valeur FROM var_data WHERE num_var = 402")))
+    End Sub
+
 End Class
