@@ -1305,6 +1305,8 @@ error_segment:
                                     x_tmp = Val(Mid(texte_tmp, 2, Len(texte_tmp) - 1))
                                     If x_tmp >= 100 Then
                                         baserreur.sp_arret()
+                                        rs_tmp = db_com.OpenRecordset(Choose(bascommun.calcul_classe_var(x_tmp), "var_maq_base", "para_base", "image_base", "bio_base", "med_bis_base", "", "", "", "var_base"), DAO.RecordsetTypeEnum.dbOpenTable)
+                                        basbase.selenr(bascommun.calcul_num_var(x_tmp), rs_tmp)
                                         choix(i).Text = "[" + rs_tmp.Fields("nom").Value + "]"
                                         choix(i).Tag = x_tmp
                                     End If

@@ -228,4 +228,24 @@ Public Class BiologieTests
         Assert.Equal("1|1,2", String.Join(";", installation.Lire("basevar", "SELECT count(*), valeur FROM var_data WHERE num_var = 402")))
     End Sub
 
+    <Fact>
+    Public Sub UneVariableCalculeeMontreLeNomDeSaVariable()
+        ' Clairance = [Glycémie, variable 402] * 2, faite du modèle (ligne 1) ; sa définition s'ouvre comme Alt+Inser sur elle.
+        base_com.Execute("INSERT INTO bio_base SELECT 5, 'Clairance', '0Clairance', 'ml/min', 2, 'CLA', couleur, clasthe00, clasthe01, saisie, True, True, False, " &
+            "non_prescriptible, liste_detaillee, titre_cache, rmo, False, coeff, '¤40¤1200¤', '¤3¤[402¤*¤2¤', descriptif, lettre_clef, base_remboursement, prix, date_emis, fichier FROM bio_base WHERE num = 1")
+        tampon(0) = "bio"
+        tampon(1) = CStr(calcul_num_var_ext(4, 5))
+        ' Le message d'arrêt que l'écran montre avant une telle référence se ferme.
+        Using minuterie As New Timer With {.Interval = 200}, f As New frmdefvar1
+            AddHandler minuterie.Tick, Sub()
+                                           For Each boite As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                               boite.Close()
+                                           Next
+                                       End Sub
+            minuterie.Start()
+            f.Show()
+            Assert.Equal({"[Glycémie]", "*", "2"}, {f._choix_0.Text, f._choix_1.Text, f._choix_2.Text})
+        End Using
+    End Sub
+
 End Class
