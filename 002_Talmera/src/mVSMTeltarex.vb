@@ -359,7 +359,7 @@ ErreurAllergie:
                 End If
             Next
 
-            For i As Integer = 0 To .NbSubstanceAllergiePatient - 1
+            For i As Integer = 0 To .NbSubstanceAllergieEcran - 1
                 Dim uneAlergie As New clUneAllergie
                 uneAlergie.agent = Trim(.SubstanceAllergieEcran(i).LibelleClasse)
                 uneAlergie.agent = uneAlergie.agent.Replace(vbLf, "")

@@ -171,6 +171,20 @@ Public Class CourrierTests
     End Sub
 
     ''' <summary>
+    ''' Le dossier que l'hôte remet à l'écran du volet (creerStructureDonneesVSM_Base, pour le patient que la relève
+    ''' a chargé) porte l'allergie du patient à une substance.
+    ''' </summary>
+    <Fact>
+    Public Sub LeDossierRemisAuVoletPorteLAllergieAUneSubstance()
+        CreerPatiente()
+        installation.Executer("basesemp", "INSERT INTO t54 (num, f0, f2) VALUES (541, '00541', 'PARACETAMOL')")
+        installation.Executer("basepat", "UPDATE patient_data SET Allergie = '¤1¤$0$¤$0$¤$1$541$¤$0$¤' WHERE num = 2")
+        Teleservices.BaseUtil.OuvertureBase(db_med, chemin_local & "basesemp.mdb")
+        num_patient = 2
+        Assert.Equal({"PARACETAMOL"}, mVSMTeltarex.creerStructureDonneesVSM_Base().allergies.Select(Function(a) a.agent))
+    End Sub
+
+    ''' <summary>
     ''' Sans prescripteur, le compte rendu va au médecin de la boîte (100) sans rien demander ; dans une boîte sans médecin,
     ''' un prescripteur inconnu se demande, et le médecin choisi à la souris dans le programme lancé le reçoit.
     ''' </summary>
