@@ -216,10 +216,10 @@ Partial Module BBasFrmOrdonnance
                             End With
                         Next
 
-                        ' A dosage with no intake cuts the count on Medicament to the dosages
-                        ' before it and stops the loop.
+                        ' A dosage with no intake cuts the count on the copy, written back to
+                        ' Medicament below, to the dosages before it and stops the loop.
                         If .NbPrise = 0 Then
-                            Medicament.Posologie.NbPoso = j
+                            med_s.Posologie.NbPoso = j
                             Exit For
                         End If
 
