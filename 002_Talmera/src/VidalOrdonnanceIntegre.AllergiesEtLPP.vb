@@ -297,9 +297,9 @@ Partial Class VidalOrdonnanceIntegre
         If CodeSubstance1 <> CodeSubstance2 Then
             'ateliers sur Codes substance "cités"
             rDonnees = SqlSelect(db_med, "t59", "( f0 = '" & Replace(CodeSubstance1, "'", "''") & "' AND f1 = '" & Replace(CodeSubstance2, "'", "''") & "' ) OR ( f0 = '" & Replace(CodeSubstance2, "'", "''") & "' AND f1 = '" & Replace(CodeSubstance1, "'", "''") & "' )", "", "", "", "", 0, False)
-            ' The pair is searched in both orders, and True requires exactly one row. A pair
-            ' stored in both directions returns 2 rows and gives False.
-            Retour = (rDonnees.RecordCount = 1)
+            ' The pair is searched in both orders, so a pair stored in both directions gives
+            ' 2 rows; any row makes the substances identical.
+            Retour = (rDonnees.RecordCount > 0)
 
         End If
         'renvoi du resultat diffèrent
