@@ -1309,6 +1309,7 @@ error_segment:
                                         basbase.selenr(bascommun.calcul_num_var(x_tmp), rs_tmp)
                                         choix(i).Text = "[" + rs_tmp.Fields("nom").Value + "]"
                                         choix(i).Tag = x_tmp
+                                        rs_tmp.Close()
                                     End If
                                 Else
                                     choix(i).Text = texte_tmp
