@@ -27,7 +27,7 @@ Module InfosLecteurGalss
         Dim readerCPSOK As Boolean = False
         Dim readerVitaleOK As Boolean = False
 
-        If File.Exists("galls.ini") Then
+        If File.Exists("galss.ini") Then
 
             ' A missing key yields the default 0, so an absent NbCanaux is treated as a broken
             ' file.
