@@ -187,11 +187,11 @@ Public Module mVSM
         mrtDonneePatient = mydb.OpenRecordset("Select * from S_LigneOrdo where tlc = true And idPatient=" & identPatient, DAO.RecordsetTypeEnum.dbOpenDynaset, dbOptions)
         While Not mrtDonneePatient.EOF
             Dim monTLD As New clTraitementAuLongCours
-            monTLD.medicament = mrtDonneePatient.Fields("libelle").Value
-            monTLD.code = mrtDonneePatient.Fields("code").Value
-            monTLD.posologie = mrtDonneePatient.Fields("posologie").Value
-            monTLD.dateDebut = mrtDonneePatient.Fields("datedebut").Value
-            monTLD.dateFin = mrtDonneePatient.Fields("datefin").Value
+            monTLD.medicament = videsinull(mrtDonneePatient.Fields("libelle").Value)
+            monTLD.code = videsinull(mrtDonneePatient.Fields("code").Value)
+            monTLD.posologie = videsinull(mrtDonneePatient.Fields("posologie").Value)
+            monTLD.dateDebut = videsinull(mrtDonneePatient.Fields("datedebut").Value)
+            monTLD.dateFin = videsinull(mrtDonneePatient.Fields("datefin").Value)
             monTLD.period = zerosinull(mrtDonneePatient.Fields("duree"))
             monTLD.periodUnit = "J"  ' pas modele par la LearLine donc pas saisit dans IxraNix ==> Jour par défaut
             monTLD.quantite = zerosinull(mrtDonneePatient.Fields("nombreUP"))
