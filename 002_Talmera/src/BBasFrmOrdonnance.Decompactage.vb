@@ -207,10 +207,10 @@ Partial Module BBasFrmOrdonnance
 
                                 Next
 
-                                ' When no label matched, the loop ran to completion and n is past
-                                ' the last index. Leaving through L then skips writing the copy
+                                ' When no label matched, the loop ran to completion and n equals
+                                ' the unit count. Leaving through L then skips writing the copy
                                 ' back to Medicament.
-                                If n > UBound(Medicament.UniteQuantite) Then GoTo L
+                                If n >= Medicament.NbUniteQuantite Then GoTo L
 
                                 .NumUniteQuantite = Medicament.UniteQuantite(n).NumUnite ' Récupérer le bon numéro d'unite de quantité
                             End With
