@@ -27,7 +27,7 @@ Partial Friend Class VidalOrdonnanceIntegre
 	
 	
 	''''FUNCTION RECHERCHE LPP
-	Private Sub RechercheUVLPPParLibelle(ByVal lpp As Boolean, ByRef liste As Object, ByRef FlgTriPrix As Boolean, ByRef nbRecord As Integer, ByRef FlgRechercheSpecialiteHumaineSeulement As Object, ByRef FlgAvecHomeo As Boolean, ByRef rI As DAO.Recordset)
+	Private Sub RechercheUVLPPParLibelle(ByVal lpp As Boolean, ByRef liste As Object, ByRef FlgTriPrix As Boolean, ByRef nbRecord As Integer, ByRef FlgRechercheSpecialiteHumaineSeulement As Object, ByRef FlgAvecHomeo As Boolean, ByRef rI As DAO.Recordset, ByRef SRecherche As String, ByRef listCountMax As Integer)
 		' Lib, Cle, Alpha and PrixUcd are parallel arrays: index i in each describes the same
 		' product, so every swap in the sorts below must move all four together.
 		Dim [Lib]() As String
@@ -311,7 +311,7 @@ End_Renamed:
         ' The query applies no ordering; sorting by name or price happens after the rows are read.
         rI = rRechercheUVParLibelle(SRecherche, FlgTriPrix)
 
-        RechercheUVLPPParLibelle(False, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, rI)
+        RechercheUVLPPParLibelle(False, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, rI, SRecherche, listCountMax)
         rI.Close()
         rI = Nothing
     End Sub

@@ -202,7 +202,7 @@ FinRecherche:
 	Public Sub RechercheLPPParLibelle(ByRef SRecherche As String, ByRef liste As Object, Optional ByRef nbRecord As Integer = 0, Optional ByRef FlgTriPrix As Boolean = False, Optional ByRef FlgRechercheSpecialiteHumaineSeulement As Object = Nothing, Optional ByRef listCountMax As Integer = 0, Optional ByRef FlgAvecHomeo As Boolean = True) Implements Vidal_interface.RechercheLPPParLibelle
 		Dim result_t4E As DAO.Recordset
 		result_t4E = rRechercheLPPParLibelle(SRecherche, FlgTriPrix)
-		RechercheUVLPPParLibelle(True, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, result_t4E)
+		RechercheUVLPPParLibelle(True, liste, FlgTriPrix, nbRecord, FlgRechercheSpecialiteHumaineSeulement, FlgAvecHomeo, result_t4E, SRecherche, listCountMax)
 		' The recordset is only closed after RechercheUVLPPParLibelle has filled the list from it.
 		result_t4E.Close()
 		result_t4E = Nothing
