@@ -231,8 +231,10 @@ FinRecherche:
 		code_produit = result_t4E.Fields("f0").Value
 		result_t4k = SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
 		
+		' With no link row, or no product row below, the result stays 0.
 		If result_t4k.EOF Then
 			result_t4E.MoveNext()
+			GoTo Fin
 		End If
 		
 		table = "t00"
@@ -245,11 +247,12 @@ FinRecherche:
 		result_t4k.Close()
 		result_t4k = Nothing
 		result_t4k = SQL.SqlSelect(db_med, table, where, "", fields, "", "", i, True)
-		If result_t4k.EOF Then result_t4E.MoveNext()
+		If result_t4k.EOF Then result_t4E.MoveNext() : GoTo Fin
 		' The prefix is joined as text and the result converted to Integer, so the digit 4 leads
 		' the number: num 123 gives 4123.
 		num_produit = CShort(4) & result_t4k.Fields("num").Value
 		
+Fin: 
 		result_t4E.Close()
 		result_t4E = Nothing
 		result_t4k.Close()
