@@ -29,7 +29,7 @@ Partial Module BasSysteme
         ConvSgml = ""
         If Microsoft.VisualBasic.Left(s, 1) <> "{" Then erreur_sgml(s)
         p1 = InStr(s, " ")
-        If p1 = 0 Then erreur_sgml(s)
+        If p1 = 0 Then erreur_sgml(s) : s = "" : Exit Function
         tag = Mid(s, 2, p1 - 2)
         tag2 = tag
         p2 = InStr(1, s, "{/" & tag2 & "}")
@@ -40,7 +40,7 @@ Partial Module BasSysteme
         Select Case tag
             Case "CAS"
                 p1 = InStr(str, "}")
-                If p1 = 0 Then erreur_sgml(s)
+                If p1 = 0 Then erreur_sgml(s) : Exit Function
                 ref_cas = Mid(str, p1 + 1)
                 str = Mid(str, 1, p1 - 1)
                 libelle_cas = ""
