@@ -203,12 +203,13 @@ Module basbiblio_0
         '        * la recherche est toujours faite sur la premiere occurence du sgml
         conv_sgml = ""
         ' When flg_sherpa is set, erreur_conv only appends to the form caption and returns, so
-        ' parsing goes on past each failed check.
+        ' parsing goes on past each failed check. A tag never closed by "}" gives "" and is
+        ' dropped from s, as an unknown tag is.
         If Left(s, 1) <> "{" Then erreur_conv(s)
 
         '    * extraction de la description de la commande
         pos_e = InStr(s, "}", CompareMethod.Text)
-        If pos_e = 0 Then erreur_conv(s)
+        If pos_e = 0 Then erreur_conv(s) : s = "" : Exit Function
         mot = Mid(s, 2, pos_e - 2)
 
 
