@@ -203,8 +203,8 @@ Module basbiblio_0
         '        * la recherche est toujours faite sur la premiere occurence du sgml
         conv_sgml = ""
         ' When flg_sherpa is set, erreur_conv only appends to the form caption and returns, so
-        ' parsing goes on past each failed check. A tag never closed by "}" gives "" and is
-        ' dropped from s, as an unknown tag is.
+        ' parsing goes on past each failed check. A tag never closed by "}" and a CAS tag without
+        ' "{INDEX}" give "" and are dropped from s, as an unknown tag is.
         If Left(s, 1) <> "{" Then erreur_conv(s)
 
         '    * extraction de la description de la commande
@@ -243,7 +243,7 @@ Module basbiblio_0
                 ' Expected layout: esp{INDEX}{iNumOrdre}dom, then optional {dQualif}, {dCible} and
                 ' {dCond} parts, then optionally {/INDEX}. The offsets 7, 11, 9, 8, 7 and 8 are
                 ' the lengths of these markers.
-                If pos_e = 0 Then erreur_conv(s)
+                If pos_e = 0 Then erreur_conv(s) : Exit Function
                 esp = Mid(condition, 1, pos_e - 1)
 
                 ' * elimination du marqueur de debut d'index
