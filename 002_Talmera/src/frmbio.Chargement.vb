@@ -343,8 +343,10 @@ Partial Friend Class frmbio
 
                 nbre_caractere = baschaine.ExtrNum(param1, 0)
                 ' Every slot the group would cover, from its start through start + count, must be
-                ' empty. Otherwise the click beeps and aborts before anything in ts changes.
+                ' empty. Otherwise the click beeps and aborts before anything in ts changes. Slots
+                ' past the end of ts are empty.
                 For i = calcul_index(index) To (calcul_index(index) + nbre_caractere)
+                    If i >= ts.Count Then Exit For
                     If ts.Item(i).IdExType > 0 Then
                         sp_beep()
                         Exit Sub
@@ -390,6 +392,7 @@ Partial Friend Class frmbio
                         ' A nested group needs its own column slots after the member to be free.
                         lig_a_passer = CShort((index + i) + 1)
                         For j = calcul_index(lig_a_passer) To calcul_index(CShort((index + i) + nbre_colonne))
+                            If j >= ts.Count Then Exit For
                             If ts.Item(j).IdExType > 1 Then
                                 sp_beep()
                                 Exit Sub

@@ -248,4 +248,18 @@ Public Class BiologieTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnGroupePoseEnFinDeDernierePageGardeSesPremiersMembres()
+        ' Ionogramme, un groupe (forme 1) de trois variables, posé à l'avant-dernier champ de la dernière page.
+        base_com.Execute("INSERT INTO bio_base (num, nom, libelle_ordo, unite, num_forme, code, suivie, [unique], annule, param1) VALUES (7, 'Ionogramme', '0Ionogramme', '', 1, 'ION', 0, 0, 0, '¤3¤3¤4¤2¤')")
+        Montrer(1)
+        frmbio.date_preleve.Text = "15/03/2024"
+        frmbio.maj_bouton()
+        frmbio.bouton_page_suivante_Click(Nothing, New EventArgs())
+        frmbio.bouton_page_suivante_Click(Nothing, New EventArgs())
+        Poser("ION", 31)
+        ' Le premier membre prend le dernier champ ; les autres, au-delà, sont laissés.
+        Assert.Equal({"Ionogramme", "Potassium"}, {frmbio.libelle(31).Text, frmbio.libelle(32).Text})
+    End Sub
+
 End Class
