@@ -309,9 +309,9 @@ Partial Friend Class frmbio
             Case "composition"
                 ch = "¤"
                 j = 0
-                ' One flag per slot (99 in all). Bit j is set when the j-th filled variable has
-                ' more than one unit entry. Bit 0 is never set.
-                Dim ba As New System.Collections.BitArray(nb_var_total)
+                ' One flag per filled slot, 99 at most. Bit j is set when the j-th filled variable
+                ' has more than one unit entry. Bit 0 is never set, so bits 0 to 99 are needed.
+                Dim ba As New System.Collections.BitArray(nb_var_total + 1)
                 Dim bt() As Byte
                 Dim nb_comp, noct As Integer
                 Dim ch1 As String
@@ -331,10 +331,10 @@ Partial Friend Class frmbio
                         ba(j) = ts(i).variable.uniteVariable.Count > 1
                     End If
                 Next
-                ' Only the bytes that cover the count are kept. For example, j = 3 keeps 1 byte.
-                ' When j = 0 the array becomes empty and the Base64 part is "".
-                nb_comp = Math.Ceiling(j * 1.0 / 8)
-                ' ReDim bt(13) gives 14 bytes, enough for the 13 bytes that 99 bits need in
+                ' Only the bytes that cover bits 0 to j are kept. For example, j = 3 keeps 1 byte
+                ' and j = 8 keeps 2. When j = 0 the array becomes empty and the Base64 part is "".
+                If j > 0 Then nb_comp = j \ 8 + 1
+                ' ReDim bt(13) gives 14 bytes, enough for the 13 bytes that 100 bits need in
                 ' CopyTo.
                 ReDim bt(Math.Ceiling(nb_var_total / 8))
 

@@ -262,4 +262,43 @@ Public Class BiologieTests
         Assert.Equal({"Ionogramme", "Potassium"}, {frmbio.libelle(31).Text, frmbio.libelle(32).Text})
     End Sub
 
+    <Fact>
+    Public Sub UnCompteRenduSansTableDeLignesGardeLeDrapeauDeSaHuitiemeVariable()
+        ' Une base d'avant la table des lignes : la composition garde un drapeau par variable, mis pour
+        ' celle qui a plusieurs unités, ici la huitième (bit 8, le bit 0 n'étant jamais mis).
+        db_pat.Execute("DROP TABLE BioLigneExamen")
+        Dim cda As New CDAFile With {.idCDARoot = "1.2.250.1", .idCDAExtension = "CR-8", .datePrelevement = "20240315"}
+        For k As Integer = 1 To 8
+            cda.variables.Add(Variable(1000 + k & "-" & k, "Analyse " & k, CStr(k), "g/l"))
+        Next
+        cda.variables(7).uniteVariable.Add(New uneUniteVariable With {.valeurVariable = "8000", .uniteVariable = "mg/l", .lowRef = "", .highRef = ""})
+        saveVariablesBio(cda, "LABO CENTRAL")
+        Dim composition As String = Lire(base_pat, "SELECT composition FROM bio_data WHERE num = 2").Fields(0).Value
+        Assert.Equal({0, 1}, Convert.FromBase64String(composition.Substring(composition.LastIndexOf("¤") + 1)).Select(Function(b) CInt(b)))
+    End Sub
+
+    <Fact>
+    Public Sub UnExamenAuxTroisPagesPleinesSEnregistre()
+        Montrer(1)
+        frmbio.date_preleve.Text = "15/03/2024"
+        frmbio.maj_bouton()
+        For page As Integer = 0 To 2
+            For i As Integer = 0 To 32
+                Poser("GLY", i)
+            Next
+            frmbio.bouton_page_suivante_Click(Nothing, New EventArgs())
+        Next
+        ' Le message d'erreur qu'un échec de l'enregistrement montrerait se ferme.
+        Using minuterie As New Timer With {.Interval = 200}
+            AddHandler minuterie.Tick, Sub()
+                                           For Each boite As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                               boite.Close()
+                                           Next
+                                       End Sub
+            minuterie.Start()
+            frmbio.enregistre_Click(Nothing, New EventArgs())
+        End Using
+        Assert.StartsWith("¤99¤00", CStr(Lire(base_pat, "SELECT composition FROM bio_data WHERE num_patient = 2").Fields(0).Value))
+    End Sub
+
 End Class
