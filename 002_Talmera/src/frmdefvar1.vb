@@ -1264,7 +1264,7 @@ error_segment:
                                     End If
                                     arrivee = arrivee + 1
                                 Loop
-                                If arrivee < liste.Items.Count Then
+                                If arrivee <= liste.Items.Count Then
                                     'Ajoute l'élément supprimé 
                                     liste.Items.Insert(arrivee, texte_tmp)
                                     VB6.SetItemData(liste, arrivee, num_tmp)

@@ -301,4 +301,22 @@ Public Class BiologieTests
         Assert.StartsWith("¤99¤00", CStr(Lire(base_pat, "SELECT composition FROM bio_data WHERE num_patient = 2").Fields(0).Value))
     End Sub
 
+    <Fact>
+    Public Sub UneListeQuiTientToutesSesVariablesLesGardeToutes()
+        ' Bilan, variable liste (forme 1) qui a retenu toutes les variables de sa liste, elle comprise.
+        base_com.Execute("INSERT INTO bio_base SELECT 5, 'Bilan', '0Bilan', '', 1, 'BIL', couleur, clasthe00, clasthe01, saisie, suivie, ""unique"", calcul, " &
+            "non_prescriptible, liste_detaillee, titre_cache, rmo, False, coeff, '¤4¤2¤3¤4¤5¤', param2, descriptif, lettre_clef, base_remboursement, prix, date_emis, fichier FROM bio_base WHERE num = 1")
+        tampon(0) = "bio"
+        tampon(1) = CStr(calcul_num_var_ext(4, 1))
+        Using f As New frmdefvar1
+            f.Show()
+            ' Le type liste d'une nouvelle variable remplit la liste, puis Bilan est choisi.
+            f._stype_1.Checked = True
+            f.stype_Click(f._stype_1, New EventArgs())
+            f.cnom.SelectedIndex = f.cnom.FindString("Bilan")
+            Assert.Equal({2, 3, 4, 5}, Enumerable.Range(0, f.liste.Items.Count).Select(Function(i) Microsoft.VisualBasic.Compatibility.VB6.GetItemData(f.liste, i)))
+            Assert.Equal(4, f.liste.SelectedIndices.Count)
+        End Using
+    End Sub
+
 End Class
