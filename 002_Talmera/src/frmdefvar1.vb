@@ -1255,7 +1255,7 @@ error_segment:
                         For i = 0 To liste.Items.Count - 1
                             If VB6.GetItemData(liste, i) = num_tmp Then
                                 liste.SelectedIndex = i
-                                texte_tmp = liste.Text
+                                texte_tmp = VB6.GetItemString(liste, i)
                                 liste.Items.RemoveAt(i)
                                 arrivee = 0
                                 Do Until arrivee = liste.Items.Count

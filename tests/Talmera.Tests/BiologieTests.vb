@@ -314,7 +314,7 @@ Public Class BiologieTests
             f._stype_1.Checked = True
             f.stype_Click(f._stype_1, New EventArgs())
             f.cnom.SelectedIndex = f.cnom.FindString("Bilan")
-            Assert.Equal({2, 3, 4, 5}, Enumerable.Range(0, f.liste.Items.Count).Select(Function(i) Microsoft.VisualBasic.Compatibility.VB6.GetItemData(f.liste, i)))
+            Assert.Equal({"2 Glycémie", "3 Potassium", "4 Sodium", "5 Bilan"}, Enumerable.Range(0, f.liste.Items.Count).Select(Function(i) Microsoft.VisualBasic.Compatibility.VB6.GetItemData(f.liste, i) & " " & f.liste.Items(i).ToString()))
             Assert.Equal(4, f.liste.SelectedIndices.Count)
         End Using
     End Sub
