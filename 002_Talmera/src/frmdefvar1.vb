@@ -800,7 +800,7 @@ Friend Class frmdefvar1
                     End If
                     pos = pos + 1
                 Loop
-                If pos < liste.Items.Count Then
+                If pos <= liste.Items.Count Then
                     'Ajoute l'element supprime a la place du premier element non selectionne
                     liste.Items.Insert(pos, chaine)
                     VB6.SetItemData(liste, pos, num)
