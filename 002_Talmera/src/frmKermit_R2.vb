@@ -219,12 +219,15 @@ insert_base_hprim = (GetIni("Options", "insert_base_hprim", Chemin & "\Talmera.i
 nomRep.Text = GetIni("Options", "chemin_dest_HPRIM", Chemin & "\Talmera.ini")
 nom_rep_R = nomRep.Text
 chemin_HPRIM = GetIni("HPRIM", "chemin", Chemin & "\Talmera.ini")
+' A line left open (waiting for a call or receiving) keeps its state when the screen comes back.
+If Not com_R.PortOpen Then
 boutonOpenCon.Enabled = True
 boutonRecherche.Enabled = True
 LabelInfo.Text = ""
 voyant_connect.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(255, 0, 0))
 
 entete_recue_R = False
+End If
 
 Dim CheckPrefValue As String = GetIni("Options", "autoconnect", Chemin & "\Talmera.ini")
 ' With no stored value, the handler writes the current checkbox state to the ini file and sets

@@ -125,6 +125,32 @@ Public Class KermitTests
     End Sub
 
     ''' <summary>
+    ''' L'écran de réception, réactivé (retour d'une autre fenêtre) pendant l'attente d'un appel, garde son bouton
+    ''' Connexion éteint : la ligne est déjà ouverte.
+    ''' </summary>
+    <Fact>
+    Public Sub LEcranReactivePendantLAttenteDUnAppelGardeSonBoutonConnexionEteint()
+        SurLaLigne(Sub(ligne, labo, dossier)
+            ' L'écran ouvre lui-même la ligne (port 8) ; le modem du laboratoire répond OK à ses commandes AT.
+            ligne.PortOpen = False
+            numero_port = 8
+            Dim dossierProgramme As String = chemin
+            chemin = dossier
+            Using ecran As New frmKermit_R2, modem As New Windows.Forms.Timer With {.Interval = 100}
+                ecran.nomRep.Text = dossier
+                AddHandler modem.Tick, Sub() labo.Output = "OK" & vbCr
+                modem.Start()
+                ecran.boutonOpenCon_Click(ecran.boutonOpenCon, EventArgs.Empty)
+                modem.Stop()
+                DirectCast([Delegate].CreateDelegate(GetType(EventHandler), ecran, "frmKermit_R2_Activated"), EventHandler)(ecran, EventArgs.Empty)
+                Assert.False(ecran.boutonOpenCon.Enabled)
+                ecran.com_R.PortOpen = False
+            End Using
+            chemin = dossierProgramme
+        End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Une ligne de pty (port 8) reliée au laboratoire (port 9), ouvertes pour l'essai puis fermées, dans le
     ''' dossier de l'essai.
     ''' </summary>
