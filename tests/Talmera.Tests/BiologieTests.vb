@@ -78,6 +78,18 @@ Public Class BiologieTests
         Return ColorTranslator.FromOle(Teleservices.CommunBiologie.color8(code))
     End Function
 
+    ''' <summary>Une minuterie, déjà partie, qui ferme les messages que montrent les écrans.</summary>
+    Private Shared Function FermerLesMessages() As Timer
+        Dim minuterie As New Timer With {.Interval = 200}
+        AddHandler minuterie.Tick, Sub()
+                                       For Each boite As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
+                                           boite.Close()
+                                       Next
+                                   End Sub
+        minuterie.Start()
+        Return minuterie
+    End Function
+
     <Fact>
     Public Sub UnCompteRenduClasseSeRelitAvecSesCouleurs()
         Dim cda As New CDAFile With {.idCDARoot = "1.2.250.1", .idCDAExtension = "CR-1", .datePrelevement = "20240315"}
@@ -236,13 +248,7 @@ Public Class BiologieTests
         tampon(0) = "bio"
         tampon(1) = CStr(calcul_num_var_ext(4, 5))
         ' Le message d'arrêt que l'écran montre avant une telle référence se ferme.
-        Using minuterie As New Timer With {.Interval = 200}, f As New frmdefvar1
-            AddHandler minuterie.Tick, Sub()
-                                           For Each boite As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
-                                               boite.Close()
-                                           Next
-                                       End Sub
-            minuterie.Start()
+        Using minuterie As Timer = FermerLesMessages(), f As New frmdefvar1
             f.Show()
             Assert.Equal({"[Glycémie]", "*", "2"}, {f._choix_0.Text, f._choix_1.Text, f._choix_2.Text})
         End Using
@@ -289,13 +295,7 @@ Public Class BiologieTests
             frmbio.bouton_page_suivante_Click(Nothing, New EventArgs())
         Next
         ' Le message d'erreur qu'un échec de l'enregistrement montrerait se ferme.
-        Using minuterie As New Timer With {.Interval = 200}
-            AddHandler minuterie.Tick, Sub()
-                                           For Each boite As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().DeclaringType Is GetType(MessageBox)).ToList()
-                                               boite.Close()
-                                           Next
-                                       End Sub
-            minuterie.Start()
+        Using minuterie As Timer = FermerLesMessages()
             frmbio.enregistre_Click(Nothing, New EventArgs())
         End Using
         Assert.StartsWith("¤99¤00", CStr(Lire(base_pat, "SELECT composition FROM bio_data WHERE num_patient = 2").Fields(0).Value))
