@@ -131,17 +131,29 @@ Public Class KermitTests
     <Fact>
     Public Sub LEcranReactivePendantLAttenteDUnAppelGardeSonBoutonConnexionEteint()
         SurLaLigne(Sub(ligne, labo, dossier)
-            ' L'écran ouvre lui-même la ligne (port 8) ; le modem du laboratoire répond OK à ses commandes AT.
+            ' L'écran ouvre lui-même la ligne (port 8). Le modem du laboratoire, sur son propre fil comme un vrai
+            ' modem, lit la ligne et répond OK à ce qu'il en reçoit, jusqu'à ce qu'elle se ferme.
             ligne.PortOpen = False
+            labo.PortOpen = False
+            Dim modem As New Threading.Thread(Sub()
+                                                  Try
+                                                      Using flux As New FileStream(dossier & "/labo", FileMode.Open, FileAccess.ReadWrite)
+                                                          Dim octets(4095) As Byte
+                                                          Do While flux.Read(octets, 0, octets.Length) > 0
+                                                              flux.Write(Text.Encoding.ASCII.GetBytes("OK" & vbCr), 0, 3)
+                                                              flux.Flush()
+                                                          Loop
+                                                      End Using
+                                                  Catch ex As IOException
+                                                  End Try
+                                              End Sub) With {.IsBackground = True}
+            modem.Start()
             numero_port = 8
             Dim dossierProgramme As String = chemin
             chemin = dossier
-            Using ecran As New frmKermit_R2, modem As New Windows.Forms.Timer With {.Interval = 100}
+            Using ecran As New frmKermit_R2
                 ecran.nomRep.Text = dossier
-                AddHandler modem.Tick, Sub() labo.Output = "OK" & vbCr
-                modem.Start()
                 ecran.boutonOpenCon_Click(ecran.boutonOpenCon, EventArgs.Empty)
-                modem.Stop()
                 DirectCast([Delegate].CreateDelegate(GetType(EventHandler), ecran, "frmKermit_R2_Activated"), EventHandler)(ecran, EventArgs.Empty)
                 Assert.False(ecran.boutonOpenCon.Enabled)
                 ecran.com_R.PortOpen = False
