@@ -103,6 +103,10 @@ Public Module accesMSSante
         Dim clientPJ As New ServiceAttachment.AttachmentServiceClient(creerBinding(), adresse("AttachmentService"))
         client.ClientCredentials.ClientCertificate.Certificate = authCertificate
         clientPJ.ClientCredentials.ClientCertificate.Certificate = authCertificate
+        ' Under Mono, the WCF client finishes its HTTP requests through the caller's synchronization context: called
+        ' from a screen, whose thread waits here, a request now and then never ended (timed out after a minute).
+        Dim contexte As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
         Try
             Dim criteres As New ServiceItem.searchMessagesInput
             criteres.email = email
@@ -162,6 +166,8 @@ Public Module accesMSSante
             Log("Réception MSSanté " & email & " : " & ex.Message)
             If erreurMethode IsNot Nothing Then erreurMethode(ex.Message)
             Throw
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(contexte)
         End Try
     End Function
 

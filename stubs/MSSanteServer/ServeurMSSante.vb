@@ -59,9 +59,6 @@ Public Class ServeurMSSante
             reponse = enveloppe(Sub(w) faute(w, erreur))
         End Try
         ctx.Response.StatusCode = statut
-        ' One connection per request: under Mono, the next request on a kept-alive connection was now and
-        ' then left unread, and the client waited for its one-minute timeout.
-        ctx.Response.KeepAlive = False
         ctx.Response.ContentType = "text/xml; charset=utf-8"
         ctx.Response.ContentLength64 = reponse.Length
         ctx.Response.OutputStream.Write(reponse, 0, reponse.Length)
