@@ -104,9 +104,15 @@ Public Class ResultatsTests
             Assert.True(Ecran.CliquerJusqua("Tout traiter", "Fichier resultat .."))
             For message As Integer = 1 To 4
                 If message = 2 Then
-                    ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé.
-                    Ecran.Cliquer(Ecran.Trouver("Je confirme, ce patient est inconnu"))
-                    Ecran.Cliquer(Ecran.Trouver("Créer"))
+                    ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé. Un clic que l'écran neuf perd laisse
+                    ' le choix vide, que Créer refuse d'un message : on le ferme et recommence.
+                    Do
+                        Ecran.Cliquer(Ecran.Trouver("Je confirme, ce patient est inconnu"))
+                        Ecran.Cliquer(Ecran.Trouver("Créer"))
+                        Assert.True(Ecran.Jusqua(Function() Ecran.Nombre("Fichier resultat ..") + Ecran.Nombre("OK") > 0))
+                        If Ecran.Nombre("OK") = 0 Then Exit Do
+                        Ecran.Cliquer(Ecran.Trouver("OK", parent:="Talmera"))
+                    Loop
                 End If
                 Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
                 If message = 1 Then
