@@ -97,8 +97,10 @@ Public Class CourrierTests
             ' Le menu sans sa fenêtre : son constructeur montre MDIPrincipal, que receptionMsSante n'emploie pas.
             CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmChoixUtil)), frmChoixUtil).receptionMsSante()
         End Using
-        ' Une fenêtre TALMERA visible ferait croire au programme lancé par un autre test qu'il tourne déjà.
+        ' Une fenêtre TALMERA visible ferait croire au programme lancé par un autre test qu'il tourne déjà. Les
+        ' messages traités ensuite la retirent de l'écran, où elle prendrait les clics et l'activation du programme.
         Global.Talmera.My.MyProject.Forms.MDIPrincipal.Hide()
+        Application.DoEvents()
     End Sub
 
     <Fact>
