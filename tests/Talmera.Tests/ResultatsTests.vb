@@ -104,15 +104,16 @@ Public Class ResultatsTests
             Assert.True(Ecran.CliquerJusqua("Tout traiter", "Fichier resultat .."))
             For message As Integer = 1 To 4
                 If message = 2 Then
-                    ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé. Un clic que l'écran neuf perd laisse
-                    ' le choix vide, que Créer refuse d'un message : on le ferme et recommence.
-                    Do
+                    ' DURAND Paul n'est pas dans le dossier : on confirme, il est créé. Un clic reçu pendant le chargement de
+                    ' l'écran est défait par lui (choix d'un patient connu, sans patient choisi) : Créer le refuse d'un
+                    ' message, que l'on ferme avant de recommencer.
+                    For essai As Integer = 1 To 3
                         Ecran.Cliquer(Ecran.Trouver("Je confirme, ce patient est inconnu"))
                         Ecran.Cliquer(Ecran.Trouver("Créer"))
                         Assert.True(Ecran.Jusqua(Function() Ecran.Nombre("Fichier resultat ..") + Ecran.Nombre("OK") > 0))
-                        If Ecran.Nombre("OK") = 0 Then Exit Do
+                        If Ecran.Nombre("OK") = 0 Then Exit For
                         Ecran.Cliquer(Ecran.Trouver("OK", parent:="Talmera"))
-                    Loop
+                    Next
                 End If
                 Ecran.Cliquer(Ecran.Trouver("Fichier resultat .."))
                 If message = 1 Then
