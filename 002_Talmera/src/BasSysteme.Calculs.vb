@@ -210,7 +210,7 @@ Partial Module BasSysteme
     ' IN            : DateNum (ByRef) - le n° de date
     ' RETURN        : (String) - la date (année/mois) sur 4 chiffres
     '---------------------------------------------------------------------------------
-    Function ExtractDate(ByRef DateNum As Integer) As String
+    Function ExtractDate(ByRef DateNum As Long) As String
 
         Dim FullDate As String = CStr(DateNum)
 
@@ -227,18 +227,18 @@ Partial Module BasSysteme
     ' fonction      : Compacte un n° de date/n° de série en un seul n°
     ' IN            : DateNum (ByRef) - le n° de date
     '               : Num (ByRef) - le n° de série
-    ' RETURN        : (Integer) - le n° compacté
+    ' RETURN        : (Long) - le n° compacté
     '---------------------------------------------------------------------------------
-    Function CompactDateNum(ByRef date_ As Object, ByRef num As Integer) As Integer
+    Function CompactDateNum(ByRef date_ As Object, ByRef num As Integer) As Long
 
         Dim d As Date
 
         d = CDate(date_)
 
         ' Joins a two-digit year, a two-digit month and the serial padded to six digits. Example:
-        ' March 2012 with num 45 gives 1203000045. CInt raises OverflowException above 2147483647.
-        ' A serial over 999999 adds digits instead of being cut.
-        CompactDateNum = CInt(VB6.Format(d, "yy") & VB6.Format(d, "mm") & VB6.Format(num, "000000"))
+        ' March 2012 with num 45 gives 1203000045, a Long, as from 2022 the number passes the
+        ' Integer range. A serial over 999999 adds digits instead of being cut.
+        CompactDateNum = CLng(VB6.Format(d, "yy") & VB6.Format(d, "mm") & VB6.Format(num, "000000"))
 
     End Function
 
@@ -247,7 +247,7 @@ Partial Module BasSysteme
     ' IN            : DateNum (ByRef) - le n° de date
     ' RETURN        : (Integer) - le n° de série
     '---------------------------------------------------------------------------------
-    Function ExtractNum(ByRef DateNum As Integer) As Integer
+    Function ExtractNum(ByRef DateNum As Long) As Integer
 
         Dim FullDate As String = CStr(DateNum)
 

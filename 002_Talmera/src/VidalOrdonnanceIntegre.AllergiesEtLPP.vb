@@ -151,9 +151,8 @@ Partial Class VidalOrdonnanceIntegre
     End Function
 
     ''' <summary>
-    ''' Reads the t4e row keyed by NumMed / 10. Convert.ToInt32 rounds to the nearest integer, with
-    ''' halves going to the even value. For example, 125 gives 12.5, which becomes 12, and 135 gives
-    ''' 13.5, which becomes 14.
+    ''' Reads the t4e row keyed by NumMed without its last digit, the 5 that the LPP search appends
+    ''' to f0: 1235 gives 123.
     ''' </summary>
     Function getInfosLppNum(NumMed As Integer, ByRef prix As Single, ByRef prixBase As Single, ByRef codeLPP As String) As String
 
@@ -162,7 +161,7 @@ Partial Class VidalOrdonnanceIntegre
 
 
         'décompression de la recherche des données pour obtenir le code LPP
-        rDonneesLPP = SqlSelect(db_med, "t4e", "t4e.f0 = " & Convert.ToInt32(NumMed / 10), "", "", "", "", 0, False)
+        rDonneesLPP = SqlSelect(db_med, "t4e", "t4e.f0 = " & NumMed \ 10, "", "", "", "", 0, False)
 
         ' With no row, "" is returned and prix, prixBase and codeLPP keep the caller's values.
         If Not rDonneesLPP.EOF Then

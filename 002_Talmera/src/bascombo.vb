@@ -107,14 +107,18 @@ Module bascombo
 	
 	''' <summary>
 	''' Prefix shown before a record's text: the masked marker for cancelled records, three spaces
-	''' for records numbered below the table's sep_demo property, nothing otherwise. The recordset
-	''' must carry sep_demo, as it is read here without the error guard the inicombo routines use.
+	''' for records numbered below the table's sep_demo property, nothing otherwise. A table
+	''' without sep_demo counts as 0, as in the inicombo routines.
 	''' </summary>
 	Public Function debut_item_combo(ByRef tb As DAO.Recordset) As String
+		Dim nb_demo As Integer = 0
 		
+		On Error Resume Next
+		nb_demo = tb.Properties("sep_demo").Value
+		On Error GoTo 0
 		If tb.Fields("annule").Value Then
 			debut_item_combo = " == masque ==> "
-		ElseIf tb.Fields("num").Value < tb.Properties("sep_demo").Value Then 
+		ElseIf tb.Fields("num").Value < nb_demo Then 
 			debut_item_combo = "   "
 		Else
 			debut_item_combo = ""

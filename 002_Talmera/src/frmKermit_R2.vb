@@ -101,13 +101,15 @@ Friend Class frmKermit_R2
 	Dim fichierBrowser As New System.Windows.Forms.FolderBrowserDialog
 	fichierBrowser.Description = "Choix du dossier de récupération"
 	  
-	fichierBrowser.ShowDialog()
+	If fichierBrowser.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 	Me.Hide()
 	Call AddToINI("Options", "chemin_dest_HPRIM", _
 	fichierBrowser.SelectedPath, Chemin & "\Talmera.ini")
 
-    nomRep.Text = frmChoixRep.LabelChemin.Text
+    nomRep.Text = fichierBrowser.SelectedPath
     nom_rep_R = nomRep.Text
+    ' The screen comes back with the chosen folder, as the folder chooser's OK brings it back.
+    Me.Show()
 End Sub
 
 ''' <summary>

@@ -165,9 +165,9 @@ RechercheNomsTables:
                 If rst_init.RecordCount = 0 Then GoTo pas_donnees
                 nb_medecins = 1
                 ReDim medecins(1)
-                medecins(1).nom_med = rst_init.Fields("nom").Value
+                medecins(1).nom_med = videsinull(rst_init.Fields("nom"))
 
-                medecins(1).prenom_med = rst_init.Fields("prenom").Value
+                medecins(1).prenom_med = videsinull(rst_init.Fields("prenom"))
                 rst_init.Close()
                 rst_init = Nothing
             End If
@@ -182,7 +182,7 @@ RechercheNomsTables:
             ' neither field is non-empty.
             If IsDbNull(rst_init.Fields("nom").Value) And IsDbNull(rst_init.Fields("prenom").Value) Then GoTo pas_donnees
 
-            If rst_init.Fields("nom").Value <> "" Or rst_init.Fields("prenom").Value <> "" Then
+            If videsinull(rst_init.Fields("nom")) <> "" Or videsinull(rst_init.Fields("prenom")) <> "" Then
             Else
 pas_donnees:
                 prem_util = True
@@ -390,7 +390,8 @@ affich_erreurBis:
                 .DefaultExt = ".mdb"
                 .Filter = "hprim.mdb(*.mdb)|*.mdb*"
                 .Title = "Recherche de la base " & nomBaseHPRIM
-                .ShowDialog()
+                ' Cancelled, the program ends, as the folder chooser's Cancel does for this search.
+                If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then End
 
                 cheminHPRIM = System.IO.Path.GetDirectoryName(.FileName)
             End With

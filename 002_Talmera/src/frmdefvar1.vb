@@ -852,7 +852,7 @@ Friend Class frmdefvar1
         If var_ext.Fields("annule").Value Then
             rs_tmp = var_ext.Clone
             basbase.index_enr(rs_tmp, "annule-nom")
-            rs_tmp.Seek("=", False, nom)
+            rs_tmp.Seek("=", False, nom.Text)
             If Not rs_tmp.NoMatch Then
                 If n_data <> rs_tmp.Fields("num").Value Then
                     MsgBox("Enregistrement impossible" & vbCrLf & "Le nom:" & nom.Text & " existe déja", MsgBoxStyle.Critical)

@@ -59,11 +59,11 @@ Module InfosLecteurGalss
                     If res = resCPS Then
                         readerVitaleOK = True
                         canal_cps_id = canaux
-                        identifiantActuelVitale = res
+                        identifiantActuelCPS = res
                     ElseIf res = resVitale Then
                         readerCPSOK = True
                         canal_vitale_id = canaux
-                        identifiantActuelCPS = res
+                        identifiantActuelVitale = res
                     End If
                 End If
                 Dim nbPAD As Integer = GetPrivateProfileint(Canal, "NbPAD", 0, "galss.ini")
@@ -119,12 +119,12 @@ Module InfosLecteurGalss
             Dim lst_readers = readers.GetReadersList
             For Each s As String In lst_readers
 
-                If (s = resVitale) Then
+                If (s = resCPS) Then
                     readerVitaleOK = True
                     isVitalePresent = True
                     canal_cps_id = tmp
                     tmp = tmp + 1
-                ElseIf (s = resCPS) Then
+                ElseIf (s = resVitale) Then
                     readerCPSOK = True
                     isVitalePresent = True
                     canal_vitale_id = tmp

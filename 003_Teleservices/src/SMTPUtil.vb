@@ -90,6 +90,8 @@ Module SMTPUtil
         Dim taille As Integer = FISISV_ZLIB_Get_Taille_Decompressee_buffer_GZIP(data, data.Length) + 1
         Dim b(taille) As Byte
         retour = FISISV_ZLIB_Decompresser_buffer_GZIP(b, taille, data, data.Length)
+        If retour <> 0 Then Return Nothing
+        ReDim Preserve b(0 To taille - 1)
         Return b
 
     End Function

@@ -309,7 +309,7 @@ Public Module ServiceCommon
         Try
             If factory Is Nothing Then factory = New TLSi_AssertionLibrary.AssertionFactory
 
-            If InfosLecteurGalss.getCanal(structures_publiques_generales.tcecini, False, g_resVitale, g_cps) Then
+            If InfosLecteurGalss.getCanal(structures_publiques_generales.tcecini, False, g_cps, g_resVitale) Then
                 factory.initialize_cps_signature(g_cps, g_resVitale,
                                                  InfosLecteurGalss.canal_cps_id, InfosLecteurGalss.canal_vitale_id, code_porteur)
             End If
@@ -412,7 +412,7 @@ Public Module ServiceCommon
 
             ' When getCanal fails, assertion setup is skipped, yet the inspector is still added
             ' and True is returned.
-            If InfosLecteurGalss.getCanal(structures_publiques_generales.tcecini, False, g_resVitale, g_cps) Then
+            If InfosLecteurGalss.getCanal(structures_publiques_generales.tcecini, False, g_cps, g_resVitale) Then
                 If Not factory.initialize_assertions(False, cps_id, vitale_id, compteur, useVitale, g_cps, g_resVitale,
                                                       InfosLecteurGalss.canal_cps_id, InfosLecteurGalss.canal_vitale_id,
                                                       TLSi_AssertionLibrary.AssertionFactory.CPS_Status.VERIFICATION_CORRECTE) Then

@@ -319,4 +319,20 @@ Public Class BiologieTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UneVariableMasqueeNePrendPasLeNomDUneAutreEnSeDemasquant()
+        ' Une seconde Glycémie, masquée : la démasquer est refusé, la première portant ce nom.
+        base_com.Execute("INSERT INTO bio_base SELECT 6, 'Glycémie', '0Glycémie', 'g/l', 2, 'GLY2', couleur, clasthe00, clasthe01, saisie, suivie, ""unique"", calcul, " &
+            "non_prescriptible, liste_detaillee, titre_cache, rmo, True, coeff, '¤40.70¤11.10¤', param2, descriptif, lettre_clef, base_remboursement, prix, date_emis, fichier FROM bio_base WHERE num = 1")
+        tampon(0) = "bio"
+        tampon(1) = CStr(calcul_num_var_ext(4, 1))
+        Using f As New frmdefvar1, minuterie As Timer = FermerLesMessages()
+            f.Show()
+            f.b_masque.PerformClick()
+            f.cnom.SelectedIndex = f.cnom.FindString(" == masque ==> Glycémie")
+            f.masque.PerformClick()
+        End Using
+        Assert.True(CBool(Lire(base_com, "SELECT annule FROM bio_base WHERE num = 6").Fields(0).Value))
+    End Sub
+
 End Class

@@ -26,4 +26,13 @@ Public Class DemarrageTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnMedecinSansPrenomEstProposeAuChoix()
+        ' Le seul médecin, celui de tableCode, n'a pas de prénom : il est proposé sous son nom.
+        Using p As New Programme()
+            p.Executer("hprim", "UPDATE tableCode SET verrouTalmera = 0, nom = 'MARTIN', prenom = NULL, cabinet = 'Cabinet des Lilas' WHERE num = 1")
+            p.Lancer("MARTIN ")
+        End Using
+    End Sub
+
 End Class

@@ -162,6 +162,46 @@ Public Class KermitTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub LeDossierChoisiDevientLaDestinationSaufAbandon()
+        Dim dossier As String = Path.Combine(Path.GetTempPath(), "kermit-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dossier)
+        Dim dossierProgramme As String = chemin
+        chemin = dossier
+        File.WriteAllText(dossier & "/Talmera.ini", "[Options]" & vbCrLf & "chemin_dest_HPRIM=" & dossier & vbCrLf)
+        ' L'écran s'ouvre dans la fenêtre principale, ici sans son démarrage.
+        Dim mdi As MDIPrincipal = Talmera.My.MyProject.Forms.MDIPrincipal
+        RemoveHandler mdi.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), mdi, "MDIPrincipal_Load"), EventHandler)
+        Try
+            Using ecran As New frmKermit_R2
+                ecran.Show()
+                ecran.nomRep.Text = dossier
+                ' Annuler la boîte laisse la destination ; OK prend le dossier choisi, et l'écran reste là.
+                For Each bouton As String In {"Cancel", "OK"}
+                    Using minuterie As New System.Windows.Forms.Timer With {.Interval = 300}
+                        AddHandler minuterie.Tick, Sub()
+                                                       For Each boite As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+                                                           For Each b As System.Windows.Forms.Button In boite.Controls.OfType(Of System.Windows.Forms.Button)()
+                                                               If boite IsNot ecran And b.Text = bouton Then minuterie.Stop() : b.PerformClick() : Exit Sub
+                                                           Next
+                                                       Next
+                                                   End Sub
+                        minuterie.Start()
+                        ecran.boutonRecherche.PerformClick()
+                    End Using
+                    Dim destination As String = GetIni("Options", "chemin_dest_HPRIM", dossier & "/Talmera.ini")
+                    If bouton = "Cancel" Then Assert.Equal(dossier, destination) Else Assert.NotEqual(dossier, destination)
+                    Assert.Equal(destination, ecran.nomRep.Text)
+                    Assert.True(ecran.Visible)
+                Next
+                ecran.Hide()
+            End Using
+        Finally
+            chemin = dossierProgramme
+            Directory.Delete(dossier, True)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Une ligne de pty (port 8) reliée au laboratoire (port 9), ouvertes pour l'essai puis fermées, dans le
     ''' dossier de l'essai.
